@@ -1,0 +1,6 @@
+namespace CYDAFEN.Entities
+{
+    public class Class1
+    {
+    }
+}

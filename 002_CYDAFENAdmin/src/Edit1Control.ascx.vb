@@ -1,0 +1,86 @@
+Imports CYDAFEN.Entities
+Imports CYDAFEN.DAL
+
+Public Class TestimonialEdit1Control
+    Inherits System.Web.UI.UserControl
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        hypPage2.NavigateUrl = "~/TestimonialAdmin/edit2.aspx?id=" & Request.QueryString("id")
+        hypPage3.NavigateUrl = "~/TestimonialAdmin/edit3.aspx?id=" & Request.QueryString("id")
+        If Not IsPostBack Then
+
+            ' An empty or zero id means no saved item yet, so deleting and page two are
+            ' unavailable; OrElse keeps CDbl from seeing an empty string.
+            If Request.QueryString("id") = "" OrElse CDbl(Request.QueryString("id")) = 0 Then
+                btnDelete.Visible = False
+                hypPage2.Enabled = False
+            Else
+                btnDelete.Visible = True
+                GetDetails(Request.QueryString("id"))
+            End If
+
+            If Request.QueryString("id") <> "" Then
+                Dim itmListNew As New ListItemCollection
+                Dim itmListAll As New ListItemCollection
+                Dim dbProcessor As New dbMainSelectorBox
+
+            End If
+        End If
+    End Sub
+    Private Sub GetDetails(ByVal intCaseStudyID As Integer)
+        Dim dbAccess1 As New dbMainTestimonial
+        Dim entItem As entMainTestimonial = dbAccess1.GetItem(intCaseStudyID)
+        txtID.Value = entItem.CaseStudyID
+        txtCaseStudyHeadline.Text = entItem.CaseStudyHeadline
+        txtDate.Text = entItem.CaseStudyDate
+        ' Only 1 checks the box.
+        If entItem.Active = 1 Then
+            chkActive.Checked = True
+        Else
+            chkActive.Checked = False
+        End If
+    End Sub
+    Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        Dim dbAccess1 As New dbMainTestimonial
+        ' r=e tells the delete page to return here on back.
+        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
+    End Sub
+    Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
+        Dim misc As New miscFunctions
+        Dim cases As Integer
+        Dim items As Integer
+        Dim TheGlobals As New TheGlobals
+        Dim dbAccess1 As New dbMainTestimonial
+        If txtID.Value = "" Then
+            cases = CInt(0)
+        Else
+            cases = CInt(txtID.Value)
+        End If
+
+        divErrorPanel.InnerHtml = ""
+        ' A result of 0 is failure; any other value is used as the item id for the next page.
+        items = dbAccess1.SaveItemPage1(cases, txtCaseStudyHeadline.Text, "", txtDate.Text, IIf(chkActive.Checked, 1, 0), Session("passover"), 0)
+        Select Case items
+            Case 0
+                divErrorPanel.InnerHtml = "Error saving case study"
+            Case Else
+                Dim m As New miscFunctions
+                ' Rebuilt before redirecting, because Response.Redirect ends the response and
+                ' later steps would not run.
+                m.BuildCaseStudyXMLFile()
+                cases = items
+
+                Select Case cases
+                    Case 0
+                        divErrorPanel.InnerHtml = "Error saving case study categories"
+                    Case Else
+                        ' Exit returns to the list; Save and Next opens page two.
+                        If sender.id = "btnBack" Or sender.id = "btnExit" Then
+                            Response.Redirect("list.aspx")
+                        Else
+                            Response.Redirect("edit2.aspx?id=" & cases)
+                        End If
+                End Select
+        End Select
+    End Sub
+End Class

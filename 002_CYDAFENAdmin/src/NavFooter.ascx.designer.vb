@@ -1,0 +1,15 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class NavFooter
+
+    '''<summary>
+    '''divctlContent control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents divctlContent As Global.System.Web.UI.HtmlControls.HtmlGenericControl
+End Class

@@ -1,0 +1,246 @@
+#Region "System Namespaces"
+Imports System
+Imports System.Collections.Generic
+Imports System.Web
+Imports System.Web.UI.WebControls
+#End Region
+
+#Region "Application Namespaces"
+Imports CYDAFEN.Entities
+Imports CYDAFEN.DAL
+#End Region
+
+Partial Class mainPageListControl
+    Inherits System.Web.UI.UserControl
+    Private clsMisc As New miscFunctions
+    Dim strWHEREClause As String = ""
+    Dim strORDERBYClause As String = ""
+    Dim intTotalPageCount As Integer
+    Private Const m_DISPLAYEDROWS = 20
+    Private Const m_PAGESIZE = 5
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Not IsPostBack Then
+            If Request.QueryString("pageid") <> "" Then
+                CurrentPage = Request.QueryString("pageid") - 1
+            End If
+
+        End If
+
+        ORDERBYClause = " ORDER BY PageMainTitle ASC"
+        If ORDERBYClause = "" Then
+            ORDERBYClause = ViewState("ORDERBYClause")
+            If ORDERBYClause = "" Then ORDERBYClause = " ORDER BY PageMainTitle ASC"
+        End If
+
+        If ViewState("WHEREClause") <> "" Then WHEREClause = ViewState("WHEREClause")
+
+        LoadData()
+
+    End Sub
+
+
+#Region "Sub"
+    Private Sub LoadData()
+        Dim j As Int32
+        Dim ParagraphIndicator As String
+        Dim StartPage As Integer
+        Dim EndPage As Integer
+        Dim CssClass As String
+
+        Dim AllData As List(Of entMainPage) = GetAll()
+
+        Dim _PageOffeset As New PagedDataSource()
+
+        _PageOffeset.DataSource = AllData
+        _PageOffeset.AllowPaging = True
+        _PageOffeset.PageSize = m_DISPLAYEDROWS
+        _PageOffeset.CurrentPageIndex = CurrentPage
+
+
+
+        btnFirst.Enabled = IIf(_PageOffeset.IsFirstPage, False, True)
+        btnPrev.Enabled = Not _PageOffeset.IsFirstPage
+        btnNext.Enabled = Not _PageOffeset.IsLastPage
+        btnLast.Enabled = IIf(_PageOffeset.IsLastPage, False, True)
+
+        TotalPageCount = _PageOffeset.PageCount
+
+        lblCurrentPage.Text = CurrentPage + 1 & " of " & TotalPageCount.ToString
+
+        StartPage = _PageOffeset.CurrentPageIndex - 1
+
+        If (_PageOffeset.CurrentPageIndex - 1) < 1 Then startPage = 1
+
+        If StartPage > (TotalPageCount - m_PAGESIZE) Then StartPage = TotalPageCount - m_PAGESIZE + 1
+
+        If StartPage < 1 Then StartPage = 1
+
+        EndPage = _PageOffeset.CurrentPageIndex + 3
+
+        If (_PageOffeset.CurrentPageIndex + 3) >= _PageOffeset.PageCount Then
+            EndPage = _PageOffeset.PageCount
+        Else
+            If EndPage < m_PAGESIZE Then EndPage = m_PAGESIZE
+        End If
+
+        ParagraphIndicator = ""
+        j = StartPage
+
+        While j <= EndPage
+
+            CssClass = ""
+
+            If (j - 1) = _PageOffeset.CurrentPageIndex Then CssClass = "selected"
+
+            ParagraphIndicator = ParagraphIndicator & _
+                "<a class=""alink " & CssClass & """ href=""mainPagelist.aspx?pageid=" & j & """>" & _
+                j & "</a>"
+            j += 1
+        End While
+
+        divPageIndicator.InnerHtml = ParagraphIndicator
+
+        repRepeater.DataSource = _PageOffeset
+        repRepeater.DataBind()
+
+    End Sub
+
+    Private Function GetAll() As List(Of entMainPage)
+        Dim dbmainPage As New dbMainPage
+        WHEREClause = WHEREClause & WHEREClause & " AND PageViewInAdmin = 1"
+        Return dbmainPage.GetAll(WHEREClause, ORDERBYClause)
+    End Function
+
+#End Region
+
+#Region "Control Clicks"
+
+    Public Sub btnSearch_Click() Handles btnSearch.Click
+        Dim strWHERE As String = ""
+
+        strWHERE += IIf(txtPageMainTitle.Text = "", "", " AND PageMainTitle LIKE '%" & txtPageMainTitle.Text.Replace("'", "''") & "%'")
+
+        strWHERE += IIf(txtPageMainContent.Text = "", "", " AND PageMainContent LIKE '%" & txtPageMainContent.Text.Replace("'", "''") & "%'")
+
+        WHEREClause = strWHERE
+
+        ViewState.Add("WHEREClause", strWHERE)
+
+        ' Always move to page 1 of results after a new search
+        CurrentPage = 0
+
+        LoadData()
+
+    End Sub
+
+    Public Sub btnSearchClear_Click() Handles btnSearchClear.Click
+
+        ' Clear the where clause
+        WHEREClause = ""
+        ViewState("WHEREClause") = ""
+
+        ' Clear the order by clause
+        ORDERBYClause = " ORDER BY PageMainTitle ASC "
+
+        ' Clear all the user selection options
+        txtPageMainTitle.Text = ""
+        txtPageMainContent.Text = ""
+
+        ' Load all the data
+        LoadData()
+
+    End Sub
+
+    Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As CommandEventArgs)
+
+        Dim Args As String = e.CommandArgument.ToString
+        Dim values() As String = Args.Split(",")
+        Dim intColumn As String = values(0)
+        Dim bolOption As Boolean = IIf(values(1)="a",true,false)
+        Dim strORDERBY As String = " ORDER BY "
+
+        Select Case intColumn
+            case(1)
+                strORDERBY &= " PageMainTitle "
+        End Select
+
+        If bolOption Then
+            strORDERBY &= " ASC "
+        Else
+            strORDERBY &= " DESC "
+        End If
+
+        ORDERBYClause = strORDERBY
+
+        ViewState.Add("ORDERBYClause", strORDERBY)
+
+        ' Always move to page 1 of results after a new search
+        CurrentPage = 0
+
+        LoadData()
+
+    End Sub
+
+    Private Sub btnFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFirst.Click
+        CurrentPage = 0
+        LoadData()
+    End Sub
+
+    Private Sub btnPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrev.Click
+        CurrentPage -= 1
+        LoadData()
+    End Sub
+
+    Private Sub btnNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNext.Click
+        CurrentPage += 1
+        LoadData()
+    End Sub
+
+    Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
+        CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+
+#End Region
+
+
+#Region "Public Property"
+
+    Private Property CurrentPage() As Int32
+        Get
+            Return ViewState("_CurrentPage")
+        End Get
+        Set(ByVal value As Int32)
+            ViewState("_CurrentPage") = value
+        End Set
+    End Property
+
+    Private Property TotalPageCount() As Integer
+        Get
+            Return intTotalPageCount
+        End Get
+        Set(value As Integer)
+            intTotalPageCount = value
+        End Set
+    End Property
+
+    Private Property WHEREClause() As String
+        Get
+            Return strWHEREClause
+        End Get
+        Set(ByVal value As String)
+            strWHEREClause = value
+        End Set
+    End Property
+
+    Private Property ORDERBYClause() As String
+        Get
+            Return strORDERBYClause
+        End Get
+        Set(ByVal value As String)
+            strORDERBYClause = value
+        End Set
+    End Property
+
+#End Region
+End Class

@@ -1,0 +1,169 @@
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+Imports System.Web.UI.HtmlControls
+Imports CYDAFEN.Entities
+Imports CYDAFEN.DAL
+
+''' <summary>
+''' Shows the category from "catid" with its products. "cid" selects the category used for the
+''' breadcrumb link and body class.
+''' </summary>
+Public Class CatalogueControl
+    Inherits System.Web.UI.UserControl
+
+    Protected WithEvents pnlCategoryContent As Panel
+    Protected WithEvents divContent As HtmlGenericControl
+    Protected WithEvents divBulletList As HtmlGenericControl
+    Protected WithEvents pnlProducts As Panel
+    Protected WithEvents rptProducts As Repeater
+    Protected WithEvents hplContactUs As HyperLink
+
+    Private strWHEREClause As String = ""
+    Private intTotalPageCount As Integer
+    Private Const m_DISPLAYEDROWS As Integer = 5
+    Private Const m_PAGESIZE As Integer = 5
+
+    ''' <summary>
+    ''' There is no IsPostBack check, so everything is rebuilt on every request.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        LoadData()
+    End Sub
+
+    Private Sub LoadData()
+        Dim Cat As New entmainCategory
+        Dim intCatID As Integer
+        ' Convert.ToInt32 turns a missing catid into 0 and throws FormatException on non-numeric
+        ' text.
+        intCatID = System.Convert.ToInt32(Request.QueryString("catid"))
+
+        Cat = GetCategory(intCatID)
+
+        Dim eventcat As entmainCategory = Cat
+        Dim content As ContentPlaceHolder
+        ' TryCast yields Nothing if the placeholder or label is absent, and the label assignment
+        ' below then throws.
+        content = TryCast(Me.Page.Master.FindControl("ContentPlaceHolder1"), ContentPlaceHolder)
+
+        Dim lblcatpagetitle As Label
+        lblcatpagetitle = TryCast(content.FindControl("lblCatPageTitle"), Label)
+
+
+        Dim page As main
+        Dim clsProd As entmainCategory
+        Dim dbEventCat As dbMainCategory
+        clsProd = New entmainCategory
+        dbEventCat = New dbMainCategory
+
+        clsProd = dbEventCat.GetItem(System.Convert.ToInt32(Request.QueryString("cid")))
+        ' Passed to SetProductLinks as "ID,Name".
+        Dim link As String = clsProd.CategoryID.ToString() & "," & clsProd.CategoryName
+
+        Dim ctrlContentInner As Breadcrumb
+        ' The parent must contain a Breadcrumb named "breadcrumb".
+        ctrlContentInner = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
+        ctrlContentInner.SetProductLinks(eventcat.CategoryName, link)
+
+        page = CType(Me.Page.Master, main)
+        page.BodyTag.Attributes.Add("class", clsProd.DropDownValue.ToString)
+
+        lblcatpagetitle.Text = eventcat.CategoryName
+        divContent.InnerHtml = eventcat.CategorySummary
+        divBulletList.InnerHtml = eventcat.BulletList
+
+        ' Appends to the text already set on the link.
+        hplContactUs.Text = hplContactUs.Text & " " & eventcat.CategoryName.ToString
+
+        ' cid is re-encoded from the raw query. catid comes from the loaded category's ID, not the
+        ' query text.
+        hplContactUs.NavigateUrl = hplContactUs.NavigateUrl & "?cid=" & Server.UrlEncode(Request.QueryString("cid")) & "&catid=" & eventcat.CategoryID.ToString + "&pid = "
+
+
+        eventcat = Nothing
+
+
+        Dim Product As New List(Of entMainProduct)
+
+        Product = GetAllProducts(intCatID)
+
+        rptProducts.DataSource = Product
+        rptProducts.DataBind()
+
+
+    End Sub
+
+    Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
+        Dim db As New dbMainCategory
+        Dim item As entmainCategory
+
+        item = db.GetItem(intCategoryID)
+        Return item
+
+    End Function
+
+    Private Function GetAll(ByVal strWHEREClause As String) As List(Of entMainProduct)
+        Dim db As New dbMainProduct
+        Dim lstProducts As List(Of entMainProduct)
+
+        lstProducts = db.GetAll(strWHEREClause, " ORDER BY ProductName", 0)
+
+        Return lstProducts
+    End Function
+
+    Private Function GetAllProducts(ByVal intCategoryID As Integer) As List(Of entMainProduct)
+        Dim db As New dbMainProduct
+        Dim lstProducts As List(Of entMainProduct)
+        lstProducts = db.GetAllByCategoryID(intCategoryID)
+        Return lstProducts
+    End Function
+
+    ''' <summary>
+    ''' Returns the input followed by a line break, or "" for Nothing or empty input.
+    ''' </summary>
+    Private Function CheckStringValue(ByVal strInput As String) As String
+        Dim strReturnString As String = ""
+        If Not (strInput Is Nothing) AndAlso strInput <> "" Then
+            strReturnString = strInput & "<br />"
+        End If
+        Return strReturnString
+    End Function
+
+    Function CleanUrlRewriter(ByVal strInput As String) As String
+        Dim strOuput As String = ""
+        Dim misc As New miscFunctions
+        strOuput = misc.CleanUrlString(strInput)
+        Return strOuput
+    End Function
+
+    Private Property CurrentPage() As Integer
+        Get
+            ' CInt(Nothing) is 0 when nothing has been stored.
+            Return CInt(ViewState("_CurrentPage"))
+        End Get
+        Set(ByVal Value As Integer)
+            ViewState("_CurrentPage") = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Held in a field, not ViewState, so it starts at 0 on every request.
+    ''' </summary>
+    Private Property TotalPageCount() As Integer
+        Get
+            Return intTotalPageCount
+        End Get
+        Set(ByVal Value As Integer)
+            intTotalPageCount = Value
+        End Set
+    End Property
+
+    Private Property WHEREClause() As String
+        Get
+            Return strWHEREClause
+        End Get
+        Set(ByVal Value As String)
+            strWHEREClause = Value
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,67 @@
+Imports System.Web.UI.WebControls
+Imports CYDAFEN.Entities
+Imports CYDAFEN.DAL
+
+Partial Public Class CategoriesControl
+    Inherits System.Web.UI.UserControl
+    Dim intLimit As Integer
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim objCat As New entmainCategory
+        Dim intCatID As Integer
+        ' The control fills in only when a "cid" query value is present. Without it, the title,
+        ' summary, product list and contact links keep their markup defaults.
+        If Not Request.QueryString("cid") Is Nothing Then
+            intCatID = Convert.ToInt32(Request.QueryString("cid"))
+            objCat = GetCategory(intCatID)
+
+            ' The title label sits in the master page's content placeholder, not inside this
+            ' control, so it is found through the master.
+            Dim cph As ContentPlaceHolder = TryCast(Me.Page.Master.FindControl("ContentPlaceHolder1"), ContentPlaceHolder)
+            With TryCast(cph.FindControl("lblCatPageTitle"), Label)
+                .Text = objCat.CategoryName
+            End With
+            divContent.InnerHtml = objCat.CategorySummary
+
+            Dim masterObj As main = DirectCast(Me.Page.Master, main)
+            ' The category's DropDownValue becomes the body tag's CSS class.
+            masterObj.BodyTag.Attributes.Add("class", objCat.DropDownValue.ToString)
+
+            Dim objMisc As New miscFunctions
+            DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetProductLinks(objCat.CategoryName, "")
+
+            Dim arrProducts As New List(Of entMainProduct)
+            arrProducts = GetAllProducts(intCatID)
+            rptProducts.DataSource = arrProducts
+            rptProducts.DataBind()
+            ' Appends to the markup's NavigateUrl. For example, category 12 adds
+            ' "?cid=12&cat=&pid=".
+            hplContactUs.NavigateUrl &= "?cid=" & objCat.CategoryID.ToString & "&cat=&pid="
+            hplContactUs.Text &= " " & objCat.CategoryName.ToString
+            ' This link reuses the raw "cid" text, URL-encoded, rather than the parsed ID.
+            hplContactUsGeneralIT.NavigateUrl &= "?cid=" & Server.UrlEncode(Request.QueryString("cid")) & "&srv=t&catid=&pid="
+        End If
+    End Sub
+    Private Function GetAll(ByVal intCategoryID As Integer) As List(Of entmainCategory)
+        Dim objDb As New dbMainCategory
+        ' Only active, non-unique child categories of the given parent are returned, sorted by
+        ' OrderBy.
+        Dim arrCategories As List(Of entmainCategory) = objDb.GetAll("  AND ParentCategoryID = " & intCategoryID & " AND mainCategory.Active = 1 AND IsUnique = 0", "ORDER BY OrderBy ASC")
+        Return arrCategories
+    End Function
+    Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
+        Dim objDb As New dbMainCategory
+        Dim objCategory As entmainCategory = objDb.GetItem(intCategoryID)
+        Return objCategory
+    End Function
+    Private Function GetAllProducts(ByVal intCategoryID As Integer) As List(Of entMainProduct)
+        Dim objDb As New dbMainProduct
+        Dim arrProducts As List(Of entMainProduct) = objDb.GetAllByCategoryID(intCategoryID)
+        Return arrProducts
+    End Function
+    Public Function CleanUrlRewriter(ByVal strInput As String) As String
+        Dim strOutput As String = ""
+        Dim objMisc As New miscFunctions()
+        strOutput = objMisc.CleanUrlString(strInput)
+        Return strOutput
+    End Function
+End Class

@@ -1,0 +1,47 @@
+Imports CYDAFEN.Entities
+Imports CYDAFEN.DAL
+
+Partial Class ITServicesPanel
+    Inherits System.Web.UI.UserControl
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim Cid As Integer
+        Dim mainCategory As New entmainCategory()
+        Cid = 0
+
+        ' Without cid the panel renders empty. A non-numeric cid throws from Convert.ToInt32.
+        If Not Request.QueryString("cid") Is Nothing Then
+            Cid = Convert.ToInt32(Request.QueryString("cid"))
+            mainCategory = GetCategory(Cid)
+
+            With mainCategory
+                lblITHeader.Text = .CategoryName
+                ' The summary is rendered as HTML.
+                divITContent.InnerHtml = .CategorySummary
+
+                Dim userPages As New List(Of entUserPage)()
+                ' This uses the CategoryID of the loaded record, not the raw query value.
+                userPages = GetAll(.CategoryID)
+                rptITSubcategories.DataSource = userPages
+                rptITSubcategories.DataBind()
+            End With
+        End If
+    End Sub
+
+    Private Function GetAll(ByVal intCategoryID As Integer) As List(Of entUserPage)
+        Dim _dbMainUser As New dbMainUserPage()
+        Dim _entUserPage As List(Of entUserPage)
+        _entUserPage = _dbMainUser.GetAllITServices(intCategoryID)
+
+        Return _entUserPage
+    End Function
+
+    Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
+        Dim _dbCategory As New dbMainCategory()
+        Dim _entCategory As entmainCategory
+
+        _entCategory = _dbCategory.GetITServiceItem(intCategoryID)
+
+        Return _entCategory
+    End Function
+End Class

@@ -1,0 +1,70 @@
+Imports Microsoft.VisualBasic
+Imports System.Web
+Imports System.Configuration
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+
+Imports CYDAFEN.DAL
+Imports CYDAFEN.Entities
+
+Public Class UserPageDrarania
+    Inherits BasePage
+
+#Region "local vars"
+    Dim objGlobals As New TheGlobals
+#End Region
+    Public ReadOnly Property Master() As main
+        Get
+            Return CType(MyBase.Master(), main)
+        End Get
+
+    End Property
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim pagedID As String = Request.QueryString("id")
+        If pagedID <> "" Then
+            Dim objUserPage As New dbMainUserPage
+            Dim enUserPage As New entUserPage
+            enUserPage = objUserPage.GetWithCategoryStyle(pagedID)
+
+            ' A PageID of "0" or an Active of "0" shows the invalid-page message in place of
+            ' the content.
+            If enUserPage.PageID = "0" OrElse enUserPage.Active = "0" Then
+                Dim objMessage As New dbMainMessage
+                divContent.InnerHtml = objMessage.GetMessage(objGlobals.Messages.Invaliduserpage)
+            Else
+                If enUserPage.BulletList.Trim = "" Then
+                Else
+                End If
+                labelPageTitle.Text = enUserPage.PageTitle
+                divContent.InnerHtml = enUserPage.PageContent
+
+                ' The ImageUrl from markup is left unchanged here; only visibility and alt
+                ' text depend on the page.
+                If enUserPage.MainImage.ToString <> "" Then
+                    imgProduct.Visible = True
+                    imgProduct.AlternateText = enUserPage.PageTitle
+                End If
+
+                ' BasePage writes these into the head at LoadComplete, so they must be set
+                ' during Load.
+                Me.MetaTitle = ConfigurationManager.AppSettings.Item("BrowserTitleCompanyName") & enUserPage.MetaTitle
+                Me.MetaName = enUserPage.PageMetaName
+                Me.MetaContent = enUserPage.PageMetaContent
+
+                Dim hpl As HyperLink
+                hpl = hplContactUs
+                ' This page passes the page id as cid, where UserPage uses id.
+                hpl.NavigateUrl &= "?cid=" & enUserPage.PageID.ToString
+                hpl = hplContactUs
+                hpl.Text &= " " & enUserPage.PageTitle
+
+                ' FindControl returns Nothing if the breadcrumb has no control with ID
+                ' lnkPage.
+                Dim hplBreadcrumbPage As HyperLink = breadcrumb.FindControl("lnkPage")
+                hplBreadcrumbPage.Text = enUserPage.PageTitle
+
+                Master.BodyTag.Attributes.Add("class", enUserPage.DropDownValue.ToString)
+            End If
+        End If
+    End Sub
+End Class

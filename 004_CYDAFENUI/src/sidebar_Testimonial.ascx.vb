@@ -1,0 +1,67 @@
+Imports CYDAFEN.Entities
+Imports System.Web.UI.WebControls
+Imports System.Web.UI.HtmlControls
+
+Partial Class Testimonial
+    Inherits System.Web.UI.UserControl
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim id As Integer = Nothing
+        Dim parentID As Integer = Nothing
+        Dim productID As Integer = Nothing
+
+        If Request.QueryString("pid") = "" Then
+            If Request.QueryString("cid") <> "" Then
+                id = Convert.ToInt32(Request.QueryString("cid"))
+                GetCaseStudyDetails(id, 0, productID)
+            End If
+            If Request.QueryString("id") = "1" Then
+                id = Convert.ToInt32(Request.QueryString("id"))
+                GetCaseStudyDetails(id, 0, productID)
+            End If
+            ' id is still 0 when neither branch above set it, or when cid was "0", so a random
+            ' testimonial is loaded.
+            If (id = 0) Then
+                GetCaseStudyDetails(0, 0, productID)
+            End If
+        Else
+            id = Convert.ToInt32(Request.QueryString("cid"))
+            parentID = Convert.ToInt32(Request.QueryString("pid"))
+            GetCaseStudyDetails(id, parentID, productID)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The second argument selects the product lookup, so Page_Load's pid lands there. The labels
+    ''' are filled from item either way, and this method never hides pnlTestimonials.
+    ''' </summary>
+    Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
+        Dim misc As New CYDAFEN.Entities.miscFunctions()
+        Dim db = New CYDAFEN.DAL.dbMainTestimonial
+        Dim item = New entMainTestimonial
+        If productID > 0 Then
+            item = db.GetItemSideBar_Product(id, productID)
+        Else
+            If id > 0 Then
+                item = db.GetItemSideBar(id)
+            Else
+                item = db.GetItemSideBar_Random()
+            End If
+        End If
+        If Not item.CaseStudyID Is Nothing And Not item.Testimonial = "" Then
+            With item
+                lblTestimonial.Text = .Testimonial
+                lblTestimonialSignature.Text = .TestimonialSignature
+
+            End With
+        Else
+            With item
+                lblTestimonial.Text = .Testimonial
+                lblTestimonialSignature.Text = .TestimonialSignature
+
+            End With
+        End If
+    End Sub
+
+End Class
