@@ -16,7 +16,7 @@ Public Class CaseStudyDelete
         entMainPage = db.GetPageDetails("CaseStudyAdminDelete")
         ' No separator is added between the two parts. A missing company-name setting concatenates
         ' as an empty string.
-        Me.Title = Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
+        Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
         divContent.InnerHtml = entMainPage.PageContent
         Me.MetaName = entMainPage.PageMetaName
         Me.MetaContent = entMainPage.PageMetaContent

@@ -13,7 +13,7 @@ Public Class CaseStudyEdit1
         ' This page key is shared by edit steps one to three, so all three show the same title,
         ' text and meta tags.
         entMainPage = db.GetPageDetails("CaseStudyAdminEdit")
-        Me.Title = Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
+        Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
         divContent.InnerHtml = entMainPage.PageContent
         Me.MetaName = entMainPage.PageMetaName
         Me.MetaContent = entMainPage.PageMetaContent

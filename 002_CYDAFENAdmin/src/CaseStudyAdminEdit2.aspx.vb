@@ -13,7 +13,7 @@ Public Class CaseStudyEdit2
         ' Same page key as the other edit steps, so editing this record changes all three edit
         ' pages.
         entMainPage = db.GetPageDetails("CaseStudyAdminEdit")
-        Me.Title = Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
+        Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
         ' The stored text is inserted as markup, not encoded, so HTML in the page record renders
         ' as HTML.
         divContent.InnerHtml = entMainPage.PageContent

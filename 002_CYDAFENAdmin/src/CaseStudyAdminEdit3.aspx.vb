@@ -15,7 +15,7 @@ Public Class CaseStudyEdit3
         entMainPage = db.GetPageDetails("CaseStudyAdminEdit")
         ' The company name comes first with nothing between the two parts, so any spacing must
         ' live in the stored values.
-        Me.Title = Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
+        Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
         divContent.InnerHtml = entMainPage.PageContent
         Me.MetaName = entMainPage.PageMetaName
         Me.MetaContent = entMainPage.PageMetaContent

@@ -14,7 +14,7 @@ Public Class CaseStudyList
         Dim db As New CYDAFEN.DAL.dbMainPage
         Dim entMainPage As New CYDAFEN.Entities.entMainPage
         entMainPage = db.GetPageDetails("CaseStudyadminlist")
-        Me.Title = Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
+        Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
         ' The stored text goes in as markup, not encoded, so HTML in the page record renders as
         ' HTML.
         divContent.InnerHtml = entMainPage.PageContent

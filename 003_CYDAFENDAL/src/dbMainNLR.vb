@@ -91,6 +91,11 @@ Public Class dbMainNLR
         End Try
     End Function
 
+    Public Enum eSave
+        saved = 0
+        [error] = 1
+    End Enum
+
     Public Function SaveItem(ByVal intNLRID As Integer, ByVal strNLRName As String, ByVal strNLREmail As String, ByVal intUserID As Integer) As Integer
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Dim strSaveDB As String = ""

@@ -37,7 +37,7 @@ Partial Class SidebarCaseStudy
     ''' id for the category lookup. A Nothing CaseStudyID hides the whole panel.
     ''' </summary>
     Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
-        Dim misc As New CYDAFEN.Entities.miscFunctions()
+        Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainCaseStudy
         Dim item = New entMainCaseStudy
         If productID > 0 Then

@@ -44,7 +44,7 @@ Public Class SidebarNewsControl
     End Sub
 
     Public Sub GetNewsDetails(ByVal id As Integer, ByVal productID As Integer)
-        Dim misc As New CYDAFEN.Entities.miscFunctions()
+        Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainNews
         Dim item = New entMainNews
         If productID > 0 Then
@@ -99,7 +99,7 @@ Public Class SidebarNewsControl
 
     Public Function CleanUrlRewriter(ByVal strInput As String) As String
         Dim myString As String = ""
-        Dim objmisc As New CYDAFEN.Entities.miscFunctions
+        Dim objmisc As New miscFunctions
         myString = objmisc.CleanUrlString(strInput)
 
         Return myString

@@ -37,7 +37,7 @@ Partial Class Testimonial
     ''' are filled from item either way, and this method never hides pnlTestimonials.
     ''' </summary>
     Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
-        Dim misc As New CYDAFEN.Entities.miscFunctions()
+        Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainTestimonial
         Dim item = New entMainTestimonial
         If productID > 0 Then
