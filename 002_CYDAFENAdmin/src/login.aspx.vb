@@ -49,7 +49,7 @@ Public Class Login
             End If
         Else
             Session("LoginCount") = 0
-            Response.Redirect("printall.aspx")
+            Response.Redirect("Default.aspx")
         End If
 
     End Sub

@@ -15,7 +15,7 @@ Public Class Logout
 
             Session.Clear()
 
-            Response.Redirect("printall.aspx")
+            Response.Redirect("Default.aspx")
 
         End If
 

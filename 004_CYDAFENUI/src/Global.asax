@@ -1,0 +1,1 @@
+<%@ Application Language="C#" Inherits="CYDAFEN.UI.Global_asax" %>

@@ -1,0 +1,180 @@
+Imports System.IO
+Imports System.Net
+Imports System.Text
+Imports System.Text.RegularExpressions
+Imports System.Web
+
+''' <summary>
+''' Talks to the running sites the way a browser does: keeps cookies, follows redirects, and posts
+''' a page's WebForms form back with its hidden fields, the current field values and the button
+''' that was pressed.
+''' </summary>
+Public Class Browser
+
+    Public Shared ReadOnly SiteUrl As String = If(Environment.GetEnvironmentVariable("CYDAFEN_UI_URL"), "http://127.0.0.1:8080/")
+    Public Shared ReadOnly AdminUrl As String = If(Environment.GetEnvironmentVariable("CYDAFEN_ADMIN_URL"), "http://127.0.0.1:8081/")
+
+    Private ReadOnly cookies As New CookieContainer()
+    Public Property Url As Uri
+    Public Property Html As String = ""
+    Public Property Status As Integer
+
+    ''' <summary>A browser logged in to the admin site with the seeded administrator.</summary>
+    Public Shared Function AdminLogin(Optional name As String = "admin", Optional password As String = "admin") As Browser
+        Dim b As New Browser()
+        b.Open(AdminUrl & "login.aspx")
+        b.Submit("btnSubmit", New Dictionary(Of String, String) From {{"txtUID", name}, {"txtPwd", password}})
+        Return b
+    End Function
+
+    ''' <summary>The page text with tags removed and white space collapsed.</summary>
+    Public ReadOnly Property Text As String
+        Get
+            Dim t As String = Regex.Replace(Html, "<script.*?</script>|<style.*?</style>", " ", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+            t = Regex.Replace(t, "<[^>]+>", " ")
+            Return Regex.Replace(HttpUtility.HtmlDecode(t), "\s+", " ")
+        End Get
+    End Property
+
+    Public Function Open(address As String) As Browser
+        Return Send(WebRequest.Create(New Uri(If(Url, New Uri(SiteUrl)), address)), Nothing, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Posts the page's form. Keys of <paramref name="values"/> and <paramref name="button"/> may be
+    ''' a control's ID (the end of its name); a value "file:path" uploads that file.
+    ''' A button named "__doPostBack:id" raises a LinkButton's postback instead.
+    ''' </summary>
+    Public Function Submit(button As String, Optional values As IDictionary(Of String, String) = Nothing) As Browser
+        Dim fields As List(Of KeyValuePair(Of String, String)) = FormFields()
+        If values IsNot Nothing Then
+            For Each pair In values
+                Dim name As String = FieldName(pair.Key)
+                fields.RemoveAll(Function(f) f.Key = name)
+                If pair.Value IsNot Nothing Then fields.Add(New KeyValuePair(Of String, String)(name, pair.Value))
+            Next
+        End If
+        If button IsNot Nothing Then
+            If button.StartsWith("__doPostBack:") Then
+                Dim target As String = FieldName(button.Substring(13))
+                fields.RemoveAll(Function(f) f.Key = "__EVENTTARGET")
+                fields.Add(New KeyValuePair(Of String, String)("__EVENTTARGET", target))
+            Else
+                Dim name As String = FieldName(button)
+                Dim tag As Match = Regex.Match(Html, "<input[^>]*name=""" & Regex.Escape(name) & """[^>]*>")
+                If Attr(tag.Value, "type") = "image" Then
+                    fields.Add(New KeyValuePair(Of String, String)(name & ".x", "1"))
+                    fields.Add(New KeyValuePair(Of String, String)(name & ".y", "1"))
+                Else
+                    fields.Add(New KeyValuePair(Of String, String)(name, HttpUtility.HtmlDecode(Attr(tag.Value, "value"))))
+                End If
+            End If
+        End If
+        Dim form As Match = Regex.Match(Html, "<form[^>]*>", RegexOptions.IgnoreCase)
+        Dim action As String = HttpUtility.HtmlDecode(Attr(form.Value, "action"))
+        Dim request As HttpWebRequest = WebRequest.Create(New Uri(Url, If(action = "", Url.ToString(), action)))
+        request.Method = "POST"
+        Return Send(request, fields, Nothing)
+    End Function
+
+    ''' <summary>Full name of the form field whose name is, or ends with "$" and, the given ID.</summary>
+    Public Function FieldName(id As String) As String
+        For Each m As Match In Regex.Matches(Html, "name=""([^""]+)""")
+            Dim name As String = m.Groups(1).Value
+            If name = id OrElse name.EndsWith("$" & id) Then Return name
+        Next
+        Return id
+    End Function
+
+    ''' <summary>The current value of every field a browser would send, without any button.</summary>
+    Public Function FormFields() As List(Of KeyValuePair(Of String, String))
+        Dim fields As New List(Of KeyValuePair(Of String, String))
+        For Each m As Match In Regex.Matches(Html, "<input[^>]*>", RegexOptions.IgnoreCase)
+            Dim name As String = Attr(m.Value, "name")
+            Dim type As String = Attr(m.Value, "type").ToLower()
+            If name = "" OrElse m.Value.Contains(" disabled") Then Continue For
+            Select Case type
+                Case "submit", "image", "button", "file", "reset"
+                Case "checkbox", "radio"
+                    If Regex.IsMatch(m.Value, "\schecked") Then fields.Add(New KeyValuePair(Of String, String)(name, HttpUtility.HtmlDecode(If(Attr(m.Value, "value"), "on"))))
+                Case Else
+                    fields.Add(New KeyValuePair(Of String, String)(name, HttpUtility.HtmlDecode(Attr(m.Value, "value"))))
+            End Select
+        Next
+        For Each m As Match In Regex.Matches(Html, "<textarea[^>]*>(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            fields.Add(New KeyValuePair(Of String, String)(Attr(m.Value, "name"), HttpUtility.HtmlDecode(m.Groups(1).Value)))
+        Next
+        For Each m As Match In Regex.Matches(Html, "<select[^>]*>(.*?)</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim options As MatchCollection = Regex.Matches(m.Groups(1).Value, "<option[^>]*>", RegexOptions.IgnoreCase)
+            Dim chosen As New List(Of String)
+            For Each o As Match In options
+                If o.Value.Contains("selected") Then chosen.Add(Attr(o.Value, "value"))
+            Next
+            If chosen.Count = 0 AndAlso options.Count > 0 AndAlso Not m.Value.Contains("multiple") Then chosen.Add(Attr(options(0).Value, "value"))
+            For Each v In chosen
+                fields.Add(New KeyValuePair(Of String, String)(Attr(m.Value, "name"), HttpUtility.HtmlDecode(v)))
+            Next
+        Next
+        Return fields
+    End Function
+
+    ''' <summary>The value of an attribute in one tag, or "" when it is absent.</summary>
+    Public Shared Function Attr(tag As String, name As String) As String
+        Dim m As Match = Regex.Match(tag, "\s" & name & "=""([^""]*)""", RegexOptions.IgnoreCase)
+        Return If(m.Success, m.Groups(1).Value, "")
+    End Function
+
+    Private Function Send(request As HttpWebRequest, fields As List(Of KeyValuePair(Of String, String)), unused As Object) As Browser
+        request.CookieContainer = cookies
+        request.AllowAutoRedirect = True
+        If fields IsNot Nothing Then
+            Dim body As Byte()
+            If fields.Exists(Function(f) f.Value IsNot Nothing AndAlso f.Value.StartsWith("file:")) Then
+                Dim boundary As String = "----cydafen" & DateTime.Now.Ticks.ToString("x")
+                request.ContentType = "multipart/form-data; boundary=" & boundary
+                Using ms As New MemoryStream()
+                    For Each f In fields
+                        Dim head As String = "--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & f.Key & """"
+                        Dim data As Byte()
+                        If f.Value.StartsWith("file:") Then
+                            Dim path As String = f.Value.Substring(5)
+                            head &= "; filename=""" & System.IO.Path.GetFileName(path) & """" & vbCrLf & "Content-Type: application/octet-stream"
+                            data = File.ReadAllBytes(path)
+                        Else
+                            data = Encoding.UTF8.GetBytes(f.Value)
+                        End If
+                        Dim headBytes As Byte() = Encoding.UTF8.GetBytes(head & vbCrLf & vbCrLf)
+                        ms.Write(headBytes, 0, headBytes.Length)
+                        ms.Write(data, 0, data.Length)
+                        ms.Write(Encoding.UTF8.GetBytes(vbCrLf), 0, 2)
+                    Next
+                    Dim tail As Byte() = Encoding.UTF8.GetBytes("--" & boundary & "--" & vbCrLf)
+                    ms.Write(tail, 0, tail.Length)
+                    body = ms.ToArray()
+                End Using
+            Else
+                request.ContentType = "application/x-www-form-urlencoded"
+                body = Encoding.UTF8.GetBytes(String.Join("&", fields.ConvertAll(Function(f) HttpUtility.UrlEncode(f.Key) & "=" & HttpUtility.UrlEncode(f.Value))))
+            End If
+            request.ContentLength = body.Length
+            Using s As Stream = request.GetRequestStream()
+                s.Write(body, 0, body.Length)
+            End Using
+        End If
+        Dim response As HttpWebResponse
+        Try
+            response = request.GetResponse()
+        Catch ex As WebException When ex.Response IsNot Nothing
+            response = ex.Response
+        End Try
+        Using response
+            Url = response.ResponseUri
+            Status = response.StatusCode
+            Using reader As New StreamReader(response.GetResponseStream())
+                Html = reader.ReadToEnd()
+            End Using
+        End Using
+        Return Me
+    End Function
+
+End Class
