@@ -10,8 +10,6 @@
 --   to a parameter name means the parameter.
 -- * Reads return exactly the column names the DAL reads; "single item" reads return 0 or 1 row.
 -- * Deletes are soft (Deleted = 1, DeletedBy, DeletedDate) and every read filters Deleted = 0.
--- * UPDATEs raise an error when the row to update does not exist, so the DAL reports a failure
---   instead of a silent no-op.
 -- * *GetAll procedures run the WHERE fragment (" AND ...") and ORDER BY fragment ("ORDER BY ...")
 --   that the admin list controls build, as dynamic SQL. Tables are aliased with their own names
 --   because the fragments may qualify columns (LoginDetails.Active).
@@ -73,9 +71,6 @@ END //
 
 CREATE OR REPLACE PROCEDURE MainAdminValueUPDATE(IN MainValueID INT, IN MainValueText TEXT, IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainValue AS mv WHERE mv.MainValueID = MainValueID) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminValueUPDATE: no such value';
-  END IF;
   UPDATE MainValue AS mv
      SET mv.MainValueText = MainValueText, mv.ModifiedBy = UserID, mv.ModifiedDate = NOW()
    WHERE mv.MainValueID = MainValueID;
@@ -104,9 +99,6 @@ END //
 
 CREATE OR REPLACE PROCEDURE MainAdminMessageUPDATE(IN MessageID INT, IN MessageText TEXT, IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainMessage AS mm WHERE mm.MessageID = MessageID) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminMessageUPDATE: no such message';
-  END IF;
   UPDATE MainMessage AS mm
      SET mm.MessageText = MessageText, mm.ModifiedBy = UserID, mm.ModifiedDate = NOW()
    WHERE mm.MessageID = MessageID;
@@ -169,10 +161,6 @@ CREATE OR REPLACE PROCEDURE MainAdminPageMainUPDATE(
   IN PageMainMetaName VARCHAR(255), IN PageMainMetaContent TEXT, IN PageMainMetaTitle VARCHAR(255),
   IN PageMainImage VARCHAR(255), IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM PageMain AS pm
-                  WHERE pm.PageMainID = PageMainID AND pm.PageViewInAdmin = 1) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminPageMainUPDATE: no such page';
-  END IF;
   UPDATE PageMain AS pm
      SET pm.PageMainTitle = PageMainTitle, pm.PageMainContent = PageMainContent,
          pm.PageMainMetaName = PageMainMetaName, pm.PageMainMetaContent = PageMainMetaContent,
@@ -234,15 +222,11 @@ BEGIN
    LIMIT 1;
 END //
 
--- The new login has no password until MainAdminLoginUPDATEPassword sets one. The name check
--- repeats LoginExists so a name stays unique among non-deleted logins.
+-- The new login has no password until MainAdminLoginUPDATEPassword sets one.
 CREATE OR REPLACE PROCEDURE MainAdminLoginINSERT(
   IN LoginName VARCHAR(100), IN LoginFirstname VARCHAR(100), IN LoginSurname VARCHAR(100),
   IN LoginType INT, IN Active INT, IN UserID INT)
 BEGIN
-  IF EXISTS (SELECT 1 FROM LoginDetails AS ld WHERE ld.LoginName = LoginName AND ld.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminLoginINSERT: login name already exists';
-  END IF;
   INSERT INTO LoginDetails (LoginName, LoginFirstname, LoginSurname, LoginType, Active,
                             CreatedBy, CreatedDate)
   VALUES (LoginName, LoginFirstname, LoginSurname, LoginType, Active, UserID, NOW());
@@ -252,13 +236,6 @@ CREATE OR REPLACE PROCEDURE MainAdminLoginUPDATE(
   IN LoginID INT, IN LoginName VARCHAR(100), IN LoginFirstname VARCHAR(100),
   IN LoginSurname VARCHAR(100), IN LoginType INT, IN Active INT, IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM LoginDetails AS ld WHERE ld.LoginID = LoginID AND ld.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminLoginUPDATE: no such login';
-  END IF;
-  IF EXISTS (SELECT 1 FROM LoginDetails AS ld
-              WHERE ld.LoginName = LoginName AND ld.LoginID <> LoginID AND ld.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminLoginUPDATE: login name already exists';
-  END IF;
   UPDATE LoginDetails AS ld
      SET ld.LoginName = LoginName, ld.LoginFirstname = LoginFirstname, ld.LoginSurname = LoginSurname,
          ld.LoginType = LoginType, ld.Active = Active, ld.ModifiedBy = UserID, ld.ModifiedDate = NOW()
@@ -269,9 +246,6 @@ END //
 -- The DAL sends no UserID here, so ModifiedBy is left as it is.
 CREATE OR REPLACE PROCEDURE MainAdminLoginUPDATEPassword(IN LoginID INT, IN LoginPWD VARCHAR(255))
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM LoginDetails AS ld WHERE ld.LoginID = LoginID AND ld.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminLoginUPDATEPassword: no such login';
-  END IF;
   UPDATE LoginDetails AS ld
      SET ld.LoginPWD = LoginPWD, ld.ModifiedDate = NOW()
    WHERE ld.LoginID = LoginID
@@ -372,9 +346,6 @@ CREATE OR REPLACE PROCEDURE MainAdminPageUserUPDATE(
   IN PageMainBullet MEDIUMTEXT, IN CategoryID INT, IN Active INT, IN UserID INT,
   IN PageUserMetaTitle VARCHAR(255))
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM PageUser AS pu WHERE pu.PageUserID = PageUserID AND pu.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminPageUserUPDATE: no such page';
-  END IF;
   UPDATE PageUser AS pu
      SET pu.PageUserTitle = PageUserTitle, pu.PageUserContent = PageUserContent,
          pu.PageUserMetaName = PageUserMetaName, pu.PageUserMetaContent = PageUserMetaContent,
@@ -448,9 +419,6 @@ END //
 
 CREATE OR REPLACE PROCEDURE MainAdminNLRUPDATE(IN NLRID INT, IN NLRName VARCHAR(255), IN NLREmail VARCHAR(255), IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainNewsLetterRecipients AS r WHERE r.NLRID = NLRID AND r.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminNLRUPDATE: no such recipient';
-  END IF;
   UPDATE MainNewsLetterRecipients AS r
      SET r.NLRName = NLRName, r.NLREmail = NLREmail, r.ModifiedBy = UserID, r.ModifiedDate = NOW()
    WHERE r.NLRID = NLRID

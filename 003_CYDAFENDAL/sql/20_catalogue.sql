@@ -93,10 +93,6 @@ BEGIN
   SET NewParentID = IF(IFNULL(ParentCategoryID, 0) = CategoryID, 0, IFNULL(ParentCategoryID, 0));
   SET OldParentID = (SELECT c.ParentCategoryID FROM MainCategory AS c
                       WHERE c.CategoryID = CategoryID);
-  IF NOT EXISTS (SELECT 1 FROM MainCategory AS c
-                  WHERE c.CategoryID = CategoryID AND c.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminCategoryUPDATE: no such category';
-  END IF;
   UPDATE MainCategory AS c
      SET c.CategoryName = CategoryName, c.ParentCategoryID = NewParentID,
          c.CategorySummary = CategorySummary, c.BulletList = BulletList, c.ThumbImage = ThumbImage,
@@ -242,10 +238,6 @@ CREATE OR REPLACE PROCEDURE MainAdminProductUPDATE1(
   IN ProductID INT, IN ProductName VARCHAR(255), IN ProductPrice DECIMAL(10,2),
   IN ProductPriceText VARCHAR(255), IN ShowPrice INT, IN Active INT, IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainProduct AS p
-                  WHERE p.ProductID = ProductID AND p.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminProductUPDATE1: no such product';
-  END IF;
   UPDATE MainProduct AS p
      SET p.ProductName = ProductName, p.ProductPrice = IFNULL(ProductPrice, 0),
          p.ProductPriceText = ProductPriceText, p.ShowPrice = IFNULL(ShowPrice, 0),
@@ -257,10 +249,6 @@ CREATE OR REPLACE PROCEDURE MainAdminProductUPDATE2(
   IN ProductID INT, IN ProductDesc1 TEXT, IN ProductDesc2 MEDIUMTEXT, IN ProductDesc3 TEXT,
   IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainProduct AS p
-                  WHERE p.ProductID = ProductID AND p.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminProductUPDATE2: no such product';
-  END IF;
   UPDATE MainProduct AS p
      SET p.ProductDesc1 = ProductDesc1, p.ProductDesc2 = ProductDesc2,
          p.ProductDesc3 = ProductDesc3, p.ModifiedBy = UserID, p.ModifiedDate = NOW()
@@ -273,10 +261,6 @@ CREATE OR REPLACE PROCEDURE MainAdminProductUPDATE3(
   IN ProductID INT, IN MainImage VARCHAR(255), IN MediumImage VARCHAR(255),
   IN ThumbImage VARCHAR(255), IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainProduct AS p
-                  WHERE p.ProductID = ProductID AND p.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminProductUPDATE3: no such product';
-  END IF;
   UPDATE MainProduct AS p
      SET p.MainImage = IF(IFNULL(MainImage, '') = '', p.MainImage, MainImage),
          p.MediumImage = IF(IFNULL(MediumImage, '') = '', p.MediumImage, MediumImage),

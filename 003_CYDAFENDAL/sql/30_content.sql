@@ -78,11 +78,6 @@ CREATE OR REPLACE PROCEDURE MainAdminCaseStudyUPDATE1(
   IN CaseStudyID INT, IN CaseStudyHeadline VARCHAR(255), IN CaseStudySummary TEXT,
   IN CaseStudyDate VARCHAR(30), IN Active INT, IN UserID INT, IN CaseStudyType INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainCaseStudy AS cs
-                  WHERE cs.CaseStudyID = CaseStudyID AND cs.Deleted = 0
-                    AND cs.isCaseStudy = 1) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminCaseStudyUPDATE1: no such case study';
-  END IF;
   UPDATE MainCaseStudy AS cs
      SET cs.CaseStudyHeadline = CaseStudyHeadline, cs.CaseStudySummary = CaseStudySummary,
          cs.CaseStudyDate = CydafenTextToDate(CaseStudyDate), cs.Active = IFNULL(Active, cs.Active),
@@ -95,11 +90,6 @@ CREATE OR REPLACE PROCEDURE MainAdminCaseStudyUPDATE2(
   IN CaseStudyID INT, IN CaseStudyText MEDIUMTEXT, IN Testimonial TEXT,
   IN TestimonialSignature VARCHAR(255), IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainCaseStudy AS cs
-                  WHERE cs.CaseStudyID = CaseStudyID AND cs.Deleted = 0
-                    AND cs.isCaseStudy = 1) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminCaseStudyUPDATE2: no such case study';
-  END IF;
   UPDATE MainCaseStudy AS cs
      SET cs.CaseStudyText = CaseStudyText, cs.Testimonial = Testimonial,
          cs.TestimonialSignature = TestimonialSignature, cs.ModifiedBy = UserID,
@@ -198,11 +188,6 @@ CREATE OR REPLACE PROCEDURE MainAdminTestimonialUPDATE1(
   IN CaseStudyID INT, IN CaseStudyHeadline VARCHAR(255), IN CaseStudySummary TEXT,
   IN CaseStudyDate VARCHAR(30), IN Active INT, IN UserID INT, IN CaseStudyType INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainCaseStudy AS cs
-                  WHERE cs.CaseStudyID = CaseStudyID AND cs.Deleted = 0
-                    AND cs.isTestimonial = 1) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminTestimonialUPDATE1: no such testimonial';
-  END IF;
   UPDATE MainCaseStudy AS cs
      SET cs.CaseStudyHeadline = CaseStudyHeadline, cs.CaseStudySummary = CaseStudySummary,
          cs.CaseStudyDate = CydafenTextToDate(CaseStudyDate), cs.Active = IFNULL(Active, cs.Active),
@@ -216,11 +201,6 @@ CREATE OR REPLACE PROCEDURE MainAdminTestimonialUPDATE2(
   IN CaseStudyID INT, IN CaseStudyText MEDIUMTEXT, IN Testimonial TEXT,
   IN TestimonialSignature VARCHAR(255), IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainCaseStudy AS cs
-                  WHERE cs.CaseStudyID = CaseStudyID AND cs.Deleted = 0
-                    AND cs.isTestimonial = 1) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminTestimonialUPDATE2: no such testimonial';
-  END IF;
   UPDATE MainCaseStudy AS cs
      SET cs.CaseStudyText = CaseStudyText, cs.Testimonial = Testimonial,
          cs.TestimonialSignature = TestimonialSignature, cs.ModifiedBy = UserID,
@@ -320,10 +300,6 @@ CREATE OR REPLACE PROCEDURE MainAdminNewsUPDATE(
   IN NewsDate VARCHAR(30), IN ThumbImage VARCHAR(255), IN MainImage VARCHAR(255),
   IN Active INT, IN UserID INT)
 BEGIN
-  IF NOT EXISTS (SELECT 1 FROM MainNews AS n
-                  WHERE n.NewsID = NewsID AND n.Deleted = 0) THEN
-    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'MainAdminNewsUPDATE: no such news item';
-  END IF;
   UPDATE MainNews AS n
      SET n.NewsHeadline = NewsHeadline, n.NewsSummary = NewsSummary, n.NewsText = NewsText,
          n.NewsDate = CydafenTextToDate(NewsDate), n.NewsThumbImage = ThumbImage,
