@@ -1,12 +1,15 @@
 #!/usr/bin/env bash
 # Starts MariaDB (loading the schema, procedures and seed rows), builds the solution and serves the
 # public site and the admin site on 127.0.0.1 through mono-fastcgi-server4 and nginx.
-# Ports: UI_PORT (default 8080) and ADMIN_PORT (default 8081). Stop with: bash start.sh stop
+# Ports: UI_PORT (default 8080) and ADMIN_PORT (default 8081); DB_NAME (default cydafen) is the
+# database to create and load, which must match the Web.config connection strings.
+# Stop with: bash start.sh stop
 set -euo pipefail
 ROOT="$(cd "$(dirname "$0")" && pwd)"
 RUN="$ROOT/.run"
 UI_PORT="${UI_PORT:-8080}"
 ADMIN_PORT="${ADMIN_PORT:-8081}"
+DB_NAME="${DB_NAME:-cydafen}"
 UI_FCGI_PORT=$((UI_PORT + 1000))
 ADMIN_FCGI_PORT=$((ADMIN_PORT + 1000))
 export MONO_IOMAP=all
@@ -25,15 +28,15 @@ if [ "${1:-}" = "stop" ]; then stop; exit 0; fi
 if ! mysqladmin ping --silent 2>/dev/null; then
     service mariadb start >/dev/null || service mysql start >/dev/null
 fi
-mysql -uroot <<'SQL'
-CREATE DATABASE IF NOT EXISTS cydafen CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;
+mysql -uroot <<SQL
+CREATE DATABASE IF NOT EXISTS \`$DB_NAME\` CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;
 CREATE USER IF NOT EXISTS 'cydafen'@'127.0.0.1' IDENTIFIED BY 'cydafen';
 CREATE USER IF NOT EXISTS 'cydafen'@'localhost' IDENTIFIED BY 'cydafen';
-GRANT ALL ON cydafen.* TO 'cydafen'@'127.0.0.1';
-GRANT ALL ON cydafen.* TO 'cydafen'@'localhost';
+GRANT ALL ON \`$DB_NAME\`.* TO 'cydafen'@'127.0.0.1';
+GRANT ALL ON \`$DB_NAME\`.* TO 'cydafen'@'localhost';
 SQL
 for f in "$ROOT"/003_CYDAFENDAL/sql/*.sql; do
-    mysql -uroot cydafen < "$f"
+    mysql -uroot "$DB_NAME" < "$f"
 done
 
 # Build: each web project writes its assemblies into its own src/bin.
