@@ -6,11 +6,11 @@ Public Class CategoryEdit2Control
     ' Filled on the first request only; on postback the hidden fields still carry the IDs that
     ' Back and Delete read.
     If Not IsPostBack Then
-      ' An id of 0 or no id means a new category, so Delete is hidden; with no id the parent is
+      ' An id of 0 or no id means a new category, so Delete is hidden; with no cid the parent is
       ' the top level (0), otherwise it comes from "cid".
       If Request.QueryString("id") = 0 Or Request.QueryString("id") = "" Then
         btnDelete.Visible = False
-        If Request.QueryString("id") = "" Then
+        If Request.QueryString("cid") = "" Then
           txtParentCategory.Value = 0
         Else
           txtParentCategory.Value = Request.QueryString("cid")
@@ -43,7 +43,7 @@ Public Class CategoryEdit2Control
   Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
     Dim dbs = New DAL.dbMainCategory
 
-    Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&id=" & txtParentCategory.Value & "&r=e")
+    Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&cid=" & txtParentCategory.Value & "&r=e")
   End Sub
 
   Protected Sub btnBack_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBack.Click

@@ -21,7 +21,7 @@ Partial Class CategoryEditControl
                 txtHiddenStyleID.Value = 0
                 btnDelete.Visible = False
                 'default text for drop down list
-                If Request.QueryString("id") = "" Then
+                If Request.QueryString("cid") = "" Then
                     txtParentCategory.Value = 0
                 Else
                     txtParentCategory.Value = Request.QueryString("cid")
@@ -91,7 +91,7 @@ Partial Class CategoryEditControl
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Dim dbo As New DAL.dbMainCategory
-        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&id=" & txtParentCategory.Value & "&r=e")
+        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&cid=" & txtParentCategory.Value & "&r=e")
     End Sub
 
     Protected Sub btnBack_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBack.Click
@@ -123,8 +123,8 @@ Partial Class CategoryEditControl
             If strFileThumb = "" Then
                 strFileThumb = txtThumbnail.Value
                 b = True
-            ElseIf Left(strFileThumb, 17) = "LorvatiaError:::" Then
-                divErrorPanel.InnerHtml = divErrorPanel.InnerHtml & "Thumb logo : " & Right(strFileThumb, Len(strFileThumb) - 17) & "<br />"
+            ElseIf Left(strFileThumb, 16) = "LorvatiaError:::" Then
+                divErrorPanel.InnerHtml = divErrorPanel.InnerHtml & "Thumb logo : " & Right(strFileThumb, Len(strFileThumb) - 16) & "<br />"
                 b = False
             Else
                 b = True

@@ -17,7 +17,7 @@ Partial Class CategoryDeleteControl
             ' Encoded because the name comes straight from the query string and the label renders
             ' it as markup.
             lblName.Text = Server.HtmlEncode(Request.QueryString("idtext"))
-            txtParentCategory.Value = Request.QueryString("id")
+            txtParentCategory.Value = Request.QueryString("cid")
 
         End If
     End Sub

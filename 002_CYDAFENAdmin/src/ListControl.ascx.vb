@@ -102,7 +102,7 @@ Partial Class CategoryListControl
 
             sTMP &= "<a class=""alink " & sCURRENT & """ "
 
-            sTMP &= "href=""list.aspx?pageid=" & index & """>" & index & "</a>"
+            sTMP &= "href=""list.aspx?id=" & index & """>" & index & "</a>"
 
         Next
 

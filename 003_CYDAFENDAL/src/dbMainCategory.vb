@@ -34,9 +34,9 @@ Public Class dbMainCategory
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 While dataReader.Read
 
-                    ' Returning inside the loop means only the first row is ever read.
+                    ' Leaving the loop after the first row means only that row is ever read.
                     result = Convert.ToInt32(dataReader("ParentCategoryID"))
-                    Return result
+                    Exit While
 
                 End While
                 dataReader.Close()
