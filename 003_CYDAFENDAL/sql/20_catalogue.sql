@@ -51,19 +51,11 @@ BEGIN
    WHERE c.CategoryID = ParentCategoryID;
 END //
 
--- Recounts the deleted category's real parent itself: the DAL recounts the parent its caller
--- passes, which the delete page gets wrong.
 CREATE OR REPLACE PROCEDURE MainAdminCategoryDelete(IN CategoryID INT, IN UserID INT)
 BEGIN
-  DECLARE OldParentID INT;
-  SET OldParentID = (SELECT c.ParentCategoryID FROM MainCategory AS c
-                      WHERE c.CategoryID = CategoryID);
   UPDATE MainCategory AS c
      SET c.Deleted = 1, c.DeletedBy = UserID, c.DeletedDate = NOW()
    WHERE c.CategoryID = CategoryID AND c.Deleted = 0;
-  IF OldParentID IS NOT NULL THEN
-    CALL MainAdminCategoryUPDATECountOfSubs(OldParentID);
-  END IF;
 END //
 
 CREATE OR REPLACE PROCEDURE MainAdminCategoryINSERT(
@@ -79,30 +71,19 @@ BEGIN
           UserID, NOW());
 END //
 
--- A category given itself as parent is stored as top level (the edit page's parent list shows a
--- top-level category as selecting itself). After a move the old parent is recounted here; the DAL
--- recounts the new one.
 CREATE OR REPLACE PROCEDURE MainAdminCategoryUPDATE(
   IN CategoryID INT, IN CategoryName VARCHAR(255), IN ParentCategoryID INT,
   IN CategorySummary MEDIUMTEXT, IN BulletList MEDIUMTEXT, IN ThumbImage VARCHAR(255),
   IN Active INT, IN UserID INT, IN MetaTitleBar VARCHAR(255), IN MetaDescription TEXT,
   IN CategoryStyleID INT)
 BEGIN
-  DECLARE OldParentID INT;
-  DECLARE NewParentID INT;
-  SET NewParentID = IF(IFNULL(ParentCategoryID, 0) = CategoryID, 0, IFNULL(ParentCategoryID, 0));
-  SET OldParentID = (SELECT c.ParentCategoryID FROM MainCategory AS c
-                      WHERE c.CategoryID = CategoryID);
   UPDATE MainCategory AS c
-     SET c.CategoryName = CategoryName, c.ParentCategoryID = NewParentID,
+     SET c.CategoryName = CategoryName, c.ParentCategoryID = IFNULL(ParentCategoryID, 0),
          c.CategorySummary = CategorySummary, c.BulletList = BulletList, c.ThumbImage = ThumbImage,
          c.Active = IFNULL(Active, c.Active), c.MetaTitleBar = MetaTitleBar,
          c.MetaDescription = MetaDescription, c.CategoryStyleID = IFNULL(CategoryStyleID, 0),
          c.ModifiedBy = UserID, c.ModifiedDate = NOW()
    WHERE c.CategoryID = CategoryID AND c.Deleted = 0;
-  IF OldParentID IS NOT NULL AND OldParentID <> NewParentID THEN
-    CALL MainAdminCategoryUPDATECountOfSubs(OldParentID);
-  END IF;
 END //
 
 -- The "IT services" child (IsUnique = 1) of the category the page shows.
