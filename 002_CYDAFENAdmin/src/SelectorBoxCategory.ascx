@@ -1,0 +1,9 @@
+<%@ Control Language="C#" AutoEventWireup="false" Inherits="CYDAFEN.Admin.SelectorBoxCategory" %>
+<asp:UpdatePanel ID="UpdatePanel1" runat="server">
+    <ContentTemplate>
+        <asp:ListBox ID="lstChoices" runat="server" SelectionMode="Multiple" />
+        <asp:Button ID="btnAdd" runat="server" Text="Add" CausesValidation="false" />
+        <asp:Button ID="btnDel" runat="server" Text="Remove" CausesValidation="false" />
+        <asp:ListBox ID="lstSelected" runat="server" SelectionMode="Multiple" />
+    </ContentTemplate>
+</asp:UpdatePanel>
