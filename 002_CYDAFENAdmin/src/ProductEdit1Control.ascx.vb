@@ -9,7 +9,7 @@ Public Class ProductEdit1Control
     Inherits System.Web.UI.UserControl
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        hypPage2.NavigateUrl = "~/ProductAdmin/edit3.aspx?id=" & Server.UrlEncode(Request.QueryString("id"))
+        hypPage2.NavigateUrl = "~/ProductAdmin/edit2.aspx?id=" & Server.UrlEncode(Request.QueryString("id"))
         txtProductDesc2.BaseHref = ConfigurationManager.AppSettings("BaseHref") & "PageEdit"
         txtProductDesc2.BasePath = ConfigurationManager.AppSettings("BasePath")
         ' Stored values are loaded only on the first request, so a postback keeps the user's

@@ -138,8 +138,8 @@ Public Class ProductEdit3Control
             If strthumbImageFullPath = "" Then
                 strthumbImageFullPath = txtThumbnail.Value
                 boolContinueWithUpload = True
-            ElseIf Left(strthumbImageFullPath, 17) = "LorvatiaError:::" Then
-                divErrorPanel.InnerHtml = divErrorPanel.InnerHtml & "Thumb logo : " & Right(strthumbImageFullPath, Len(strthumbImageFullPath) - 17) & "<br />"
+            ElseIf Left(strthumbImageFullPath, 16) = "LorvatiaError:::" Then
+                divErrorPanel.InnerHtml = divErrorPanel.InnerHtml & "Thumb logo : " & Right(strthumbImageFullPath, Len(strthumbImageFullPath) - 16) & "<br />"
                 boolContinueWithUpload = False
             Else
                 boolContinueWithUpload = True
@@ -151,6 +151,7 @@ Public Class ProductEdit3Control
 
         If boolContinueWithUpload = True Then
             intSaveResult = db.SaveItemPage3(CInt(txtID.Value), "", "", strthumbImageFullPath, CInt(Session("passover")))
+            If intSaveResult = 1 Then intSaveResult = db.SaveItemCategories(CInt(txtID.Value), Replace(ctlCategories.TheSelectedValuesCSV, Chr(167), ","))
             ' Only 0 and 1 are handled. Any other result leaves the page as it is with no message.
             Select Case intSaveResult
                 Case 0
@@ -161,7 +162,7 @@ Public Class ProductEdit3Control
                     If sender.id = "btnExit" Then
                         Response.Redirect("list.aspx")
                     Else
-                        Response.Redirect("edit4.aspx?id=" & txtID.Value)
+                        Response.Redirect("edit3.aspx?id=" & txtID.Value)
                     End If
             End Select
         End If

@@ -51,7 +51,7 @@ Partial Class SelectorBox
     ''' This is what happens when you click on the ">" symbol used to select one of the 
     ''' items from the left hand list
     ''' </summary>
-    Public Sub btnAdd_Click()
+    Public Sub btnAdd_Click() Handles btnAdd.Click
         'copy any selected left to right
         'use "for" instead of "for each" since we are removing items
         'so list is changing
@@ -79,7 +79,7 @@ Partial Class SelectorBox
     ''' <summary>
     ''' Clicking the delete button. the item ">>"
     ''' </summary>
-    Public Sub btnDel_Click()
+    Public Sub btnDel_Click() Handles btnDel.Click
 
         'copy any selected from right to left
         'use "for" instead of "for each" since we are removing items

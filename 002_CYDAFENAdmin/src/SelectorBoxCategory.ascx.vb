@@ -36,7 +36,7 @@ Partial Public Class SelectorBoxCategory
         End If
     End Sub
 
-    Public Sub btnAdd_Click()
+    Public Sub btnAdd_Click() Handles btnAdd.Click
         'copy any selected left to right
         Dim tmpInt As Integer
         ' Holds the parent ID of the main category added most recently in this click. Sub
@@ -123,7 +123,7 @@ Partial Public Class SelectorBoxCategory
         Next
         lstChoices.ClearSelection()
     End Sub
-    Public Sub btnDel_Click()
+    Public Sub btnDel_Click() Handles btnDel.Click
 
 
         'copy any selected from right to left

@@ -249,6 +249,14 @@ BEGIN
    WHERE p.ProductID = ProductID AND p.Deleted = 0;
 END //
 
+-- The categories chosen on ProductEdit3 (comma-separated IDs) replace the product's links.
+CREATE OR REPLACE PROCEDURE MainAdminProduct_CategoryUPDATE(IN ProductID INT, IN CategoryIDs TEXT)
+BEGIN
+  DELETE FROM MainProduct_Category WHERE MainProduct_Category.ProductID = ProductID;
+  INSERT INTO MainProduct_Category (ProductID, CategoryID)
+  SELECT ProductID, c.CategoryID FROM MainCategory AS c WHERE FIND_IN_SET(c.CategoryID, CategoryIDs);
+END //
+
 -- Public product page. ParentID / ParentCategoryName are the category the product is shown under
 -- (the breadcrumb link), '' when that category does not exist; DropDownValue is its style.
 CREATE OR REPLACE PROCEDURE MainProductGet(IN ProductID INT, IN CategoryID INT)

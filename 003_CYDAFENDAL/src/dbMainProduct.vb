@@ -253,8 +253,8 @@ Public Class dbMainProduct
                 End If
                 objDB.ExecuteNonQuery(cmd)
                 ' After the first procedure, the summary and detail are written through
-                ' SaveItemPage2 as ProductDesc1 and ProductDesc2, and ProductDesc3 is always sent
-                ' as an empty string. The 0/1 result of that call is not checked, so a non-zero
+                ' SaveItemPage2 as ProductDesc1 and ProductDesc2, and ProductDesc3 is kept as
+                ' stored. The 0/1 result of that call is not checked, so a non-zero
                 ' return only shows that the first procedure ran.
                 If intProductID = 0 Then
                     Dim good As String
@@ -264,7 +264,7 @@ Public Class dbMainProduct
                     SaveItemPage2(CType(good, Integer), strProductSummary, strProductDetail, "", intUserID)
                     Return CType(good, Integer)
                 Else
-                    SaveItemPage2(Convert.ToInt32(intProductID), strProductSummary, strProductDetail, "", intUserID)
+                    SaveItemPage2(Convert.ToInt32(intProductID), strProductSummary, strProductDetail, GetItem(intProductID).ProductDesc3, intUserID)
                     Return intProductID
                 End If
             End Using
@@ -317,6 +317,24 @@ Public Class dbMainProduct
                 objDB.AddInParameter(cmd, "MediumImage", DbType.String, strMediumImage)
                 objDB.AddInParameter(cmd, "ThumbImage", DbType.String, strThumbnail)
                 objDB.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                objDB.ExecuteNonQuery(cmd)
+            End Using
+            Return 1
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Replaces the product's category links with the comma-separated category IDs. Returns 1 on
+    ''' success and 0 on any failure.
+    ''' </summary>
+    Public Function SaveItemCategories(ByVal intProductID As Integer, ByVal strCategoryIDs As String) As Integer
+        Dim objDB As Database = DatabaseFactory.CreateDatabase(strMainConnString)
+        Try
+            Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminProduct_CategoryUPDATE")
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
+                objDB.AddInParameter(cmd, "CategoryIDs", DbType.String, strCategoryIDs)
                 objDB.ExecuteNonQuery(cmd)
             End Using
             Return 1
