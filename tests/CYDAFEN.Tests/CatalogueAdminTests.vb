@@ -173,12 +173,13 @@ Public Class CatalogueAdminTests
     <Fact>
     Public Sub CategoryPageLinksChangeThePage()
         Dim b As Browser = Browser.AdminLogin()
+        Dim pageTwo As New Regex("<a class=""alink [^""]*"" href=""([^""]+)"">2</a>")
         For i As Integer = 1 To 21
             b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx")
-            If b.Html.Contains("href=""list.aspx?id=2""") Then Exit For
+            If pageTwo.IsMatch(b.Html) Then Exit For
             AddCategory(b, "", Unique("Filler"))
         Next
-        b.Open("list.aspx?id=2")
+        b.Open(pageTwo.Match(b.Html).Groups(1).Value)
         Assert.Matches("Page 2 of \d+", b.Text)
     End Sub
 
