@@ -158,7 +158,7 @@ Public Class ProductEdit3Control
                     '---- some error
                     divErrorPanel.InnerHtml = "Error saving product"
                 Case 1
-                    '---- saved: exit to the list or go on to the next page
+                    '---- saved: exit to the list or reload this last step
                     If sender.id = "btnExit" Then
                         Response.Redirect("list.aspx")
                     Else
