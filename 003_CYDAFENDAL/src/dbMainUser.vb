@@ -160,7 +160,8 @@ Public Class dbMainUser
                 .AddInParameter(selectCMD, "LoginName", DbType.String, strLoginName)
             End With
             dr = selectDB.ExecuteReader(selectCMD)
-            Return dr.Read()
+            SaveDoesLoginExist = dr.Read()
+            dr.Close()
         Catch ex As Exception
             'if there is an error on the sp for some reason then it will just resort to caution and set a value as TRUE which would tell the SaveItem function that the exists does exists
             Return True

@@ -96,7 +96,7 @@ Public Class Browser
             Select Case type
                 Case "submit", "image", "button", "file", "reset"
                 Case "checkbox", "radio"
-                    If Regex.IsMatch(m.Value, "\schecked") Then fields.Add(New KeyValuePair(Of String, String)(name, HttpUtility.HtmlDecode(If(Attr(m.Value, "value"), "on"))))
+                    If Regex.IsMatch(m.Value, "\schecked") Then fields.Add(New KeyValuePair(Of String, String)(name, If(Attr(m.Value, "value") = "", "on", HttpUtility.HtmlDecode(Attr(m.Value, "value")))))
                 Case Else
                     fields.Add(New KeyValuePair(Of String, String)(name, HttpUtility.HtmlDecode(Attr(m.Value, "value"))))
             End Select
