@@ -4,5 +4,5 @@
     <asp:HyperLink ID="lnkCaseStudy" runat="server" />
     <p><asp:Label ID="lblCaseStudyHeadLine" runat="server" /></p>
     <asp:HyperLink ID="lnkReadMore" runat="server">Read more</asp:HyperLink> |
-    <asp:HyperLink ID="lnkViewAllArticles" runat="server" NavigateUrl="~/casestudy/CaseStudies">View all case studies</asp:HyperLink>
+    <asp:HyperLink ID="lnkViewAllArticles" runat="server" NavigateUrl="~/casestudy/CaseStudies" EnableViewState="false">View all case studies</asp:HyperLink>
 </div>

@@ -1,0 +1,9 @@
+<%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/main.master" Inherits="CYDAFEN.UI.CaseStudyArticle" %>
+<%@ Register Src="~/Breadcrumb.ascx" TagPrefix="uc" TagName="Breadcrumb" %>
+<%@ Register Src="~/CaseStudyArticleControl.ascx" TagPrefix="uc" TagName="CaseStudyArticleControl" %>
+<asp:Content ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
+    <uc:Breadcrumb ID="breadcrumb" runat="server" />
+    <h1><asp:Label ID="labelPageTitle" runat="server" /></h1>
+    <div id="divContent" runat="server"></div>
+    <uc:CaseStudyArticleControl ID="latestCaseStudylist" runat="server" />
+</asp:Content>
