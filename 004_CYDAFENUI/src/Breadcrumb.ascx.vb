@@ -78,7 +78,7 @@ Partial Class Breadcrumb
 
                     With lnkProduct
                         ' categoryID is 0 here when the first crumb had no id.
-                        .NavigateUrl = .NavigateUrl & "~/products/" & sublist(1).ToString() & "-" & urlOb.CleanUrlString(sublist(0).ToString()) & "-" & categoryID
+                        .NavigateUrl = .NavigateUrl & "~/products/" & urlOb.CleanUrlString(sublist(1).ToString()) & "-" & sublist(0).ToString() & "-" & categoryID
                     End With
 
             End Select

@@ -76,7 +76,7 @@ Public Class CatalogueControl
 
         ' cid is re-encoded from the raw query. catid comes from the loaded category's ID, not the
         ' query text.
-        hplContactUs.NavigateUrl = hplContactUs.NavigateUrl & "?cid=" & Server.UrlEncode(Request.QueryString("cid")) & "&catid=" & eventcat.CategoryID.ToString + "&pid = "
+        hplContactUs.NavigateUrl = hplContactUs.NavigateUrl & "?cid=" & Server.UrlEncode(Request.QueryString("cid")) & "&catid=" & eventcat.CategoryID.ToString + "&pid="
 
 
         eventcat = Nothing

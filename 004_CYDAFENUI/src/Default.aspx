@@ -15,7 +15,7 @@
             <li><a href="about.aspx">About us</a></li>
             <li><a href="partners.aspx">Partners</a></li>
             <li><a href="news/lastestnews.html?n=0&amp;ns=0">News</a></li>
-            <li><a href="CaseStudies.html">Case studies</a></li>
+            <li><a href="CaseStudies.html?cst=2">Case studies</a></li>
             <li><a href="contactusAddressList.aspx">Contact us</a></li>
             <li><a href="PrintAll.aspx">Print</a></li>
         </ul>

@@ -24,7 +24,7 @@ Partial Public Class NewsArticle
         ' The browser title here is the company name followed by PageMetaName rather than
         ' MetaTitle.
         SetMetaData(entMP.PageMetaContent.ToString(), String.Concat(ConfigurationManager.AppSettings("BrowserTitleCompanyName"), entMP.PageMetaName.ToString()))
-        MetaName = entMP.PageMetaContent
+        MetaName = entMP.PageMetaName
 
 
         ' The breadcrumb control must contain a HyperLink with ID lnkPage; its text becomes the

@@ -58,7 +58,7 @@ Public Class UserPage
 
                 Dim hpl As HyperLink
                 hpl = hplContactUs
-                hpl.NavigateUrl &= "?id=" & enUserPage.PageID.ToString
+                hpl.NavigateUrl &= "?cid=" & enUserPage.CategoryID.ToString
                 hpl = hplContactUs
                 hpl.Text &= " " & enUserPage.PageTitle
 
