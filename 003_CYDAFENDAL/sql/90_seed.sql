@@ -76,3 +76,7 @@ INSERT IGNORE INTO MainCategory (CategoryID, CategoryName, CategoryPageTitle, Pa
 (3, 'Medium Business', 'Medium Business', 0, 1, '<p>Solutions for medium businesses.</p>', 0, 3, 1),
 (4, 'IT Services', 'IT Services', 2, 0, '<p>IT services for small businesses.</p>', 1, 1, 1),
 (5, 'IT Services', 'IT Services', 3, 0, '<p>IT services for medium businesses.</p>', 1, 1, 1);
+
+-- The Drarania page: solutions/Drarania-1 (header, breadcrumb of category 1) shows sub page 1.
+INSERT IGNORE INTO PageUser (PageUserID, PageUserTitle, PageUserContent, PageUserMetaName, PageUserMetaContent, PageUserMetaTitle, CategoryID, Active) VALUES
+(1, 'Drarania', '<p>Drarania.</p>', 'description', 'Drarania', 'Drarania', 1, 1);
