@@ -1,0 +1,140 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Web
+Imports Xunit
+
+''' <summary>The public site's visitor jobs on data entered through the admin site (U3-U11).</summary>
+Public Class PublicSiteDataTests
+
+    Private ReadOnly tag As String = DateTime.Now.Ticks.ToString("x")
+    Private ReadOnly today As String = DateTime.Today.ToString("dd/MM/yyyy")
+
+    Private Shared Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            d(pairs(i)) = pairs(i + 1)
+        Next
+        Return d
+    End Function
+
+    ''' <summary>A news item on the Small Business list, with an uploaded thumbnail when given.</summary>
+    Private Sub AddNews(admin As Browser, headline As String, Optional thumb As String = Nothing)
+        admin.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")
+        admin.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtDate", today, "txtNewsSummary", "Summary of " & headline,
+                                           "txtNewstext", "<p>Story of " & headline & "</p>", "chkActive", "on",
+                                           "filThumbnail", If(thumb Is Nothing, Nothing, "file:" & thumb)))
+        admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
+    End Sub
+
+    ''' <summary>A case study in Small Business, made in the three admin steps.</summary>
+    Private Sub AddCaseStudy(admin As Browser, headline As String)
+        admin.Open(Browser.AdminUrl & "CaseStudyAdmin/edit1.aspx?id=0")
+        admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline, "txtDate", today, "txtCaseStudySummary", "Summary of " & headline, "chkActive", "on"))
+        admin.Submit("btnSaveNext", Fields("txtCaseStudytext", "<p>Story of " & headline & "</p>"))
+        admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
+    End Sub
+
+    <Fact>
+    Public Sub ProductOpensFromItsCategoryPageAtItsFriendlyUrl()
+        Dim cat As String = "Cat" & tag, prod As String = "Prod " & tag
+        Dim admin As Browser = Browser.AdminLogin()
+        admin.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=0&cid=0")
+        admin.Submit("btnSave", Fields("txtName", cat, "txtCaseStudySummary", "<p>About " & cat & "</p>", "chkActive", "on"))
+        admin.Open(Browser.AdminUrl & "ProductAdmin/edit1.aspx?id=0")
+        admin.Submit("btnSaveNext", Fields("txtProductName", prod, "txtProductDesc1", "Short text of " & prod,
+                                           "txtProductDesc2", "<p>Long text of " & prod & "</p>", "chkActive", "on"))
+        Dim productId As String = HttpUtility.ParseQueryString(admin.Url.Query)("id")
+        Dim catId As String = Regex.Match(admin.Html, "<option[^>]*value=""(\d+)""[^>]*>" & cat & "</option>").Groups(1).Value
+        admin.Submit("btnAdd", Fields("lstChoices", catId))
+        admin.Submit("btnExit")
+
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-" & cat & "-" & catId)
+        Assert.Contains("About " & cat, b.Text)
+        Follow(b, prod)
+        Assert.Equal("/products/Prod" & tag & "-" & productId & "-" & catId, b.Url.AbsolutePath)
+        Assert.Contains("labelPageTitle"">" & prod & "</span>", b.Html)
+        Assert.Contains("Long text of " & prod, b.Text)
+        Assert.Contains("contactusAddressList.aspx?cid=" & catId & "&amp;pid=" & productId, b.Html)
+        Follow(b, cat)
+        Assert.Contains("lblCatPageTitle"">" & cat & "</span>", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub SubPageOpensFromTheCategorysItServices()
+        Dim title As String = "Service " & tag
+        Dim admin As Browser = Browser.AdminLogin()
+        admin.Open(Browser.AdminUrl & "PageAdmin/userPageedit.aspx?id=0")
+        admin.Submit("btnSave", Fields("txtPageTitle", title, "txtPageContent", "<p>Body of " & title & "</p>", "ddlCategories", "4", "chkActive", "on"))
+
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
+        Follow(b, title)
+        Assert.Contains("labelPageTitle"">" & title & "</span>", b.Html)
+        Assert.Contains("Body of " & title, b.Text)
+        Assert.Contains("href=""contactusAddressList.aspx?cid=4"">Contact us about " & title, b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub NewsArticleOpensFromTheNewsListAndLinksBack()
+        Dim headline As String = "News " & tag
+        AddNews(Browser.AdminLogin(), headline)
+
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "news/lastestnews.html?n=2&ns=0")
+        Follow(b, headline)
+        Assert.Equal("/news/news-News" & tag & "-2-0-", Regex.Replace(b.Url.AbsolutePath, "\d+$", ""))
+        Assert.Contains("labelPageTitle"">" & headline & "</span>", b.Html)
+        Assert.Contains("Story of " & headline, b.Text)
+        Follow(b, "Back to the news")
+        Assert.Contains("labelPageTitle"">Small Business News</span>", b.Html)
+        Follow(b, "1")
+        Assert.Contains(headline, b.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CaseStudyOpensFromTheCaseStudyListAndLinksBack()
+        Dim headline As String = "Case " & tag
+        AddCaseStudy(Browser.AdminLogin(), headline)
+
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "casestudy/CaseStudies.html?cst=2")
+        Follow(b, headline)
+        Assert.Equal("/casestudy/case-Case" & tag & "-2-", Regex.Replace(b.Url.AbsolutePath, "\d+$", ""))
+        Assert.Contains("labelPageTitle"">" & headline & "</span>", b.Html)
+        Assert.Contains("Story of " & headline, b.Text)
+        Follow(b, "Back to the case studies")
+        Assert.Contains(headline, b.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SideBarsShowTheCategorysLatestTestimonialCaseStudyAndNews()
+        Dim admin As Browser = Browser.AdminLogin()
+        admin.Open(Browser.AdminUrl & "TestimonialAdmin/edit1.aspx?id=0")
+        admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", "Testimonial " & tag, "txtDate", today, "chkActive", "on"))
+        admin.Submit("btnSaveNext", Fields("txtTestimonial", "Quote " & tag, "txtTestimonialSignature", "Signed " & tag))
+        admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
+        AddCaseStudy(admin, "Side case " & tag)
+        Dim png As String = Path.Combine(Path.GetTempPath(), tag & ".png")
+        File.WriteAllBytes(png, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR42mNkYPhfDwAChwGA60e6kgAAAABJRU5ErkJggg=="))
+        AddNews(admin, "Side news " & tag, png)
+
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
+        Assert.Contains("lblTestimonial"">Quote " & tag & "</span>", b.Html)
+        Assert.Contains("lblTestimonialSignature"" class=""signature"">Signed " & tag & "</span>", b.Html)
+        Follow(b, "Side case " & tag)
+        Assert.Contains("Story of Side case " & tag, b.Text)
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
+        PostBack(b, "__doPostBack:ctl00$rightcol1$ucNewsletter$lnkButton", Fields("txtEmail", "not an address"))
+        Follow(b, "View all case studies")
+        Assert.Equal("/casestudy/CaseStudies.html?cst=2", b.Url.PathAndQuery)
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
+        Follow(b, "imgNewsImage")
+        Assert.Contains("Story of Side news " & tag, b.Text)
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
+        Follow(b, "Side news " & tag)
+        Assert.Contains("Story of Side news " & tag, b.Text)
+    End Sub
+
+End Class
