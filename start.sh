@@ -17,8 +17,10 @@ export MONO_IOMAP=all
 stop() {
     for f in "$RUN"/*.pid; do
         [ -f "$f" ] || continue
-        kill "$(cat "$f")" 2>/dev/null || true
+        pid="$(cat "$f")"
         rm -f "$f"
+        kill "$pid" 2>/dev/null || continue
+        while kill -0 "$pid" 2>/dev/null; do sleep 0.2; done
     done
 }
 
