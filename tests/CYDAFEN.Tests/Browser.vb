@@ -42,7 +42,8 @@ Public Class Browser
 
     ''' <summary>
     ''' Posts the page's form. Keys of <paramref name="values"/> and <paramref name="button"/> may be
-    ''' a control's ID (the end of its name); a value "file:path" uploads that file.
+    ''' a control's ID (the end of its name); a value "file:path" uploads that file (file fields
+    ''' left alone are posted empty, as a browser does).
     ''' A button named "__doPostBack:id" raises a LinkButton's postback instead.
     ''' </summary>
     Public Function Submit(button As String, Optional values As IDictionary(Of String, String) = Nothing) As Browser
@@ -94,7 +95,9 @@ Public Class Browser
             Dim type As String = Attr(m.Value, "type").ToLower()
             If name = "" OrElse m.Value.Contains(" disabled") Then Continue For
             Select Case type
-                Case "submit", "image", "button", "file", "reset"
+                Case "submit", "image", "button", "reset"
+                Case "file"
+                    fields.Add(New KeyValuePair(Of String, String)(name, "file:"))
                 Case "checkbox", "radio"
                     If Regex.IsMatch(m.Value, "\schecked") Then fields.Add(New KeyValuePair(Of String, String)(name, If(Attr(m.Value, "value") = "", "on", HttpUtility.HtmlDecode(Attr(m.Value, "value")))))
                 Case Else
@@ -139,7 +142,7 @@ Public Class Browser
                         If f.Value.StartsWith("file:") Then
                             Dim path As String = f.Value.Substring(5)
                             head &= "; filename=""" & System.IO.Path.GetFileName(path) & """" & vbCrLf & "Content-Type: application/octet-stream"
-                            data = File.ReadAllBytes(path)
+                            data = If(path = "", New Byte() {}, File.ReadAllBytes(path))
                         Else
                             data = Encoding.UTF8.GetBytes(f.Value)
                         End If

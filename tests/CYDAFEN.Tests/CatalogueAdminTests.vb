@@ -18,9 +18,6 @@ Public Class CatalogueAdminTests
         Return name & " " & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
 
-    ' Browser.vb posts a ticked checkbox that has no value attribute as "" (a browser sends "on"),
-    ' which ASP.NET reads as unticked, so the tests send "on" for chkActive themselves.
-
     ''' <summary>Adds a category through the "add" link of the list at level cid (the form always posts a file); returns its id.</summary>
     Private Shared Function AddCategory(b As Browser, cid As String, name As String, Optional active As Boolean = True) As String
         b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx" & If(cid = "", "", "?cid=" & cid))
