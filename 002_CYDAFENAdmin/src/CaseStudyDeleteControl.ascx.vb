@@ -34,7 +34,7 @@ Partial Class CaseStudyDeleteControl
         ' determine what page the user came from
         If Request.QueryString("r") = "e" Then
             ' if from the edit page
-            Response.Redirect("Edit.aspx?id=" & txtID.Value)
+            Response.Redirect("edit1.aspx?id=" & txtID.Value)
         Else
             ' if from the list page
             Response.Redirect("List.aspx")

@@ -72,7 +72,7 @@ Partial Class CaseStudyEdit1Control
         'delete will show page that will allow user to delete item or cancel deletion.
         Dim objItem As New DAL.dbMainCaseStudy
         ' Nothing is deleted here. The confirmation page receives the ID and the headline.
-        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & txtCaseStudyHeadline.Text & "&r=e")
+        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
 
     End Sub
 

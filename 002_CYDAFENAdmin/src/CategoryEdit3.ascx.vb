@@ -40,7 +40,7 @@ Partial Public Class CaseStudyEdit3Control
             End If
 
         End If
-        btnBack.NavigateUrl = "~/ProductAdmin/edit2.aspx?id=" & txtID.Value
+        btnBack.NavigateUrl = "~/CaseStudyAdmin/edit2.aspx?id=" & txtID.Value
 
     End Sub
     Private Sub GetDetails(ByVal intCaseStudyID As Integer)

@@ -209,10 +209,11 @@ Public Class miscFunctions
                 .WriteStartElement("item")
                 .WriteElementString("title", particular.CaseStudyHeadline.ToString())
                 ' SiteURL is joined directly, so it must end with "/".
-                .WriteElementString("link", System.Configuration.ConfigurationManager.AppSettings("SiteURL").ToString() & "NewsArticle.aspx?id=" & particular.CaseStudyID.ToString())
+                .WriteElementString("link", System.Configuration.ConfigurationManager.AppSettings("SiteURL").ToString() & "CaseStudyArticle.aspx?id=" & particular.CaseStudyID.ToString())
                 .WriteElementString("guid", particular.CaseStudyID.ToString())
-                ' The stored date is formatted as is and "GMT" is appended. hh gives 12-hour time.
-                .WriteElementString("pubDate", Format$(CDate(particular.CaseStudyDate), "ddd, dd MMM yyyy hh:mm:ss") & " GMT")
+                ' The stored date (the created date if none) is formatted as is and "GMT" is appended.
+                ' hh gives 12-hour time.
+                .WriteElementString("pubDate", Format$(CDate(If(particular.CaseStudyDate, particular.CreatedDate)), "ddd, dd MMM yyyy hh:mm:ss") & " GMT")
                 .WriteElementString("description", particular.CaseStudySummary.ToString())
                 .WriteEndElement()
 
