@@ -24,6 +24,6 @@ Public Class TestimonialDeleteControl
     End Sub
     Protected Sub btnBack_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBack.Click
         ' r=e marks a visit from the edit page, so back returns there with the same id.
-        If Request.QueryString("r") = "e" Then Response.Redirect("Edit.aspx?id=" & Me.txtID.Value) Else Response.Redirect("List.aspx")
+        If Request.QueryString("r") = "e" Then Response.Redirect("edit1.aspx?id=" & Me.txtID.Value) Else Response.Redirect("List.aspx")
     End Sub
 End Class

@@ -28,5 +28,5 @@ Partial Public Class TestimonialDelete
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents ctlDelete As Global.CYDAFEN.Admin.CaseStudyDeleteControl
+    Protected WithEvents ctlDelete As Global.CYDAFEN.Admin.TestimonialDeleteControl
 End Class

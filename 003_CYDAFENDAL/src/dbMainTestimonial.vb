@@ -526,7 +526,7 @@ Public Class dbMainTestimonial
     Try
       Dim myCommand As DbCommand = db.GetStoredProcCommand("MainCaseStudyGetByTypeList")
       Using myCommand
-        db.AddInParameter(myCommand, "TestimonialType", DbType.Int32, testimonialType)
+        db.AddInParameter(myCommand, "CaseStudyType", DbType.Int32, testimonialType)
 
         myReader = db.ExecuteReader(myCommand)
         While myReader.Read()
