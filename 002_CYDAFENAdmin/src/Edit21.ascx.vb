@@ -36,7 +36,7 @@ Public Class Edit21
         End If
         ' On first load txtID is set by GetDetails just above; on postback the hidden field keeps
         ' its posted value.
-        btnBack.NavigateUrl = "~/ProductAdmin/edit1.aspx?id=" & txtID.Value
+        btnBack.NavigateUrl = "~/NewsAdmin/edit.aspx?id=" & txtID.Value
     End Sub
 
     Private Sub GetDetails(ByVal intNewsId As Integer)

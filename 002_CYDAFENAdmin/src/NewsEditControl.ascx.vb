@@ -75,7 +75,7 @@ Public Partial Class NewsEditControl
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
         Dim Loader As New dbMainNews
-        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & txtNewsHeadline.Text & "&r=e")
+        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtNewsHeadline.Text) & "&r=e")
     End Sub
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveNext.Click, btnExit.Click
@@ -119,8 +119,8 @@ Public Partial Class NewsEditControl
                 If strThumb = "" Then
                     strThumb = txtThumbnail.Value
                     blnThumbSaved = True
-                ElseIf Left(strThumb, 17) = "LorvatiaError:::" Then
-                    divErrorPanel.InnerHtml &= "Thumb logo : " & Right(strThumb, Len(strThumb) - 17) & "<br />"
+                ElseIf Left(strThumb, 16) = "LorvatiaError:::" Then
+                    divErrorPanel.InnerHtml &= "Thumb logo : " & Right(strThumb, Len(strThumb) - 16) & "<br />"
                     blnThumbSaved = False
                 Else
                     blnThumbSaved = True
@@ -136,8 +136,8 @@ Public Partial Class NewsEditControl
                 If strMain = "" Then
                     strMain = txtMainImage.Value
                     blnMainSaved = True
-                ElseIf Left(strMain, 17) = "LorvatiaError:::" Then
-                    divErrorPanel.InnerHtml &= "Main logo : " & Right(strMain, Len(strMain) - 17) & "<br />"
+                ElseIf Left(strMain, 16) = "LorvatiaError:::" Then
+                    divErrorPanel.InnerHtml &= "Main logo : " & Right(strMain, Len(strMain) - 16) & "<br />"
                     blnMainSaved = False
                 Else
                     blnMainSaved = True

@@ -35,7 +35,7 @@ Public Class dbMainNews
 
                 '--- if a limit value passed, add it
                 If (intLimit > 0) Then
-                    db.AddInParameter(cmd, "LIMIT", DbType.String, " TOP " & intLimit)
+                    db.AddInParameter(cmd, "LIMIT", DbType.String, " LIMIT " & intLimit)
                 Else
                     db.AddInParameter(cmd, "LIMIT", DbType.String, "")
                 End If
