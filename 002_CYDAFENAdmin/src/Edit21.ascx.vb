@@ -136,7 +136,7 @@ Public Class Edit21
         ' The repeaters are not rebound on postback, so their items and checkbox states come from
         ' view state and the posted form.
         Dim rptMedCollection As RepeaterItemCollection = rptCategoryMediumProducts.Items
-        InsertNewCategoriesAndProduct(rptMedCollection, intCategoryTypeFlag, "chkProductItemMedium", intNewsArticleID)
+        InsertNewCategoriesAndProduct(rptMedCollection, 3, "chkProductItemMedium", intNewsArticleID)
 
         If chkCategorySmall.Checked = True Then
             intCategoryTypeFlag = 2
@@ -146,7 +146,7 @@ Public Class Edit21
         End If
 
         Dim rptSmallCollection As RepeaterItemCollection = rptCategorySmallProducts.Items
-        InsertNewCategoriesAndProduct(rptSmallCollection, intCategoryTypeFlag, "chkProductItemSmall", intNewsArticleID)
+        InsertNewCategoriesAndProduct(rptSmallCollection, 2, "chkProductItemSmall", intNewsArticleID)
         ' Redirect ends the current response, so nothing after it runs.
         Response.Redirect("List.aspx")
     End Sub

@@ -214,7 +214,7 @@ Partial Public Class TestimonialEdit3Control
         ' On postback the repeater rebuilds its items from view state, and the checkbox states
         ' come from the posted form, so the ticks reflect the user's choice.
         Dim objRepeaterMedium As RepeaterItemCollection = Me.rptCategoryMediumProducts.Items
-        InsertNewCategoriesAndProduct(objRepeaterMedium, iMediumCatType, "chkProductItemMedium", table_id)
+        InsertNewCategoriesAndProduct(objRepeaterMedium, 3, "chkProductItemMedium", table_id)
 
 
         If chkCategorySmall.Checked = True Then
@@ -232,7 +232,7 @@ Partial Public Class TestimonialEdit3Control
         Dim objRepeaterSmall As RepeaterItemCollection = Me.rptCategorySmallProducts.Items
 
 
-        InsertNewCategoriesAndProduct(objRepeaterSmall, iMediumCatType, "chkProductItemSmall", table_id)
+        InsertNewCategoriesAndProduct(objRepeaterSmall, 2, "chkProductItemSmall", table_id)
 
 
         ''*********************************************

@@ -300,16 +300,11 @@ BEGIN
                         AND l.CategoryID = IFNULL(CategoryID, 0));
 END //
 
--- A link also counts for a category the product belongs to: the news / testimonial editors store
--- product links under whichever top-level box was ticked last, not under the list's category.
 CREATE OR REPLACE PROCEDURE MainAdminNews_ProductGetSelected(IN NewsID INT, IN CategoryID INT)
 BEGIN
   SELECT DISTINCT l.ProductID
     FROM MainNews_Product AS l
-   WHERE l.NewsID = NewsID
-     AND (l.CategoryID = CategoryID
-          OR EXISTS (SELECT 1 FROM MainProduct_Category AS pc
-                      WHERE pc.ProductID = l.ProductID AND pc.CategoryID = CategoryID))
+   WHERE l.NewsID = NewsID AND l.CategoryID = CategoryID
    ORDER BY l.ProductID;
 END //
 
@@ -328,16 +323,12 @@ BEGIN
                         AND l.CategoryID = IFNULL(CategoryID, 0));
 END //
 
--- Same matching as MainAdminNews_ProductGetSelected.
 CREATE OR REPLACE PROCEDURE MainAdminCaseStudy_ProductGetSelected(
   IN CaseStudyID INT, IN CategoryID INT)
 BEGIN
   SELECT DISTINCT l.ProductID
     FROM MainCaseStudy_Product AS l
-   WHERE l.CaseStudyID = CaseStudyID
-     AND (l.CategoryID = CategoryID
-          OR EXISTS (SELECT 1 FROM MainProduct_Category AS pc
-                      WHERE pc.ProductID = l.ProductID AND pc.CategoryID = CategoryID))
+   WHERE l.CaseStudyID = CaseStudyID AND l.CategoryID = CategoryID
    ORDER BY l.ProductID;
 END //
 
