@@ -8,6 +8,8 @@ Public Class PublicSiteDataTests
 
     Private ReadOnly tag As String = DateTime.Now.Ticks.ToString("x")
     Private ReadOnly today As String = DateTime.Today.ToString("dd/MM/yyyy")
+    ' Later than any date the admin tests type, so these items are the newest of their category.
+    Private Const Latest As String = "31/12/9999"
 
     Private Shared Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
@@ -22,14 +24,14 @@ Public Class PublicSiteDataTests
         admin.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")
         admin.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtDate", today, "txtNewsSummary", "Summary of " & headline,
                                            "txtNewstext", "<p>Story of " & headline & "</p>", "chkActive", "on",
-                                           "filThumbnail", If(thumb Is Nothing, Nothing, "file:" & thumb)))
+                                           "filThumbnail", "file:" & thumb))
         admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
     End Sub
 
     ''' <summary>A case study in Small Business, made in the three admin steps.</summary>
     Private Sub AddCaseStudy(admin As Browser, headline As String)
         admin.Open(Browser.AdminUrl & "CaseStudyAdmin/edit1.aspx?id=0")
-        admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline, "txtDate", today, "txtCaseStudySummary", "Summary of " & headline, "chkActive", "on"))
+        admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline, "txtDate", Latest, "txtCaseStudySummary", "Summary of " & headline, "chkActive", "on"))
         admin.Submit("btnSaveNext", Fields("txtCaseStudytext", "<p>Story of " & headline & "</p>"))
         admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
     End Sub
@@ -111,7 +113,7 @@ Public Class PublicSiteDataTests
     Public Sub SideBarsShowTheCategorysLatestTestimonialCaseStudyAndNews()
         Dim admin As Browser = Browser.AdminLogin()
         admin.Open(Browser.AdminUrl & "TestimonialAdmin/edit1.aspx?id=0")
-        admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", "Testimonial " & tag, "txtDate", today, "chkActive", "on"))
+        admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", "Testimonial " & tag, "txtDate", Latest, "chkActive", "on"))
         admin.Submit("btnSaveNext", Fields("txtTestimonial", "Quote " & tag, "txtTestimonialSignature", "Signed " & tag))
         admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
         AddCaseStudy(admin, "Side case " & tag)
