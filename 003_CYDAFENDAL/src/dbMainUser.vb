@@ -165,6 +165,7 @@ Public Class dbMainUser
             'if there is an error on the sp for some reason then it will just resort to caution and set a value as TRUE which would tell the SaveItem function that the exists does exists
             Return True
         Finally
+            If Not (dr Is Nothing) Then dr.Close()
             If Not (selectCMD Is Nothing) Then selectCMD.Dispose()
         End Try
 
