@@ -462,8 +462,8 @@ BEGIN
      AND e.Deleted = 0;
 END //
 
--- Stores what the DAL sends today: EnquiryStatus arrives without a value (NULL), CompanyName
--- goes to BusinessName, EnquiryType is the enquiry title chosen on the contact form.
+-- EnquiryStatus is 'S' from the contact form (the admin list shows those), CompanyName goes to
+-- BusinessName, EnquiryType is the enquiry title chosen on the contact form.
 CREATE OR REPLACE PROCEDURE MainAdminEnquiryINSERT(
   IN EnquiryName VARCHAR(255), IN EnquiryEmail VARCHAR(255), IN EnquiryTelephone VARCHAR(50),
   IN EnquiryFax VARCHAR(50), IN EnquiryMessage TEXT, IN EnquiryStatus VARCHAR(20),

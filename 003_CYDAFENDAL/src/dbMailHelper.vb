@@ -27,6 +27,10 @@ Public Class dbMailHelper
         End With
 
         Dim smtpClient As New SmtpClient()
+        ' Mono's SmtpClient takes only the network settings from mailSettings, not the delivery method.
+        Dim smtpSection As System.Net.Configuration.SmtpSection = System.Configuration.ConfigurationManager.GetSection("system.net/mailSettings/smtp")
+        smtpClient.DeliveryMethod = smtpSection.DeliveryMethod
+        smtpClient.PickupDirectoryLocation = smtpSection.SpecifiedPickupDirectory.PickupDirectoryLocation
         smtpClient.Send(mailMessage)
 
 

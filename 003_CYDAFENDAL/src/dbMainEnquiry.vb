@@ -121,7 +121,7 @@ Public Class dbMainEnquiry
                 db.AddInParameter(dbCommand, "EnquiryTelephone", DbType.String, strEnquiryTelephone)
                 db.AddInParameter(dbCommand, "EnquiryFax", DbType.String, strEnquiryFax)
                 db.AddInParameter(dbCommand, "EnquiryMessage", DbType.String, strEnquiryMessage)
-                db.AddInParameter(dbCommand, "EnquiryStatus", DbType.AnsiString)
+                db.AddInParameter(dbCommand, "EnquiryStatus", DbType.AnsiString, strEnquiryStatus)
                 db.AddInParameter(dbCommand, "CompanyName", DbType.String, strCompany)
                 db.AddInParameter(dbCommand, "EnquiryType", DbType.String, strEnquiryType)
                 db.AddInParameter(dbCommand, "UserID", DbType.Int16, intUserID)
