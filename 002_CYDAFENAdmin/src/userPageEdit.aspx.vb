@@ -90,8 +90,8 @@ Partial Public Class userPageEditControl
             If _errorMSG = "" Then
                 _errorMSG = txtMainImage.Value
                 _blnPass = True
-            ElseIf Left(_errorMSG, 17) = "LorvatiaError:::" Then
-                Me.divErrorPanel.InnerHtml = Right(_errorMSG, Len(_errorMSG) - 17)
+            ElseIf Left(_errorMSG, 16) = "LorvatiaError:::" Then
+                Me.divErrorPanel.InnerHtml = Right(_errorMSG, Len(_errorMSG) - 16)
                 _blnPass = False
             Else
                 _blnPass = True
