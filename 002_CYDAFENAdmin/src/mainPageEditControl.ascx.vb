@@ -83,8 +83,8 @@ Partial Class mainPageEditControl
                 bolCanUpdate = True
             Else
                 'if there is a file upload error then do not save
-                If Left(strReturn, 17) = "LorvatiaError:::" Then
-                    divErrorPanel.InnerHtml = Right(strReturn, Len(strReturn) - 17)
+                If Left(strReturn, 16) = "LorvatiaError:::" Then
+                    divErrorPanel.InnerHtml = Right(strReturn, Len(strReturn) - 16)
                     bolCanUpdate = False
                 Else
                     ' Any other return is saved as the image value.

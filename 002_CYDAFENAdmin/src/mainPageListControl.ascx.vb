@@ -107,7 +107,7 @@ Partial Class mainPageListControl
 
     Private Function GetAll() As List(Of entMainPage)
         Dim dbmainPage As New dbMainPage
-        WHEREClause = WHEREClause & WHEREClause & " AND PageViewInAdmin = 1"
+        WHEREClause = WHEREClause & " AND PageViewInAdmin = 1"
         Return dbmainPage.GetAll(WHEREClause, ORDERBYClause)
     End Function
 
