@@ -28,10 +28,22 @@ Public Class SiteAdminTests
 
     Private Shared Sub SetPassword(b As Browser, id As String, password As String)
         b.Open(Browser.AdminUrl & "UserAdmin/edit.aspx?id=" & id)
-        b.Open(Browser.Attr(Regex.Match(b.Html, "<a[^>]*id=""[^""]*hypPage2""[^>]*>").Value, "href"))
+        b.Open(LinkTo(b, "Set password"))
         b.Submit("btnSave", Fields("txtPassword", password, "txtPassword2", password))
         Assert.EndsWith("/UserAdmin/List.aspx", b.Url.AbsolutePath)
     End Sub
+
+    ''' <summary>The href of the first link whose text is exactly the given text.</summary>
+    Private Shared Function LinkTo(b As Browser, text As String) As String
+        Return Regex.Match(b.Html, "href=""([^""]+)"">" & Regex.Escape(text) & "<").Groups(1).Value.Replace("&amp;", "&")
+    End Function
+
+    ''' <summary>A file to upload: a 1x1 PNG, or text under the given extension.</summary>
+    Private Shared Function TempFile(extension As String) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("upload") & extension)
+        IO.File.WriteAllBytes(path, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAQAAAC1HAwCAAAAC0lEQVR42mNkYAAAAAYAAjCB0C8AAAAASUVORK5CYII="))
+        Return "file:" & path
+    End Function
 
     <Fact>
     Public Sub UserIsAddedListedAndFoundBySearch()
@@ -91,11 +103,6 @@ Public Class SiteAdminTests
         b.Submit("btnSearch", Fields("txtSearchLogin", name))
         Assert.DoesNotContain(">" & name & "<", b.Html)
     End Sub
-
-    ''' <summary>The href of the first link whose text is exactly the given text.</summary>
-    Private Shared Function LinkTo(b As Browser, text As String) As String
-        Return Regex.Match(b.Html, "href=""([^""]+)"">" & Regex.Escape(text) & "<").Groups(1).Value.Replace("&amp;", "&")
-    End Function
 
     <Fact>
     Public Sub WebEnquiryIsListedAndFound()
@@ -161,18 +168,15 @@ Public Class SiteAdminTests
         Assert.Contains(text, b.Text)
     End Sub
 
-    ''' <summary>A file to upload: a 1x1 PNG, or text under the given extension.</summary>
-    Private Shared Function TempFile(extension As String) As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("upload") & extension)
-        IO.File.WriteAllBytes(path, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAQAAAC1HAwCAAAAC0lEQVR42mNkYAAAAAYAAjCB0C8AAAAASUVORK5CYII="))
-        Return "file:" & path
-    End Function
-
     <Fact>
     Public Sub SubPageIsAddedEditedAndDeleted()
         Dim title As String = Unique("Sub page ")
-        Dim b As Browser = Browser.AdminLogin()
-        b.Open(Browser.AdminUrl & "PageAdmin/userPageedit.aspx?id=0")
+        Dim editor As String = Unique("editor")
+        Dim admin As Browser = Browser.AdminLogin()
+        SetPassword(admin, AddUser(admin, editor, "1"), "secret3")
+        Dim b As Browser = Browser.AdminLogin(editor, "secret3")
+        b.Open(Browser.AdminUrl & "PageAdmin/userPagelist.aspx")
+        b.Open(LinkTo(b, "Add a sub page"))
         Dim page As Dictionary(Of String, String) = Fields("txtPageTitle", title, "ddlCategories", "2", "txtPageContent", "<p>Body</p>", "chkActive", "on", "filMainImage", TempFile(".txt"))
         b.Submit("btnSave", page)
         Assert.Contains("Can not upload that file type", b.Text)
