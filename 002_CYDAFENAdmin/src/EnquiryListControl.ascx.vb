@@ -8,10 +8,10 @@ Partial Class EnquiryListControl
     'Misc
     Private clsMisc As New CYDAFEN.DAL.miscFunctionsFormatString
     ''' <summary>
-    ''' Every WHERE fragment starts with " AND", and every clause this control builds keeps the status
+    ''' Every WHERE fragment starts with " AND", and every clause this control builds keeps the type
     ''' 'S' filter.
     ''' </summary>
-    Private strWHEREClause As String = " AND EnquiryStatus LIKE 'S'"
+    Private strWHEREClause As String = " AND EnquiryType LIKE 'S'"
     Private strORDERBYClause As String = ""
 
     'Paging Constants
@@ -129,7 +129,7 @@ Partial Class EnquiryListControl
     ''' </summary>
     Private Function BuildWHEREClause(ByVal strName As String, ByVal strDateFrom As String, ByVal strDateTo As String) As String
         Dim strWHERE As String = ""
-        strWHERE &= " AND EnquiryStatus LIKE 'S'"
+        strWHERE &= " AND EnquiryType LIKE 'S'"
         If Not String.IsNullOrEmpty(strName) Then
             strWHERE &= " AND EnquiryName LIKE '%" & strName.Replace("'", "''") & "%'"
         End If
@@ -182,7 +182,7 @@ Partial Class EnquiryListControl
     End Sub
 
     Public Sub btnSearchClear_Click() Handles btnSearchClear.Click
-        strWHEREClause = " AND EnquiryStatus LIKE 'S'"
+        strWHEREClause = " AND EnquiryType LIKE 'S'"
         ViewState.Remove("SearchName")
         ViewState.Remove("SearchDateFrom")
         ViewState.Remove("SearchDateTo")

@@ -200,7 +200,7 @@ CREATE TABLE IF NOT EXISTS MainEnquiry (
   EnquiryFax VARCHAR(50) NULL,
   EnquiryMessage TEXT NULL,
   EnquiryNotes TEXT NULL,
-  EnquiryStatus VARCHAR(20) NULL,
+  EnquiryStatus VARCHAR(255) NULL,
   EnquiryType VARCHAR(255) NULL,
   Deleted TINYINT NOT NULL DEFAULT 0,
   CreatedBy INT NULL, CreatedDate DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,

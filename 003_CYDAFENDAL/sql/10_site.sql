@@ -462,11 +462,11 @@ BEGIN
      AND e.Deleted = 0;
 END //
 
--- EnquiryStatus is 'S' from the contact form (the admin list shows those), CompanyName goes to
--- BusinessName, EnquiryType is the enquiry title chosen on the contact form.
+-- The contact form sends EnquiryType 'S' (the admin list shows those) and the enquiry's title as
+-- EnquiryStatus; CompanyName goes to BusinessName.
 CREATE OR REPLACE PROCEDURE MainAdminEnquiryINSERT(
   IN EnquiryName VARCHAR(255), IN EnquiryEmail VARCHAR(255), IN EnquiryTelephone VARCHAR(50),
-  IN EnquiryFax VARCHAR(50), IN EnquiryMessage TEXT, IN EnquiryStatus VARCHAR(20),
+  IN EnquiryFax VARCHAR(50), IN EnquiryMessage TEXT, IN EnquiryStatus VARCHAR(255),
   IN CompanyName VARCHAR(255), IN EnquiryType VARCHAR(255), IN UserID INT, OUT NewID INT)
 BEGIN
   INSERT INTO MainEnquiry (EnquiryName, BusinessName, EnquiryEmail, EnquiryTelephone, EnquiryFax,

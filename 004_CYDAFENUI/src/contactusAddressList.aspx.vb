@@ -163,7 +163,7 @@ Public Class contactusAddressList
 
                 intEnquiryID = objDBMainEnquiry.SaveItem(0, .EnquiryName, .BusinessName, "", "", "", .EnquiryEmail, _
                                                         .EnquiryTelephone, .EnquiryFaxNo, .EnquiryMessage, _
-                                                        "", "S", 0, strEnquiryTitle)
+                                                        "", strEnquiryTitle, 0, "S")
             End With
 
             ' A SaveItem result of 0 sends the email and redirects. Any other value shows the
