@@ -160,8 +160,7 @@ Public Class dbMainUser
                 .AddInParameter(selectCMD, "LoginName", DbType.String, strLoginName)
             End With
             dr = selectDB.ExecuteReader(selectCMD)
-            SaveDoesLoginExist = dr.Read()
-            dr.Close()
+            Return dr.Read()
         Catch ex As Exception
             'if there is an error on the sp for some reason then it will just resort to caution and set a value as TRUE which would tell the SaveItem function that the exists does exists
             Return True
