@@ -3,7 +3,7 @@
     <ul>
         <li><asp:HyperLink ID="lnkHome" runat="server" NavigateUrl="~/Default.aspx" Visible="false">Home</asp:HyperLink></li>
         <li><asp:HyperLink ID="lnkMainPages" runat="server" NavigateUrl="~/PageAdmin/mainPagelist.aspx" Visible="false">Main pages</asp:HyperLink></li>
-        <li><asp:HyperLink ID="lnkSubPages" runat="server" NavigateUrl="~/PageAdmin/userPagelist.aspx" Visible="false">Sub pages</asp:HyperLink></li>
+        <li><asp:HyperLink ID="lnkSubPages" runat="server" NavigateUrl="~/PageAdmin/userPagelist.aspx">Sub pages</asp:HyperLink></li>
         <li><asp:HyperLink ID="lnkCatalogue" runat="server" NavigateUrl="~/CategoryAdmin/List.aspx" Visible="false">Catalogue</asp:HyperLink></li>
         <li><asp:HyperLink ID="lnkCaseStudies" runat="server" NavigateUrl="~/CaseStudyAdmin/list.aspx" Visible="false">Case studies</asp:HyperLink></li>
         <li><asp:HyperLink ID="lnkTestimonials" runat="server" NavigateUrl="~/TestimonialAdmin/list.aspx" Visible="false">Testimonials</asp:HyperLink></li>

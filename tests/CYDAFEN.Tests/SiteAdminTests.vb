@@ -175,7 +175,7 @@ Public Class SiteAdminTests
         Dim admin As Browser = Browser.AdminLogin()
         SetPassword(admin, AddUser(admin, editor, "1"), "secret3")
         Dim b As Browser = Browser.AdminLogin(editor, "secret3")
-        b.Open(Browser.AdminUrl & "PageAdmin/userPagelist.aspx")
+        b.Open(LinkTo(b, "Sub pages"))
         b.Open(LinkTo(b, "Add a sub page"))
         Dim page As Dictionary(Of String, String) = Fields("txtPageTitle", title, "ddlCategories", "2", "txtPageContent", "<p>Body</p>", "chkActive", "on", "filMainImage", TempFile(".txt"))
         b.Submit("btnSave", page)
