@@ -181,3 +181,16 @@ Public Class Browser
     End Function
 
 End Class
+
+Public Module Form
+
+    ''' <summary>Form values from name/value pairs: Fields("txtName", "x", "chkActive", "on").</summary>
+    Public Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            d(pairs(i)) = pairs(i + 1)
+        Next
+        Return d
+    End Function
+
+End Module

@@ -17,14 +17,6 @@ Public Class ContentAdminTests
         Return New DateTime(2100, 1, 1).AddDays(New Random(Guid.NewGuid().GetHashCode()).Next(2500000)).ToString("dd/MM/yyyy")
     End Function
 
-    Private Shared Function Values(ParamArray pairs As String()) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i As Integer = 0 To pairs.Length - 1 Step 2
-            d(pairs(i)) = pairs(i + 1)
-        Next
-        Return d
-    End Function
-
     Private Shared Function Id(b As Browser) As String
         Return HttpUtility.ParseQueryString(b.Url.Query)("id")
     End Function
@@ -46,7 +38,7 @@ Public Class ContentAdminTests
     Private Shared Function AddCaseStudy(b As Browser, headline As String, Optional dateText As String = "03/02/2025") As String
         b.Open(Browser.AdminUrl & "CaseStudyAdmin/list.aspx")
         b.Open("edit1.aspx?id=0")
-        b.Submit("btnSaveNext", Values("txtCaseStudyHeadline", headline, "txtDate", dateText, "txtCaseStudySummary", "<p>Summary of " & headline & "</p>", "chkActive", "on"))
+        b.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline, "txtDate", dateText, "txtCaseStudySummary", "<p>Summary of " & headline & "</p>", "chkActive", "on"))
         Assert.EndsWith("/CaseStudyAdmin/edit2.aspx", b.Url.AbsolutePath)
         Return Id(b)
     End Function
@@ -55,21 +47,21 @@ Public Class ContentAdminTests
     Private Shared Function AddTestimonial(b As Browser, headline As String, dateText As String, text As String) As String
         b.Open(Browser.AdminUrl & "TestimonialAdmin/list.aspx")
         b.Open("edit1.aspx?id=0")
-        b.Submit("btnSaveNext", Values("txtCaseStudyHeadline", headline, "txtDate", dateText, "chkActive", "on"))
+        b.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline, "txtDate", dateText, "chkActive", "on"))
         Assert.EndsWith("/TestimonialAdmin/edit2.aspx", b.Url.AbsolutePath)
-        b.Submit("btnSaveNext", Values("txtTestimonial", text, "txtTestimonialSignature", "A. Customer"))
+        b.Submit("btnSaveNext", Fields("txtTestimonial", text, "txtTestimonialSignature", "A. Customer"))
         Assert.EndsWith("/TestimonialAdmin/edit3.aspx", b.Url.AbsolutePath)
         Return Id(b)
     End Function
 
     Private Shared Function SearchCaseStudies(b As Browser, headline As String) As Browser
         b.Open(Browser.AdminUrl & "CaseStudyAdmin/list.aspx")
-        Return b.Submit("btnSearch", Values("txtSearchHeadline", headline))
+        Return b.Submit("btnSearch", Fields("txtSearchHeadline", headline))
     End Function
 
     Private Shared Function SearchTestimonials(b As Browser, day As String) As Browser
         b.Open(Browser.AdminUrl & "TestimonialAdmin/list.aspx")
-        Return b.Submit("btnSearch", Values("txtSearchDateFrom", day, "txtSearchDateTo", day))
+        Return b.Submit("btnSearch", Fields("txtSearchDateFrom", day, "txtSearchDateTo", day))
     End Function
 
     <Fact>
@@ -84,9 +76,9 @@ Public Class ContentAdminTests
         b.Submit("btnOB3a")
         Assert.Contains(headline, b.Text)
         Assert.Contains("1 of 1", b.Text)
-        b.Submit("btnSearch", Values("txtSearchHeadline", headline, "txtSearchDateFrom", "01/02/2025", "txtSearchDateTo", "03/02/2025", "radActive", "1"))
+        b.Submit("btnSearch", Fields("txtSearchHeadline", headline, "txtSearchDateFrom", "01/02/2025", "txtSearchDateTo", "03/02/2025", "radActive", "1"))
         Assert.Contains(headline, b.Text)
-        b.Submit("btnSearch", Values("txtSearchHeadline", headline, "txtSearchDateFrom", "04/02/2025"))
+        b.Submit("btnSearch", Fields("txtSearchHeadline", headline, "txtSearchDateFrom", "04/02/2025"))
         Assert.DoesNotContain(headline, b.Text)
     End Sub
 
@@ -95,16 +87,16 @@ Public Class ContentAdminTests
         Dim b As Browser = Browser.AdminLogin()
         Dim headline As String = Unique("Case")
         Dim caseId As String = AddCaseStudy(b, headline)
-        b.Submit("btnSaveNext", Values("txtCaseStudytext", "<p>The body</p>"))
+        b.Submit("btnSaveNext", Fields("txtCaseStudytext", "<p>The body</p>"))
         Assert.EndsWith("/CaseStudyAdmin/edit3.aspx", b.Url.AbsolutePath)
         Assert.Equal("/CaseStudyAdmin/edit2.aspx?id=" & caseId, LinkTarget(b, "btnBack"))
-        b.Submit("btnExit", Values("chkCategoryMedium", "on"))
+        b.Submit("btnExit", Fields("chkCategoryMedium", "on"))
         Assert.EndsWith("/CaseStudyAdmin/List.aspx", b.Url.AbsolutePath)
 
         b.Open("edit1.aspx?id=" & caseId)
         Assert.Contains("value=""03/02/2025""", Field(b, "txtDate"))
         Dim edited As String = headline & " edited"
-        b.Submit("btnExit", Values("txtCaseStudyHeadline", edited, "chkActive", "on"))
+        b.Submit("btnExit", Fields("txtCaseStudyHeadline", edited, "chkActive", "on"))
         Assert.Contains(edited, SearchCaseStudies(b, headline).Text)
         b.Open("edit2.aspx?id=" & caseId)
         Assert.Contains("The body", b.Html)
@@ -119,12 +111,12 @@ Public Class ContentAdminTests
         Dim b As Browser = Browser.AdminLogin()
         Dim caseId As String = AddCaseStudy(b, Unique("Linked case"))
         b.Open("edit3.aspx?id=" & caseId)
-        b.Submit("btnExit", Values("chkCategoryDrarania", "on", "chkCategoryMedium", "on"))
+        b.Submit("btnExit", Fields("chkCategoryDrarania", "on", "chkCategoryMedium", "on"))
         b.Open("edit3.aspx?id=" & caseId)
         Assert.True(IsChecked(b, "chkCategoryDrarania"))
         Assert.False(IsChecked(b, "chkCategorySmall"))
         Assert.True(IsChecked(b, "chkCategoryMedium"))
-        b.Submit("btnExit", Values("chkCategoryDrarania", Nothing, "chkCategoryMedium", "on"))
+        b.Submit("btnExit", Fields("chkCategoryDrarania", Nothing, "chkCategoryMedium", "on"))
         b.Open("edit3.aspx?id=" & caseId)
         Assert.False(IsChecked(b, "chkCategoryDrarania"))
         Assert.True(IsChecked(b, "chkCategoryMedium"))
@@ -174,13 +166,13 @@ Public Class ContentAdminTests
         Dim headline As String = Unique("Praise")
         Dim day As String = UniqueDay()
         Dim tId As String = AddTestimonial(b, headline, day, "They were great")
-        b.Submit("btnExit", Values("chkCategorySmall", "on"))
+        b.Submit("btnExit", Fields("chkCategorySmall", "on"))
         Assert.EndsWith("/TestimonialAdmin/List.aspx", b.Url.AbsolutePath)
         Assert.Contains(headline, SearchTestimonials(b, day).Text)
 
         b.Open("edit1.aspx?id=" & tId)
         Assert.Contains("value=""" & day & """", Field(b, "txtDate"))
-        b.Submit("btnSaveNext", Values("txtCaseStudyHeadline", headline & " edited", "chkActive", "on"))
+        b.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline & " edited", "chkActive", "on"))
         Assert.Contains("They were great", b.Html)
         Assert.Contains("A. Customer", Field(b, "txtTestimonialSignature"))
         b.Open("edit3.aspx?id=" & tId)
@@ -224,20 +216,20 @@ Public Class ContentAdminTests
         File.WriteAllBytes(image, Png)
         b.Open(Browser.AdminUrl & "NewsAdmin/list.aspx")
         b.Open("edit.aspx?id=0")
-        b.Submit("btnSaveNext", Values("txtNewsHeadline", headline, "txtDate", "03/02/2025", "txtNewsSummary", "<p>In short</p>",
+        b.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtDate", "03/02/2025", "txtNewsSummary", "<p>In short</p>",
                                        "txtNewstext", "<p>In full</p>", "filThumbnail", "file:" & image, "chkRemoveMainImage", "on", "chkActive", "on"))
         Assert.EndsWith("/NewsAdmin/edit2.aspx", b.Url.AbsolutePath)
         Dim newsId As String = Id(b)
         Assert.Equal("/NewsAdmin/edit.aspx?id=" & newsId, LinkTarget(b, "btnBack"))
-        b.Submit("btnExit", Values("chkBoxGeneral", "on", "chkCategorySmall", "on"))
+        b.Submit("btnExit", Fields("chkBoxGeneral", "on", "chkCategorySmall", "on"))
         Assert.EndsWith("/NewsAdmin/List.aspx", b.Url.AbsolutePath)
-        b.Submit("btnSearch", Values("txtSearchHeadline", headline, "txtSearchDateFrom", "03/02/2025", "txtSearchDateTo", "03/02/2025"))
+        b.Submit("btnSearch", Fields("txtSearchHeadline", headline, "txtSearchDateFrom", "03/02/2025", "txtSearchDateTo", "03/02/2025"))
         Assert.Contains(headline, b.Text)
 
         b.Open("edit.aspx?id=" & newsId)
         Assert.Contains("value=""03/02/2025""", Field(b, "txtDate"))
         Assert.Matches("<img[^>]*imgThumbnail[^>]*src=""[^""]*/uploads/images/\d{8}_\d{6}_", b.Html)
-        b.Submit("btnExit", Values("txtNewsHeadline", headline & " edited", "chkRemoveThumbnailImage", "on", "chkRemoveMainImage", "on", "chkActive", "on"))
+        b.Submit("btnExit", Fields("txtNewsHeadline", headline & " edited", "chkRemoveThumbnailImage", "on", "chkRemoveMainImage", "on", "chkActive", "on"))
         Assert.True(IsChecked(b, "chkBoxGeneral"))
         Assert.True(IsChecked(b, "chkCategorySmall"))
         Assert.False(IsChecked(b, "chkCategoryMedium"))
@@ -251,12 +243,12 @@ Public Class ContentAdminTests
         Dim text As String = Path.GetTempFileName() & ".txt"
         File.WriteAllText(text, "not an image")
         b.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")
-        b.Submit("btnSaveNext", Values("txtNewsHeadline", headline, "txtDate", "03/02/2025", "txtNewsSummary", "<p>In short</p>",
+        b.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtDate", "03/02/2025", "txtNewsSummary", "<p>In short</p>",
                                        "filThumbnail", "file:" & text, "chkRemoveMainImage", "on"))
         Assert.EndsWith("/NewsAdmin/edit.aspx", b.Url.AbsolutePath)
         Assert.Contains("Thumb logo : Can not upload that file type", b.Text)
         b.Open("list.aspx")
-        Assert.DoesNotContain(headline, b.Submit("btnSearch", Values("txtSearchHeadline", headline)).Text)
+        Assert.DoesNotContain(headline, b.Submit("btnSearch", Fields("txtSearchHeadline", headline)).Text)
     End Sub
 
     <Fact>
@@ -264,7 +256,7 @@ Public Class ContentAdminTests
         Dim b As Browser = Browser.AdminLogin()
         Dim headline As String = Unique("Old news & more")
         b.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")
-        b.Submit("btnSaveNext", Values("txtNewsHeadline", headline, "txtNewsSummary", "<p>Soon gone</p>",
+        b.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtNewsSummary", "<p>Soon gone</p>",
                                        "chkRemoveThumbnailImage", "on", "chkRemoveMainImage", "on"))
         b.Open("edit.aspx?id=" & Id(b))
         b.Submit("btnDelete")
@@ -272,7 +264,7 @@ Public Class ContentAdminTests
         Assert.Contains(headline, b.Text)
         b.Submit("btnDelete")
         Assert.EndsWith("/NewsAdmin/List.aspx", b.Url.AbsolutePath)
-        Assert.DoesNotContain(headline, b.Submit("btnSearch", Values("txtSearchHeadline", headline)).Text)
+        Assert.DoesNotContain(headline, b.Submit("btnSearch", Fields("txtSearchHeadline", headline)).Text)
     End Sub
 
 End Class

@@ -11,14 +11,6 @@ Public Class PublicSiteDataTests
     ' Later than any date the admin tests type, so these items are the newest of their category.
     Private Const Latest As String = "31/12/9999"
 
-    Private Shared Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i As Integer = 0 To pairs.Length - 1 Step 2
-            d(pairs(i)) = pairs(i + 1)
-        Next
-        Return d
-    End Function
-
     ''' <summary>A news item on the Small Business list, with an uploaded thumbnail when given.</summary>
     Private Sub AddNews(admin As Browser, headline As String, Optional thumb As String = Nothing)
         admin.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")

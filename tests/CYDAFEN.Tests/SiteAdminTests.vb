@@ -8,14 +8,6 @@ Public Class SiteAdminTests
         Return prefix & DateTime.Now.Ticks.ToString("x")
     End Function
 
-    Private Shared Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i As Integer = 0 To pairs.Length - 1 Step 2
-            d(pairs(i)) = pairs(i + 1)
-        Next
-        Return d
-    End Function
-
     ''' <summary>Adds a user through the admin and returns its id, read from the searched list.</summary>
     Private Shared Function AddUser(b As Browser, name As String, Optional type As String = "0") As String
         b.Open(Browser.AdminUrl & "UserAdmin/List.aspx")
