@@ -77,7 +77,7 @@ Partial Class CategoryEditControl
             ' With no thumbnail a placeholder is shown and the hidden field stays empty, so saving
             ' without an upload keeps no image.
             If .ThumbImage = "" Then
-                imgThumbnail.ImageUrl = ConfigurationManager.AppSettings("BaseHref") & "Images/noimage.png"
+                imgThumbnail.ImageUrl = ConfigurationManager.AppSettings("BaseHref") & "images/noimage.png"
             Else
                 Dim strPath As String = ConfigurationManager.AppSettings("UploadFileURL") & "images/"
                 imgThumbnail.ImageUrl = strPath & .ThumbImage
