@@ -7,3 +7,9 @@ function selectpopulate(id, hint) {
     var box = document.getElementById(id);
     if (box && box.value === '') { box.value = hint; }
 }
+// Mono renders a disabled ImageButton (the list pagers) with the aspNetDisabled class but no
+// disabled attribute, so it would still post back; disable it here.
+document.addEventListener('DOMContentLoaded', function () {
+    var inputs = document.querySelectorAll('input.aspNetDisabled');
+    for (var i = 0; i < inputs.length; i++) { inputs[i].disabled = true; }
+});
