@@ -19,7 +19,7 @@ Partial Class CategoryListControl
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'DETERMINE PARENT CATEGORY
-        If Request.QueryString("cid") = "" Or Request.QueryString("cid") = 0 Then
+        If Request.QueryString("cid") = "" OrElse Request.QueryString("cid") = 0 Then
 
             WHEREClause = strWHEREClause & " AND ParentCategoryID = 0" & Me.ViewState("WHEREClause")
             hypParentCategory.Visible = False
@@ -102,7 +102,7 @@ Partial Class CategoryListControl
 
             sTMP &= "<a class=""alink " & sCURRENT & """ "
 
-            sTMP &= "href=""list.aspx?id=" & index & """>" & index & "</a>"
+            sTMP &= "href=""list.aspx?cid=" & Request.QueryString("cid") & "&amp;id=" & index & """>" & index & "</a>"
 
         Next
 

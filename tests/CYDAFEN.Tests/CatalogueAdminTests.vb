@@ -168,16 +168,16 @@ Public Class CatalogueAdminTests
     End Sub
 
     <Fact>
-    Public Sub CategoryPageLinksChangeThePage()
+    Public Sub CategoryPageLinksChangeThePageWithinItsLevel()
         Dim b As Browser = Browser.AdminLogin()
-        Dim pageTwo As New Regex("<a class=""alink [^""]*"" href=""([^""]+)"">2</a>")
+        Dim parent As String = AddCategory(b, "", Unique("Parent"))
         For i As Integer = 1 To 21
-            b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx")
-            If pageTwo.IsMatch(b.Html) Then Exit For
-            AddCategory(b, "", Unique("Filler"))
+            AddCategory(b, parent, Unique("Child"))
         Next
-        b.Open(pageTwo.Match(b.Html).Groups(1).Value)
-        Assert.Matches("Page 2 of \d+", b.Text)
+        b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx?cid=" & parent)
+        b.Open(HttpUtility.HtmlDecode(Regex.Match(b.Html, "<a class=""alink [^""]*"" href=""([^""]+)"">2</a>").Groups(1).Value))
+        Assert.Contains("Page 2 of 2", b.Text)
+        Assert.Contains("Up one level", b.Text)
     End Sub
 
     <Fact>
