@@ -111,10 +111,7 @@ CREATE OR REPLACE PROCEDURE MainAdminNews_CategoryINSERT(
   IN NewsID INT, IN CategoryID INT, IN ParentCategoryID INT)
 BEGIN
   INSERT INTO MainNews_Category (NewsID, CategoryID, ParentCategoryID)
-  SELECT NewsID, CategoryID, IFNULL(ParentCategoryID, 0) FROM DUAL
-   WHERE NOT EXISTS (SELECT 1 FROM MainNews_Category AS l
-                      WHERE l.NewsID = NewsID AND l.CategoryID = CategoryID
-                        AND l.ParentCategoryID = IFNULL(ParentCategoryID, 0));
+  VALUES (NewsID, CategoryID, ParentCategoryID);
 END //
 
 CREATE OR REPLACE PROCEDURE MainAdminNews_CategoryGetSelected(
@@ -135,10 +132,7 @@ CREATE OR REPLACE PROCEDURE MainAdminCaseStudy_CategoryINSERT(
   IN CaseStudyID INT, IN CategoryID INT, IN ParentCategoryID INT)
 BEGIN
   INSERT INTO MainCaseStudy_Category (CaseStudyID, CategoryID, ParentCategoryID)
-  SELECT CaseStudyID, CategoryID, IFNULL(ParentCategoryID, 0) FROM DUAL
-   WHERE NOT EXISTS (SELECT 1 FROM MainCaseStudy_Category AS l
-                      WHERE l.CaseStudyID = CaseStudyID AND l.CategoryID = CategoryID
-                        AND l.ParentCategoryID = IFNULL(ParentCategoryID, 0));
+  VALUES (CaseStudyID, CategoryID, ParentCategoryID);
 END //
 
 CREATE OR REPLACE PROCEDURE MainAdminCaseStudy_CategoryGetSelected(
@@ -283,10 +277,7 @@ CREATE OR REPLACE PROCEDURE MainAdminNews_ProductINSERT(
   IN NewsID INT, IN ProductID INT, IN CategoryID INT)
 BEGIN
   INSERT INTO MainNews_Product (NewsID, ProductID, CategoryID)
-  SELECT NewsID, ProductID, IFNULL(CategoryID, 0) FROM DUAL
-   WHERE NOT EXISTS (SELECT 1 FROM MainNews_Product AS l
-                      WHERE l.NewsID = NewsID AND l.ProductID = ProductID
-                        AND l.CategoryID = IFNULL(CategoryID, 0));
+  VALUES (NewsID, ProductID, CategoryID);
 END //
 
 CREATE OR REPLACE PROCEDURE MainAdminNews_ProductGetSelected(IN NewsID INT, IN CategoryID INT)
@@ -306,10 +297,7 @@ CREATE OR REPLACE PROCEDURE MainAdminCaseStudy_ProductINSERT(
   IN CaseStudyID INT, IN ProductID INT, IN CategoryID INT)
 BEGIN
   INSERT INTO MainCaseStudy_Product (CaseStudyID, ProductID, CategoryID)
-  SELECT CaseStudyID, ProductID, IFNULL(CategoryID, 0) FROM DUAL
-   WHERE NOT EXISTS (SELECT 1 FROM MainCaseStudy_Product AS l
-                      WHERE l.CaseStudyID = CaseStudyID AND l.ProductID = ProductID
-                        AND l.CategoryID = IFNULL(CategoryID, 0));
+  VALUES (CaseStudyID, ProductID, CategoryID);
 END //
 
 CREATE OR REPLACE PROCEDURE MainAdminCaseStudy_ProductGetSelected(
