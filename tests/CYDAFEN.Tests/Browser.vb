@@ -184,6 +184,20 @@ End Class
 
 Public Module Form
 
+    ''' <summary>A 1x1 PNG in a temporary file, to upload.</summary>
+    Public ReadOnly Png As String = WritePng()
+
+    Private Function WritePng() As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "cydafen-thumb.png")
+        File.WriteAllBytes(path, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR42mP8/5+hHgAHggJ/PchI7wAAAABJRU5ErkJggg=="))
+        Return path
+    End Function
+
+    ''' <summary>A name no earlier run has used: the prefix and eight hex digits.</summary>
+    Public Function Unique(prefix As String) As String
+        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
     ''' <summary>Form values from name/value pairs: Fields("txtName", "x", "chkActive", "on").</summary>
     Public Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)

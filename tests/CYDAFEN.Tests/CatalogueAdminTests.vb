@@ -6,18 +6,6 @@ Imports Xunit
 ''' <summary>Categories and products in the admin site (A4, A5, A6, A13, A14, A15).</summary>
 Public Class CatalogueAdminTests
 
-    Private Shared ReadOnly Png As String = TinyPng()
-
-    Private Shared Function TinyPng() As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "cydafen-thumb.png")
-        File.WriteAllBytes(path, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR42mP8/5+hHgAHggJ/PchI7wAAAABJRU5ErkJggg=="))
-        Return path
-    End Function
-
-    Private Shared Function Unique(name As String) As String
-        Return name & " " & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     ''' <summary>Adds a category through the "add" link of the list at level cid (the form always posts a file); returns its id.</summary>
     Private Shared Function AddCategory(b As Browser, cid As String, name As String, Optional active As Boolean = True) As String
         b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx" & If(cid = "", "", "?cid=" & cid))

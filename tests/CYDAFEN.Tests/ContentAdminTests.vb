@@ -6,12 +6,6 @@ Imports Xunit
 ''' <summary>Case studies, testimonials and news in the admin site (A7-A12, A26).</summary>
 Public Class ContentAdminTests
 
-    Private Shared ReadOnly Png As Byte() = Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR4nGP4DwQACfsD/Z8fLAAAAAAASUVORK5CYII=")
-
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & " " & Guid.NewGuid().ToString("N").Substring(0, 10)
-    End Function
-
     ''' <summary>A date (dd/MM/yyyy) no other test run is likely to use, to find one run's testimonials.</summary>
     Private Shared Function UniqueDay() As String
         Return New DateTime(2100, 1, 1).AddDays(New Random(Guid.NewGuid().GetHashCode()).Next(2500000)).ToString("dd/MM/yyyy")
@@ -212,12 +206,10 @@ Public Class ContentAdminTests
     Public Sub NewsIsListedAddedAndEditedInTwoStepsAndTheFeedIsRewritten()
         Dim b As Browser = Browser.AdminLogin()
         Dim headline As String = Unique("News")
-        Dim image As String = Path.GetTempFileName() & ".png"
-        File.WriteAllBytes(image, Png)
         b.Open(Browser.AdminUrl & "NewsAdmin/list.aspx")
         b.Open("edit.aspx?id=0")
         b.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtDate", "03/02/2025", "txtNewsSummary", "<p>In short</p>",
-                                       "txtNewstext", "<p>In full</p>", "filThumbnail", "file:" & image, "chkRemoveMainImage", "on", "chkActive", "on"))
+                                       "txtNewstext", "<p>In full</p>", "filThumbnail", "file:" & Png, "chkRemoveMainImage", "on", "chkActive", "on"))
         Assert.EndsWith("/NewsAdmin/edit2.aspx", b.Url.AbsolutePath)
         Dim newsId As String = Id(b)
         Assert.Equal("/NewsAdmin/edit.aspx?id=" & newsId, LinkTarget(b, "btnBack"))

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Text.RegularExpressions
 Imports System.Web
 Imports Xunit
@@ -109,9 +108,7 @@ Public Class PublicSiteDataTests
         admin.Submit("btnSaveNext", Fields("txtTestimonial", "Quote " & tag, "txtTestimonialSignature", "Signed " & tag))
         admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
         AddCaseStudy(admin, "Side case " & tag)
-        Dim png As String = Path.Combine(Path.GetTempPath(), tag & ".png")
-        File.WriteAllBytes(png, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR42mNkYPhfDwAChwGA60e6kgAAAABJRU5ErkJggg=="))
-        AddNews(admin, "Side news " & tag, png)
+        AddNews(admin, "Side news " & tag, Png)
 
         Dim b As New Browser()
         b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")

@@ -4,10 +4,6 @@ Imports Xunit
 ''' <summary>Users, enquiries, messages, values, sub pages, main pages and newsletter recipients (A16-A25, A27, A28).</summary>
 Public Class SiteAdminTests
 
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & DateTime.Now.Ticks.ToString("x")
-    End Function
-
     ''' <summary>Adds a user through the admin and returns its id, read from the searched list.</summary>
     Private Shared Function AddUser(b As Browser, name As String, Optional type As String = "0") As String
         b.Open(Browser.AdminUrl & "UserAdmin/List.aspx")
@@ -33,7 +29,7 @@ Public Class SiteAdminTests
     ''' <summary>A file to upload: a 1x1 PNG, or text under the given extension.</summary>
     Private Shared Function TempFile(extension As String) As String
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("upload") & extension)
-        IO.File.WriteAllBytes(path, Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAQAAAC1HAwCAAAAC0lEQVR42mNkYAAAAAYAAjCB0C8AAAAASUVORK5CYII="))
+        IO.File.Copy(Png, path)
         Return "file:" & path
     End Function
 
