@@ -36,7 +36,7 @@
                         <td><%# Eval("CountOfSubs") %></td>
                         <td><%# Eval("Active") %></td>
                         <td><a href="Edit.aspx?id=<%# Eval("CategoryID") %>&amp;cid=<%# Eval("ParentCategoryID") %>">edit</a>
-                            <a href="Delete.aspx?id=<%# Eval("CategoryID") %>&amp;idtext=<%# Eval("CategoryName") %>&amp;cid=<%# Eval("ParentCategoryID") %>">delete</a>
+                            <a href="Delete.aspx?id=<%# Eval("CategoryID") %>&amp;idtext=<%# Server.UrlEncode(Eval("CategoryName", "{0}")) %>&amp;cid=<%# Eval("ParentCategoryID") %>">delete</a>
                             <a href="../ProductAdmin/list.aspx?cid=<%# Eval("CategoryID") %>">products</a></td>
                     </tr>
                 </ItemTemplate>

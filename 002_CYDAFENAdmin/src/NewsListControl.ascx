@@ -40,7 +40,7 @@
                         <td><%# Eval("ThumbImage") %></td>
                         <td><%# Eval("MainImage") %></td>
                         <td><%# Eval("Active") %></td>
-                        <td><a href="Delete.aspx?id=<%# Eval("NewsID") %>&amp;idtext=<%# Eval("NewsHeadline") %>">delete</a></td>
+                        <td><a href="Delete.aspx?id=<%# Eval("NewsID") %>&amp;idtext=<%# Server.UrlEncode(Eval("NewsHeadline", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

@@ -23,7 +23,7 @@
                         <td><a href="edit1.aspx?id=<%# Eval("ProductID") %>"><%# Eval("ProductName") %></a></td>
                         <td><%# Eval("ProductDesc3") %></td>
                         <td><%# Eval("Active") %></td>
-                        <td><a href="Delete.aspx?id=<%# Eval("ProductID") %>&amp;idtext=<%# Eval("ProductName") %>">delete</a></td>
+                        <td><a href="Delete.aspx?id=<%# Eval("ProductID") %>&amp;idtext=<%# Server.UrlEncode(Eval("ProductName", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

@@ -51,13 +51,6 @@ Partial Public Class ProductListControl
 
         WHEREClause = BuildWhereClause(CStr(ViewState("SearchText")), ViewState("ConsultantID"))
 
-        If Request.QueryString("cid") <> "" Then
-            Dim intCategoryID As Integer
-            If Integer.TryParse(Request.QueryString("cid"), intCategoryID) Then
-                WHEREClause &= " AND MainProduct_Category.CategoryID = " & intCategoryID
-            End If
-        End If
-
         LoadData()
 
     End Sub
@@ -110,7 +103,7 @@ Partial Public Class ProductListControl
                 Dim selectedString As String = ""
 
                 If i - 1 = pds.CurrentPageIndex Then selectedString = "selected"
-                strSelectedNumbers &= "<a class=""alink " & selectedString & """ href=""list.aspx?pageid=" & i & """>" & i & "</a>"
+                strSelectedNumbers &= "<a class=""alink " & selectedString & """ href=""list.aspx?cid=" & Request.QueryString("cid") & "&amp;pageid=" & i & """>" & i & "</a>"
             Next
 
             divPageIndicator.InnerHtml = strSelectedNumbers
@@ -148,6 +141,13 @@ Partial Public Class ProductListControl
 
         If TypeOf objConsultantID Is Integer Then
             strWhere &= " AND mainproduct.ConsultantID  = " & CInt(objConsultantID)
+        End If
+
+        If Request.QueryString("cid") <> "" Then
+            Dim intCategoryID As Integer
+            If Integer.TryParse(Request.QueryString("cid"), intCategoryID) Then
+                strWhere &= " AND MainProduct_Category.CategoryID = " & intCategoryID
+            End If
         End If
 
         Return strWhere

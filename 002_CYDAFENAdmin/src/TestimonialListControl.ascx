@@ -33,7 +33,7 @@
                         <td><%# Eval("Testimonial") %> <%# Eval("TestimonialSignature") %></td>
                         <td><%# Eval("CaseStudyDate") %></td>
                         <td><%# Eval("Active") %></td>
-                        <td><a href="Delete.aspx?id=<%# Eval("CaseStudyID") %>&amp;idtext=<%# Eval("CaseStudyHeadline") %>">delete</a></td>
+                        <td><a href="Delete.aspx?id=<%# Eval("CaseStudyID") %>&amp;idtext=<%# Server.UrlEncode(Eval("CaseStudyHeadline", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

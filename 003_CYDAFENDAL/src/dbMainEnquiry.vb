@@ -65,6 +65,7 @@ Public Class dbMainEnquiry
                         .EnquiryEmail = Convert.ToString(dr("EnquiryEmail"))
                         .EnquiryMessage = Convert.ToString(dr("EnquiryMessage"))
                         .CreatedDate = Convert.ToString(dr("CreatedDate"))
+                        .EnquiryStatus = Convert.ToString(dr("EnquiryStatus"))
                     End With
 
                     listItems.Add(dataItem)

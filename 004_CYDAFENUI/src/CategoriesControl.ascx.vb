@@ -33,6 +33,14 @@ Partial Public Class CategoriesControl
             arrProducts = GetAllProducts(intCatID)
             rptProducts.DataSource = arrProducts
             rptProducts.DataBind()
+            ' Each active sub-category links to its catalogue page, under the category shown here.
+            For Each objSubCat As entmainCategory In GetAll(intCatID)
+                Dim hplSubCat As New HyperLink
+                hplSubCat.NavigateUrl = "~/Catalogue.aspx?catid=" & objSubCat.CategoryID & "&cid=" & intCatID
+                hplSubCat.Text = objSubCat.CategoryName
+                pnlSubCategories.Controls.Add(hplSubCat)
+                pnlSubCategories.Controls.Add(New System.Web.UI.LiteralControl("<br />"))
+            Next
             ' Appends to the markup's NavigateUrl. For example, category 12 adds
             ' "?cid=12&cat=&pid=".
             hplContactUs.NavigateUrl &= "?cid=" & objCat.CategoryID.ToString & "&cat=&pid="

@@ -53,8 +53,7 @@ Public Class UserPageDrarania
 
                 Dim hpl As HyperLink
                 hpl = hplContactUs
-                ' This page passes the page id as cid, where UserPage uses id.
-                hpl.NavigateUrl &= "?cid=" & enUserPage.PageID.ToString
+                hpl.NavigateUrl &= "?cid=" & enUserPage.CategoryID.ToString
                 hpl = hplContactUs
                 hpl.Text &= " " & enUserPage.PageTitle
 

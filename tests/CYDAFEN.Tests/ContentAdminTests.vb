@@ -97,7 +97,10 @@ Public Class ContentAdminTests
 
         Dim feed As String = New Browser().Open(Browser.SiteUrl & "rss/casestudies.xml").Html
         Assert.Contains("<title>" & edited & "</title>", feed)
-        Assert.Contains("CaseStudyArticle.aspx?id=" & caseId & "<", feed)
+        Dim item As Match = Regex.Match(feed, "<link>([^<]*)</link>\s*<guid>" & caseId & "</guid>\s*<pubDate>([^<]*)</pubDate>")
+        Assert.EndsWith("CaseStudyArticle.aspx?cst=3&amp;id=" & caseId, item.Groups(1).Value)
+        Assert.EndsWith(" 2025 00:00:00 GMT", item.Groups(2).Value)
+        Assert.Contains("labelPageTitle"">" & edited & "</span>", New Browser().Open(HttpUtility.HtmlDecode(item.Groups(1).Value)).Html)
     End Sub
 
     <Fact>

@@ -51,6 +51,14 @@ Public Class PublicSiteDataTests
         Assert.Contains("contactusAddressList.aspx?cid=" & catId & "&amp;pid=" & productId, b.Html)
         Follow(b, cat)
         Assert.Contains("lblCatPageTitle"">" & cat & "</span>", b.Html)
+
+        admin.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=0&cid=" & catId)
+        admin.Submit("btnSave", Fields("txtName", "Sub" & tag, "chkActive", "on"))
+        b.Open(Browser.SiteUrl & "solutions/CYDAFEN-" & cat & "-" & catId)
+        Follow(b, "Sub" & tag)
+        Assert.Equal("/Catalogue.aspx", b.Url.AbsolutePath)
+        Assert.Contains("lblCatPageTitle"">Sub" & tag & "</span>", b.Html)
+        Assert.Contains("contactusAddressList.aspx?cid=" & catId & "&amp;catid=", b.Html)
     End Sub
 
     <Fact>
@@ -65,6 +73,8 @@ Public Class PublicSiteDataTests
         Follow(b, title)
         Assert.Contains("labelPageTitle"">" & title & "</span>", b.Html)
         Assert.Contains("Body of " & title, b.Text)
+        Assert.Contains("href=""contactusAddressList.aspx?cid=4"">Contact us about " & title, b.Html)
+        b.Open(Browser.SiteUrl & "solutions/Drarania-" & HttpUtility.ParseQueryString(b.Url.Query)("id"))
         Assert.Contains("href=""contactusAddressList.aspx?cid=4"">Contact us about " & title, b.Html)
     End Sub
 
