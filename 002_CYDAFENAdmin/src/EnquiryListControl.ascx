@@ -28,7 +28,7 @@
                         <td><%# Eval("EnquiryTelephone") %></td>
                         <td><%# Eval("CreatedDate") %></td>
                         <td><%# Eval("EnquiryStatus") %></td>
-                        <td><a href="delete.aspx?id=<%# Eval("EnquiryID") %>&amp;idtext=<%# Eval("EnquiryName") %>">delete</a></td>
+                        <td><a href="delete.aspx?id=<%# Eval("EnquiryID") %>&amp;idtext=<%# Server.UrlEncode(Eval("EnquiryName", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

@@ -198,7 +198,7 @@ Partial Public Class ProductListControl
     End Sub
 
     Sub btnSearchClear_Click() Handles btnSearchClear.Click
-        WHEREClause = ""
+        WHEREClause = BuildWhereClause("", Nothing)
         ViewState.Remove("SearchText")
         ViewState.Remove("ConsultantID")
 

@@ -43,7 +43,7 @@
                         <td><%# Eval("LastLogin") %></td>
                         <td><%# Eval("TextDisplay") %></td>
                         <td><%# Eval("Active") %></td>
-                        <td><a href="Delete.aspx?id=<%# Eval("LoginID") %>&amp;idtext=<%# Eval("LoginName") %>">delete</a></td>
+                        <td><a href="Delete.aspx?id=<%# Eval("LoginID") %>&amp;idtext=<%# Server.UrlEncode(Eval("LoginName", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

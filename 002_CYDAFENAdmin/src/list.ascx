@@ -20,7 +20,7 @@
                     <tr>
                         <td><a href="edit.aspx?id=<%# Eval("NLRID") %>"><%# Eval("RecipientEmail") %></a></td>
                         <td><%# Eval("CreatedDate") %></td>
-                        <td><a href="Delete.aspx?id=<%# Eval("NLRID") %>&amp;idtext=<%# Eval("RecipientEmail") %>">delete</a></td>
+                        <td><a href="Delete.aspx?id=<%# Eval("NLRID") %>&amp;idtext=<%# Server.UrlEncode(Eval("RecipientEmail", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

@@ -19,7 +19,7 @@
                     <tr>
                         <td><a href="userPageedit.aspx?id=<%# Eval("PageID") %>"><%# Eval("PageTitle") %></a></td>
                         <td><%# Eval("Active") %></td>
-                        <td><a href="userPageDelete.aspx?id=<%# Eval("PageID") %>&amp;idtext=<%# Eval("PageTitle") %>">delete</a></td>
+                        <td><a href="userPageDelete.aspx?id=<%# Eval("PageID") %>&amp;idtext=<%# Server.UrlEncode(Eval("PageTitle", "{0}")) %>">delete</a></td>
                     </tr>
                 </ItemTemplate>
             </asp:Repeater>

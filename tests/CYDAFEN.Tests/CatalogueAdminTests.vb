@@ -96,6 +96,8 @@ Public Class CatalogueAdminTests
         Assert.Equal(inside & " 1 delete", Rows(b))
         Search(b, outside)
         Assert.Equal("", Rows(b))
+        b.Submit("btnSearchClear")
+        Assert.Equal(inside & " 1 delete", Rows(b))
         b.Open(HttpUtility.HtmlDecode(Regex.Match(b.Html, "<a class=""alink [^""]*"" href=""([^""]+)"">1</a>").Groups(1).Value))
         Assert.Equal(inside & " 1 delete", Rows(b))
         b.Open("list.aspx")

@@ -122,7 +122,7 @@ Public Class SiteAdminTests
         ContactAndNewsletterTests.SendEnquiry(name)
         Dim b As Browser = Browser.AdminLogin()
         b.Open(Browser.AdminUrl & "EnquiryAdmin/list.aspx")
-        b.Open(Regex.Match(b.Html, "href=""(delete\.aspx\?id=\d+&amp;idtext=" & name & ")""").Groups(1).Value.Replace("&amp;", "&"))
+        b.Open(Regex.Match(b.Html, "href=""(delete\.aspx\?id=\d+&amp;idtext=" & Regex.Escape(System.Web.HttpUtility.UrlEncode(name)) & ")""").Groups(1).Value.Replace("&amp;", "&"))
         Assert.Contains(name, b.Text)
         b.Submit("btnDelete")
         Assert.EndsWith("/EnquiryAdmin/list.aspx", b.Url.AbsolutePath)
