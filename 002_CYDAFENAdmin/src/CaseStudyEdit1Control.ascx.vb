@@ -88,8 +88,8 @@ Partial Class CaseStudyEdit1Control
         Dim sum As String = txtCaseStudySummary.Value.ToString
         Dim categoryID As Integer
 
-        'check summary string is not blank
-        If (Len(sum) <= 0) Then
+        'check summary string is not blank, empty paragraph tags included
+        If (Len(Replace(Replace(sum, "<p>", ""), "</p>", "")) <= 0) Then
             CustomValidator1.IsValid = False
             CustomValidator1.ErrorMessage = "Case study summary - can not be blank"
             Exit Sub

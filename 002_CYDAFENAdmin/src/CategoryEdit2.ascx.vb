@@ -8,7 +8,7 @@ Public Class CategoryEdit2Control
     If Not IsPostBack Then
       ' An id of 0 or no id means a new category, so Delete is hidden; with no cid the parent is
       ' the top level (0), otherwise it comes from "cid".
-      If Request.QueryString("id") = 0 Or Request.QueryString("id") = "" Then
+      If Request.QueryString("id") = "" OrElse Request.QueryString("id") = 0 Then
         btnDelete.Visible = False
         If Request.QueryString("cid") = "" Then
           txtParentCategory.Value = 0

@@ -17,7 +17,7 @@ Partial Class CategoryEditControl
             ' value that is not in the list throws.
             Populateddl()
             ' An id of 0 or an empty id starts a new category, so there is nothing to delete yet.
-            If Request.QueryString("id") = 0 OrElse Request.QueryString("id") = "" Then
+            If Request.QueryString("id") = "" OrElse Request.QueryString("id") = 0 Then
                 txtHiddenStyleID.Value = 0
                 btnDelete.Visible = False
                 'default text for drop down list
@@ -25,7 +25,7 @@ Partial Class CategoryEditControl
                     txtParentCategory.Value = 0
                 Else
                     txtParentCategory.Value = Request.QueryString("cid")
-                    ddlCategories.SelectedValue = Request.QueryString("cid")
+                    If ddlCategories.Items.FindByValue(Request.QueryString("cid")) IsNot Nothing Then ddlCategories.SelectedValue = Request.QueryString("cid")
                 End If
             Else
                 btnDelete.Visible = True
@@ -67,11 +67,12 @@ Partial Class CategoryEditControl
                 txtHiddenStyleID.Value = 0
             End If
 
-            ' A top-level category selects itself in the list, and a child selects its parent.
+            ' A top-level category selects itself in the list, and a child selects its parent; an
+            ' inactive one is not in the list and selects nothing.
             If .ParentCategoryID = 0 Then
-                ddlCategories.SelectedValue = .CategoryID
+                If ddlCategories.Items.FindByValue(.CategoryID) IsNot Nothing Then ddlCategories.SelectedValue = .CategoryID
             Else
-                ddlCategories.SelectedValue = .ParentCategoryID
+                If ddlCategories.Items.FindByValue(.ParentCategoryID) IsNot Nothing Then ddlCategories.SelectedValue = .ParentCategoryID
             End If
 
             ' With no thumbnail a placeholder is shown and the hidden field stays empty, so saving

@@ -4,6 +4,7 @@ Imports System.Web.UI.WebControls
 
 Partial Class EnquiryListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     'Misc
     Private clsMisc As New CYDAFEN.DAL.miscFunctionsFormatString
@@ -97,7 +98,7 @@ Partial Class EnquiryListControl
             intEndPage = objPage.PageCount
         Else
             If intEndPage < 5 Then
-                intEndPage = 5
+                intEndPage = Math.Min(5, objPage.PageCount)
             End If
         End If
         Dim strHTML As String = ""
@@ -106,9 +107,8 @@ Partial Class EnquiryListControl
             If (i - 1) = objPage.CurrentPageIndex Then
                 strSelected = "selected"
             End If
-            ' These links are plain GET requests, so they do not carry the ViewState search or
-            ' sort.
-            strHTML &= "<a class=""alink " & strSelected & """ href=""list.aspx?pageid=" & i & """>" & i & "</a>"
+            ' These links post back, so the ViewState search and sort carry over.
+            strHTML &= "<a class=""alink " & strSelected & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
         Next
         divPageIndicator.InnerHtml = strHTML
 
@@ -187,6 +187,8 @@ Partial Class EnquiryListControl
         ViewState.Remove("SearchDateFrom")
         ViewState.Remove("SearchDateTo")
         ORDERBYClause = " ORDER BY EnquiryName ASC "
+        ViewState("OrderByColumn") = 1
+        ViewState("OrderByAsc") = True
         txtSearchName.Text = ""
         txtSearchDateFrom.Text = ""
         txtSearchDateTo.Text = ""
@@ -231,6 +233,14 @@ Partial Class EnquiryListControl
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         ' Relies on TotalPageCount set by Page_Load's LoadData in this request.
         CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+
+    ''' <summary>
+    ''' A page-number link posts back with its 1-based page number.
+    ''' </summary>
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

@@ -4,6 +4,7 @@ Imports System.Web.UI.WebControls
 
 Partial Class CategoryListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     Private clsMisc As New miscFunctions
 
@@ -21,14 +22,14 @@ Partial Class CategoryListControl
         'DETERMINE PARENT CATEGORY
         If Request.QueryString("cid") = "" OrElse Request.QueryString("cid") = 0 Then
 
-            WHEREClause = strWHEREClause & " AND ParentCategoryID = 0" & Me.ViewState("WHEREClause")
+            WHEREClause = strWHEREClause & " AND ParentCategoryID = 0"
             hypParentCategory.Visible = False
 
             Me.ViewState("BreadCrumbLevel") = 1
 
         Else 'not 0
 
-            WHEREClause = strWHEREClause & " AND ParentCategoryID = " & CInt(Request.QueryString("cid")).ToString() & Me.ViewState("WHEREClause")
+            WHEREClause = strWHEREClause & " AND ParentCategoryID = " & CInt(Request.QueryString("cid")).ToString()
             hypParentCategory.Visible = True
 
             Me.ViewState("BreadCrumbLevel") = Me.ViewState("BreadCrumbLevel") + 1
@@ -46,8 +47,9 @@ Partial Class CategoryListControl
             If ORDERBYClause = "" Then ORDERBYClause = " ORDER BY CategoryName ASC"
         End If
 
+        ' A saved search narrows the current level.
         If Me.ViewState("WHEREClause") <> "" Then
-            WHEREClause = Me.ViewState("WHEREClause")
+            WHEREClause &= Me.ViewState("WHEREClause")
         End If
 
         LoadData()
@@ -89,7 +91,7 @@ Partial Class CategoryListControl
         intEnd = CInt(pds.CurrentPageIndex + 3)
 
         If (pds.CurrentPageIndex + 3) >= pds.PageCount Then : intEnd = CInt(pds.PageCount)
-        ElseIf intEnd < 5 Then : intEnd = 5
+        ElseIf intEnd < 5 Then : intEnd = Math.Min(5, pds.PageCount)
         End If
 
         Dim sTMP As String = ""
@@ -102,7 +104,7 @@ Partial Class CategoryListControl
 
             sTMP &= "<a class=""alink " & sCURRENT & """ "
 
-            sTMP &= "href=""list.aspx?cid=" & Request.QueryString("cid") & "&amp;id=" & index & """>" & index & "</a>"
+            sTMP &= "href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(index)) & """>" & index & "</a>"
 
         Next
 
@@ -163,7 +165,8 @@ Partial Class CategoryListControl
         If radActive.SelectedValue = "1" Then strTMP += " AND Active = 1"
         If radActive.SelectedValue = "2" Then strTMP += " AND Active = 0"
 
-        WHEREClause = strTMP
+        ' Emptied so that GetAll rebuilds it from the parent category and the search saved here.
+        WHEREClause = ""
         Me.ViewState.Add("WHEREClause", strTMP)
 
         'get all the results but only display a few based on the mode and paging state
@@ -178,6 +181,7 @@ Partial Class CategoryListControl
         WHEREClause = ""
         Me.ViewState("WHEREClause") = ""
         ORDERBYClause = " ORDER BY CategoryName ASC "
+        Me.ViewState("ORDERBYClause") = ORDERBYClause
 
         txtSearchName.Text = ""
         radActive.SelectedValue = "3"
@@ -230,6 +234,12 @@ Partial Class CategoryListControl
 
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         CurrentPage = Me.TotalPageCount - 1
+        LoadData()
+    End Sub
+
+    'PAGE NUMBER LINKS POST BACK WITH THEIR 1-BASED PAGE NUMBER
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

@@ -35,7 +35,7 @@ Partial Public Class NLEditControl
         Dim objdbs As New CYDAFEN.DAL.dbMainNLR
 
         ' r=e makes the delete screen's Back button return here.
-        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & txtEmail.Text & "&r=e")
+        Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtEmail.Text) & "&r=e")
     End Sub
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Dim strResult As Integer

@@ -5,6 +5,7 @@ Imports CYDAFEN.DAL
 
 Partial Public Class NewsListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     Private clsMisc As New miscFunctionsFormatString()
     Private strWHEREClause As String = "" : Private strORDERBYClause As String = ""
@@ -77,7 +78,7 @@ Partial Public Class NewsListControl
         If pds.CurrentPageIndex + 3 >= pds.PageCount Then
             displayUpperPageCount = pds.PageCount
         Else
-            If displayUpperPageCount < m_PAGESIZE Then displayUpperPageCount = m_PAGESIZE
+            If displayUpperPageCount < m_PAGESIZE Then displayUpperPageCount = Math.Min(m_PAGESIZE, pds.PageCount)
         End If
 
         'Creates a List of link pages to be displayed
@@ -88,7 +89,7 @@ Partial Public Class NewsListControl
             Dim pageClass As String = ""
 
             If cnt - 1 = pds.CurrentPageIndex Then pageClass = "selected"
-            sbPageList &= "<a class=""alink " & pageClass & """ href=""list.aspx?pageid=" & cnt & """>" & cnt & "</a>"
+            sbPageList &= "<a class=""alink " & pageClass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(cnt)) & """>" & cnt & "</a>"
         Next
 
         divPageIndicator.InnerHtml = sbPageList
@@ -138,6 +139,7 @@ Partial Public Class NewsListControl
         ViewState("WHEREClause") = ""
 
         ORDERBYClause = " ORDER BY NewsHeadline ASC "
+        ViewState("ORDERBYClause") = "1,a"
 
         txtSearchHeadline.Text = ""
         txtSearchSummary.Text = ""
@@ -211,6 +213,12 @@ Partial Public Class NewsListControl
     End Sub
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+
+    'A page-number link posts back with its 1-based page number, keeping the search and sort
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

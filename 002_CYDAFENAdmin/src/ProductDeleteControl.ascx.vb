@@ -14,7 +14,7 @@ Public Class ProductDeleteControl
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsPostBack Then
             txtID.Value = Request.QueryString("id")
-            lblName.Text = Request.QueryString("idtext")
+            lblName.Text = Server.HtmlEncode(Request.QueryString("idtext"))
         End If
 
         If Request.QueryString("type") = "C" Then

@@ -21,6 +21,7 @@ Imports CYDAFEN.Entities.entPhoto_Consultant
 
 Partial Public Class ProductListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
 #Region " VARIABLES "
     Dim clsMisc As New miscFunctions
@@ -94,7 +95,7 @@ Partial Public Class ProductListControl
             If pds.CurrentPageIndex + 3 >= pds.PageCount Then
                 endAt = pds.PageCount
             ElseIf endAt < 5 Then
-                endAt = 5
+                endAt = Math.Min(5, pds.PageCount)
             End If
 
             ' write selected number linkbuttons
@@ -103,7 +104,7 @@ Partial Public Class ProductListControl
                 Dim selectedString As String = ""
 
                 If i - 1 = pds.CurrentPageIndex Then selectedString = "selected"
-                strSelectedNumbers &= "<a class=""alink " & selectedString & """ href=""list.aspx?cid=" & Request.QueryString("cid") & "&amp;pageid=" & i & """>" & i & "</a>"
+                strSelectedNumbers &= "<a class=""alink " & selectedString & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
             Next
 
             divPageIndicator.InnerHtml = strSelectedNumbers
@@ -203,6 +204,8 @@ Partial Public Class ProductListControl
         ViewState.Remove("ConsultantID")
 
         ORDERBYClause = " ORDER BY ProductName ASC "
+        ViewState("OrderByColumn") = 5
+        ViewState("OrderByAsc") = True
 
         txtSearchName.Text = ""
 
@@ -254,6 +257,11 @@ Partial Public Class ProductListControl
     End Sub
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btnLast.Click
         CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+    ' A page-number link posts back with its 1-based page number, keeping the search and sort
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
     Private Property CurrentPage() As Integer

@@ -86,7 +86,8 @@ Partial Public Class SelectorBoxCategory
                             objItemUnder.Text = Replace(objEntMain.CategoryName, Chr(187), "")
                             objItemUnder.Attributes.CssStyle.Add("font-style", "italic")
                             objItemUnder.Attributes.CssStyle.Add("font-weight", "bold")
-                            lstSelected.Items.Add(objItemUnder)
+                            ' A main category already on the right from an earlier click is not added again.
+                            If lstSelected.Items.FindByValue(objItemUnder.Value) Is Nothing Then lstSelected.Items.Add(objItemUnder)
                             tmpInt = CInt(strTmpValue)
                         End If
                     Else
@@ -143,9 +144,10 @@ Partial Public Class SelectorBoxCategory
 
 
             If item.Selected Then
-                ' A selected main category is dropped from the right list and never returns to the
-                ' left. Removing a sub category leaves its main category selected.
-                If Not ia = 0 Then
+                ' A selected main category returns to the left unless it is still there (it stays
+                ' on the left when a sub category added it). Removing a sub category leaves its main
+                ' category selected.
+                If Not ia = 0 OrElse lstChoices.Items.FindByValue(item.Value) Is Nothing Then
                     lstChoices.Items.Add(item)
                 End If
                 lstSelected.Items.Remove(item)

@@ -2,6 +2,7 @@ Imports System.Web.UI.WebControls
 
 Public Partial Class TestimonialListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 #Region "Constants"
 
     Private Const m_DISPLAYEDROWS As Integer = 20
@@ -83,7 +84,7 @@ Public Partial Class TestimonialListControl
         If pds.CurrentPageIndex + 3 >= pds.PageCount Then
             EndPage = pds.PageCount
         Else
-            If EndPage < m_PAGESIZE Then EndPage = m_PAGESIZE
+            If EndPage < m_PAGESIZE Then EndPage = Math.Min(m_PAGESIZE, pds.PageCount)
         End If
 
         Dim strPageNav As String = ""
@@ -92,7 +93,7 @@ Public Partial Class TestimonialListControl
             If i - 1 = pds.CurrentPageIndex Then
                 strSelected = "selected"
             End If
-            strPageNav &= "<a class=""alink " & strSelected & """ href=""list.aspx?pageid=" & i & """>" & i & "</a>"
+            strPageNav &= "<a class=""alink " & strSelected & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
         Next
         divPageIndicator.InnerHtml = strPageNav
 
@@ -140,6 +141,7 @@ Public Partial Class TestimonialListControl
         WHEREClause = ""
         Me.ViewState("WHEREClause") = ""
         ORDERBYClause = " ORDER BY CaseStudyHeadline ASC"
+        Me.ViewState("ORDERBYClause") = ORDERBYClause
         txtSearchDateFrom.Text = ""
         txtSearchDateTo.Text = ""
         radActive.SelectedValue = "3"
@@ -210,6 +212,14 @@ Public Partial Class TestimonialListControl
 #Region "btnLast_Click"
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+#End Region
+
+#Region "Page number links"
+    ' A page-number link posts back with its 1-based page number, keeping the search and sort
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 #End Region

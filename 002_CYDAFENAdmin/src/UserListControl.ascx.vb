@@ -4,6 +4,7 @@ Imports CYDAFEN.Entities
 
 Partial Public Class UserListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     Private clsMisc As New miscFunctionsFormatString
     Private strWHEREClause As String = ""
@@ -79,7 +80,7 @@ Partial Public Class UserListControl
         If pdsWebsiteStatusResults.CurrentPageIndex + 3 >= pdsWebsiteStatusResults.PageCount Then
             intLastPageLink = pdsWebsiteStatusResults.PageCount
         ElseIf intLastPageLink < m_PAGESIZE Then
-            intLastPageLink = m_PAGESIZE
+            intLastPageLink = Math.Min(m_PAGESIZE, pdsWebsiteStatusResults.PageCount)
         End If
 
         Dim i As Integer
@@ -91,7 +92,7 @@ Partial Public Class UserListControl
             If i - 1 = pdsWebsiteStatusResults.CurrentPageIndex Then
                 strSELECTEDclass = "selected"
             End If
-            strPageLink = strPageLink & "<a class=""alink " & strSELECTEDclass & """ href=""list.aspx?pageid=" & i & """>" & i & "</a>"
+            strPageLink = strPageLink & "<a class=""alink " & strSELECTEDclass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
         Next
         divPageIndicator.InnerHtml = strPageLink
 
@@ -207,6 +208,7 @@ Partial Public Class UserListControl
         WHEREClause = ""
         Me.ViewState("WHEREClause") = ""
         ORDERBYClause = " ORDER BY LoginName ASC "
+        Me.ViewState("ORDERBYClause") = ORDERBYClause
 
         txtSearchLogin.Text = ""
         txtFirstName.Text = ""
@@ -299,6 +301,13 @@ Partial Public Class UserListControl
         ' Set last page to current page
         CurrentPage = TotalPageCount - 1
         ' Reload the data
+        LoadData()
+    End Sub
+    '-------------------------------------------------------------------
+    ' A page-number link posts back with its 1-based page number
+    '-------------------------------------------------------------------
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 #End Region

@@ -16,7 +16,7 @@ Partial Class ValueEdit
         ' Fill the fields only on first load, so a postback keeps the user's edits.
         If IsPostBack = False Then
             ' No id or id 0 means a new entry: the name stays editable.
-            If Request.QueryString("id") = 0 OrElse Request.QueryString("id") = "" Then
+            If Request.QueryString("id") = "" OrElse Request.QueryString("id") = 0 Then
                 txtValueName.Enabled = True
             Else
                 ' An existing entry's name is locked.

@@ -28,7 +28,7 @@ Partial Public Class MessageEdit
         If Not IsPostBack Then
             ' A missing or zero id opens a blank form with the name editable. Any other id
             ' loads that message and locks its name.
-            If Request.QueryString("id") = 0 Or Request.QueryString("id") = "" Then
+            If Request.QueryString("id") = "" OrElse Request.QueryString("id") = 0 Then
                 txtMessageName.Enabled = True
             Else
                 txtMessageName.Enabled = False

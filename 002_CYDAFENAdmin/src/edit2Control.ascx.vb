@@ -14,7 +14,7 @@ Partial Class UserEdit2Control
         End If
         divErrorList.Visible = False
         If IsPostBack = False Then
-            If Not Request.QueryString("id") = 0 And Not Request.QueryString("id") = "" Then
+            If Not Request.QueryString("id") = "" AndAlso Not Request.QueryString("id") = 0 Then
                 GetDetails(CInt(Request.QueryString("id")))
             Else
 

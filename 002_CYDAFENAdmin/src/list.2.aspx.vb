@@ -9,6 +9,7 @@ Imports System.Configuration
 
 Partial Public Class ValueList
     Inherits BasePage
+    Implements System.Web.UI.IPostBackEventHandler
     Private clsMisc As New miscFunctions
     Private strWHEREClause As String = ""
     Private strORDERBYClause As String = ""
@@ -89,7 +90,7 @@ Partial Public Class ValueList
             endPage = pagDS.PageCount
         Else
             If endPage < m_PAGESIZE Then
-                endPage = m_PAGESIZE
+                endPage = Math.Min(m_PAGESIZE, pagDS.PageCount)
             End If
         End If
         Dim strHTML As String = ""
@@ -98,7 +99,7 @@ Partial Public Class ValueList
             If intIndex - 1 = pagDS.CurrentPageIndex Then
                 strSelected = "selected"
             End If
-            strHTML += "<a class=""alink " & strSelected & """ href=""list.aspx?pageid=" & intIndex & """>" & intIndex & "</a>"
+            strHTML += "<a class=""alink " & strSelected & """ href=""" & ClientScript.GetPostBackClientHyperlink(Me, CStr(intIndex)) & """>" & intIndex & "</a>"
         Next
 
         Me.divPageIndicator.InnerHtml = strHTML
@@ -159,6 +160,7 @@ Partial Public Class ValueList
 
         'Reset Order By Control
         Me.ORDERBYClause = " ORDER BY MainValueDesc ASC "
+        Me.ViewState("ORDERBYArg") = "1,a"
 
         'Clear Information
         Me.txtSearchValueName.Text = ""
@@ -197,6 +199,14 @@ Partial Public Class ValueList
 
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         Me.CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+
+    ''' <summary>
+    ''' A page-number link posts back with its 1-based page number, keeping the search and sort.
+    ''' </summary>
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        Me.CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

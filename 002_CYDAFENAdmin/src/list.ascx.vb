@@ -3,6 +3,7 @@ Imports System.Web.UI.WebControls
 
 Partial Class NLListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     Dim clsMisc As New CYDAFEN.DAL.miscFunctionsFormatString
     Dim strWHEREClause As String = ""
@@ -69,7 +70,7 @@ Partial Class NLListControl
             intDisplayHighPageIndex = DTSource.PageCount
         Else
             If intDisplayHighPageIndex < 5 Then
-                intDisplayHighPageIndex = 5
+                intDisplayHighPageIndex = Math.Min(5, DTSource.PageCount)
             End If
         End If
 
@@ -80,7 +81,7 @@ Partial Class NLListControl
             If (i - 1) = DTSource.CurrentPageIndex Then
                 strSelected = "selected"
             End If
-            strPageRange &= "<a class=""alink " & strSelected & """ href=""list.aspx?pageid=" & i & """>" & i & "</a>"
+            strPageRange &= "<a class=""alink " & strSelected & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
         Next
         divPageIndicator.InnerHtml = strPageRange
 
@@ -121,6 +122,7 @@ Partial Class NLListControl
         Me.WHEREClause = ""
         ViewState("WHEREClause") = ""
         ORDERBYClause = " ORDER BY NLRName ASC "
+        ViewState("ORDERBYClause") = ORDERBYClause
 
         txtRecipientEmail.Text = ""
         txtSearchDateFrom.Text = ""
@@ -177,6 +179,12 @@ Partial Class NLListControl
 
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         CurrentPage = (TotalPageCount - 1)
+        LoadData()
+    End Sub
+
+    'A page-number link posts back with its 1-based page number, keeping the search and sort
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

@@ -6,6 +6,7 @@ Imports System.Configuration
 
 Partial Public Class MessageList
     Inherits BasePage
+    Implements System.Web.UI.IPostBackEventHandler
 
 
 #Region "Global Variables"
@@ -123,7 +124,7 @@ Partial Public Class MessageList
             intPageEnd = objPagedDS.PageCount
         Else
             If intPageEnd < m_PAGESIZE Then
-                intPageEnd = m_PAGESIZE
+                intPageEnd = Math.Min(m_PAGESIZE, objPagedDS.PageCount)
             End If
         End If
 
@@ -138,9 +139,8 @@ Partial Public Class MessageList
                 strCurrent = "selected"
             End If
 
-            ' These links start a fresh request, so search terms and sort saved in ViewState
-            ' do not carry over.
-            strdpg += "<a class=""alink " & strCurrent & """ href=""list.aspx?pageid=" & intCurrentPage & """>" & intCurrentPage & "</a>"
+            ' These links post back, so search terms and sort saved in ViewState carry over.
+            strdpg += "<a class=""alink " & strCurrent & """ href=""" & ClientScript.GetPostBackClientHyperlink(Me, CStr(intCurrentPage)) & """>" & intCurrentPage & "</a>"
         Next
 
         'assign the page index string to the label
@@ -226,6 +226,8 @@ Partial Public Class MessageList
         ViewState("SearchMessageText") = ""
 
         Me.ORDERBYClause = " ORDER BY MessageDesc ASC "
+        Me.ViewState("ORDERBYColumn") = "1"
+        Me.ViewState("ORDERBYDirection") = "a"
         Me.txtSearchMessageName.Text = ""
         Me.txtSearchMessageText.Text = ""
         Call LoadData()
@@ -283,6 +285,14 @@ Partial Public Class MessageList
         Me.CurrentPage = TotalPageCount - 1
         Call LoadData()
         Exit Sub
+    End Sub
+
+    ''' <summary>
+    ''' A page-number link posts back with its 1-based page number.
+    ''' </summary>
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        Me.CurrentPage = CInt(eventArgument) - 1
+        Call LoadData()
     End Sub
 
 #End Region

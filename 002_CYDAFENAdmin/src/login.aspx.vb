@@ -74,7 +74,8 @@ Public Class Login
             Return False
 
         Catch ex As Exception
-            Return False
+            ' A failed lookup is an error, not a wrong password, so it counts no attempt.
+            Throw
         End Try
 
     End Function

@@ -12,6 +12,7 @@ Imports CYDAFEN.DAL
 
 Partial Class mainPageListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
     Private clsMisc As New miscFunctions
     Dim strWHEREClause As String = ""
     Dim strORDERBYClause As String = ""
@@ -26,7 +27,6 @@ Partial Class mainPageListControl
 
         End If
 
-        ORDERBYClause = " ORDER BY PageMainTitle ASC"
         If ORDERBYClause = "" Then
             ORDERBYClause = ViewState("ORDERBYClause")
             If ORDERBYClause = "" Then ORDERBYClause = " ORDER BY PageMainTitle ASC"
@@ -80,7 +80,7 @@ Partial Class mainPageListControl
         If (_PageOffeset.CurrentPageIndex + 3) >= _PageOffeset.PageCount Then
             EndPage = _PageOffeset.PageCount
         Else
-            If EndPage < m_PAGESIZE Then EndPage = m_PAGESIZE
+            If EndPage < m_PAGESIZE Then EndPage = Math.Min(m_PAGESIZE, _PageOffeset.PageCount)
         End If
 
         ParagraphIndicator = ""
@@ -93,7 +93,7 @@ Partial Class mainPageListControl
             If (j - 1) = _PageOffeset.CurrentPageIndex Then CssClass = "selected"
 
             ParagraphIndicator = ParagraphIndicator & _
-                "<a class=""alink " & CssClass & """ href=""mainPagelist.aspx?pageid=" & j & """>" & _
+                "<a class=""alink " & CssClass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(j)) & """>" & _
                 j & "</a>"
             j += 1
         End While
@@ -107,8 +107,8 @@ Partial Class mainPageListControl
 
     Private Function GetAll() As List(Of entMainPage)
         Dim dbmainPage As New dbMainPage
-        WHEREClause = WHEREClause & " AND PageViewInAdmin = 1"
-        Return dbmainPage.GetAll(WHEREClause, ORDERBYClause)
+        Dim strWHERE As String = WHEREClause & " AND PageViewInAdmin = 1"
+        Return dbmainPage.GetAll(strWHERE, ORDERBYClause)
     End Function
 
 #End Region
@@ -141,6 +141,7 @@ Partial Class mainPageListControl
 
         ' Clear the order by clause
         ORDERBYClause = " ORDER BY PageMainTitle ASC "
+        ViewState("ORDERBYClause") = ORDERBYClause
 
         ' Clear all the user selection options
         txtPageMainTitle.Text = ""
@@ -198,6 +199,12 @@ Partial Class mainPageListControl
 
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         CurrentPage = TotalPageCount - 1
+        LoadData()
+    End Sub
+
+    ' A page-number link posts back with its 1-based page number, keeping the search and sort
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

@@ -4,13 +4,13 @@ Public Class miscFunctions
 
 #Region "Upload control"
     ''' <summary>
-    ''' Gives yyyyMMdd_hhmmss_, which is always 16 characters. hh is the 12-hour clock, so 2 am and
-    ''' 2 pm both give 02.
+    ''' Gives yyyyMMdd_HHmmss_, which is always 16 characters, from one reading of the 24-hour
+    ''' clock.
     ''' </summary>
     Public Function GetFilenameTimestamp() As String
         Dim strYearMonthdayContent As String
 
-        strYearMonthdayContent = Format$(Now, "yyyyMMdd") & "_" & Format$(Now, "hhmmss") & "_"
+        strYearMonthdayContent = Format$(Now, "yyyyMMdd_HHmmss") & "_"
 
         Return strYearMonthdayContent
 

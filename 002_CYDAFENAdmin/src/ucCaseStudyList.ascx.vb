@@ -4,6 +4,7 @@ Imports CYDAFEN.Entities
 
 Partial Public Class CaseStudyListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     Private clsMisc As New miscFunctionsFormatString
     Private strWHEREClause As String = ""
@@ -84,7 +85,7 @@ Partial Public Class CaseStudyListControl
             intLastIndex = objPds.PageCount
         Else
             If intLastIndex < m_PAGESIZE Then
-                intLastIndex = m_PAGESIZE
+                intLastIndex = Math.Min(m_PAGESIZE, objPds.PageCount)
             End If
 
         End If
@@ -99,7 +100,7 @@ Partial Public Class CaseStudyListControl
                 strVal = "selected"
             End If
 
-            str = str & "<a class=""alink " & strVal & """ href=""list.aspx?pageid=" & i & """>" & i & "</a>"
+            str = str & "<a class=""alink " & strVal & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
         Next
 
         divPageIndicator.InnerHtml = str
@@ -153,6 +154,7 @@ Partial Public Class CaseStudyListControl
         ViewState("WHEREClause") = ""
 
         ORDERBYClause = " ORDER BY CaseStudyHeadline ASC"
+        ViewState("ORDERBYClause") = ORDERBYClause
 
         txtSearchHeadline.Text = ""
         txtSearchSummary.Text = ""
@@ -220,6 +222,11 @@ Partial Public Class CaseStudyListControl
     End Sub
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLast.Click
         CurrentPage = (TotalPageCount - 1)
+        Call LoadData()
+    End Sub
+    ' A page-number link posts back with its 1-based page number, keeping the search and sort
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        CurrentPage = CInt(eventArgument) - 1
         Call LoadData()
     End Sub
 

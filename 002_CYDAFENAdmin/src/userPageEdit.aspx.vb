@@ -15,7 +15,7 @@ Partial Public Class userPageEditControl
             ' This must run before GetDetails, which selects the page's category in this list.
             ' Only active categories are loaded.
             Call BuildDropDowns()
-            If Request.QueryString("id") = 0 Or Request.QueryString("id") = "" Then
+            If Request.QueryString("id") = "" OrElse Request.QueryString("id") = 0 Then
                 imgMainImage.ImageUrl = System.Configuration.ConfigurationManager.AppSettings("BaseHref") & "images/noimage.png"
                 txtPageMetaName.Text = "Description"
             Else
@@ -40,6 +40,8 @@ Partial Public Class userPageEditControl
             txtPageMetaName.Text = .PageMetaName
             txtPageMetaContent.Text = .PageMetaContent
             txtMetaTitle.Text = .MetaTitle
+            ' A category made inactive since is not in the list, so it is added to keep the page in it.
+            If ddlCategories.Items.FindByValue(.CategoryID) Is Nothing Then ddlCategories.Items.Add(New ListItem(New dbMainCategory().GetItem(.CategoryID).CategoryName, .CategoryID))
             ddlCategories.SelectedValue = .CategoryID
             If _lentity.MainImage = "" Then
                 imgMainImage.ImageUrl = System.Configuration.ConfigurationManager.AppSettings("BaseHref") & "images/noimage.png"

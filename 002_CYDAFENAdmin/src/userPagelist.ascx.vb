@@ -10,6 +10,7 @@ Imports CYDAFEN.Entities
 
 Public Class userPageListControl
     Inherits System.Web.UI.UserControl
+    Implements System.Web.UI.IPostBackEventHandler
 
     Private clsMisc As miscFunctions = New miscFunctions
     Private strWHEREClause As String = ""
@@ -49,15 +50,8 @@ Public Class userPageListControl
 
         Dim strSearchTitle As String = CStr(Me.ViewState("SearchTitle"))
         Dim strSearchContent As String = CStr(Me.ViewState("SearchContent"))
-        If strSearchTitle <> "" OrElse strSearchContent <> "" Then
-            ' if a search used to be passed, then keep it
-            Me.WHEREClause = BuildSearchClause(strSearchTitle, strSearchContent)
-        End If
-
-        Dim intCID As Integer
-        If Request.QueryString("cid") <> "" AndAlso Integer.TryParse(Request.QueryString("cid"), intCID) Then
-            Me.WHEREClause = Me.WHEREClause + " AND CategoryID = " + intCID.ToString()
-        End If
+        ' if a search used to be passed, then keep it; the category from the query string always applies
+        Me.WHEREClause = BuildSearchClause(strSearchTitle, strSearchContent)
 
         LoadData()
     End Sub
@@ -103,7 +97,7 @@ Public Class userPageListControl
             intEnd = pds.PageCount
         Else
             If intEnd < m_PAGESIZE Then
-                intEnd = m_PAGESIZE
+                intEnd = Math.Min(m_PAGESIZE, pds.PageCount)
             End If
         End If
 
@@ -113,7 +107,7 @@ Public Class userPageListControl
             If (i - 1) = pds.CurrentPageIndex Then
                 strSELECTEDSTYLE = "selected"
             End If
-            strPagerHTML = strPagerHTML + "<a class=""alink " + strSELECTEDSTYLE + """ href=""userPagelist.aspx?pageid=" + CStr(i) + """>" + CStr(i) + "</a>"
+            strPagerHTML = strPagerHTML + "<a class=""alink " + strSELECTEDSTYLE + """ href=""" + Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) + """>" + CStr(i) + "</a>"
         Next
         Me.divPageIndicator.InnerHtml = strPagerHTML
 
@@ -126,9 +120,9 @@ Public Class userPageListControl
     ' GET ALL
     '------------------------------------------------------------
     Private Function GetAll() As List(Of entUserPage)
-        Me.strWHEREClause = Me.strWHEREClause + " AND Active = 1"
+        Dim strWHERE As String = Me.strWHEREClause + " AND Active = 1"
         Dim db As New dbMainUserPage()
-        Dim lst As List(Of entUserPage) = db.GetAll(Me.WHEREClause, Me.ORDERBYClause)
+        Dim lst As List(Of entUserPage) = db.GetAll(strWHERE, Me.ORDERBYClause)
         Return lst
     End Function
 
@@ -148,6 +142,10 @@ Public Class userPageListControl
         Dim strSQL As String = ""
         strSQL = strSQL + IIf(strTitle = "", "", " AND PageUserTitle LIKE '%" + Replace(strTitle, "'", "''") + "%'")
         strSQL = strSQL + IIf(strContent = "", "", " AND PageUserContent LIKE '%" + Replace(strContent, "'", "''") + "%'")
+        Dim intCID As Integer
+        If Request.QueryString("cid") <> "" AndAlso Integer.TryParse(Request.QueryString("cid"), intCID) Then
+            strSQL = strSQL + " AND CategoryID = " + intCID.ToString()
+        End If
         Return strSQL
     End Function
 
@@ -155,10 +153,12 @@ Public Class userPageListControl
     ' SEARCH CLEAR functionality
     '------------------------------------------------------------
     Public Sub btnSearchClear_Click() Handles btnSearchClear.Click
-        Me.WHEREClause = ""
+        Me.WHEREClause = BuildSearchClause("", "")
         Me.ViewState("SearchTitle") = ""
         Me.ViewState("SearchContent") = ""
         Me.ORDERBYClause = " ORDER BY PageUserTitle ASC "
+        Me.ViewState("OrderColumn") = "1"
+        Me.ViewState("OrderAsc") = True
         Me.txtPageMainTitle.Text = ""
         Me.txtPageMainContent.Text = ""
         Me.LoadData()
@@ -245,6 +245,14 @@ Public Class userPageListControl
     '----------------------------------------------------------------
     Private Sub btnLast_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnLast.Click
         Me.CurrentPage = Me.TotalPageCount - 1
+        LoadData()
+    End Sub
+
+    '----------------------------------------------------------------
+    ' Page number link: posts back with its 1-based page number
+    '----------------------------------------------------------------
+    Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        Me.CurrentPage = CInt(eventArgument) - 1
         LoadData()
     End Sub
 

@@ -467,12 +467,16 @@ END //
 CREATE OR REPLACE PROCEDURE MainAdminEnquiryINSERT(
   IN EnquiryName VARCHAR(255), IN EnquiryEmail VARCHAR(255), IN EnquiryTelephone VARCHAR(50),
   IN EnquiryFax VARCHAR(50), IN EnquiryMessage TEXT, IN EnquiryStatus VARCHAR(255),
-  IN CompanyName VARCHAR(255), IN EnquiryType VARCHAR(255), IN UserID INT, OUT NewID INT)
+  IN CompanyName VARCHAR(255), IN Town VARCHAR(255), IN County VARCHAR(255),
+  IN Postcode VARCHAR(20), IN EnquiryNotes TEXT, IN EnquiryType VARCHAR(255), IN UserID INT,
+  OUT NewID INT)
 BEGIN
-  INSERT INTO MainEnquiry (EnquiryName, BusinessName, EnquiryEmail, EnquiryTelephone, EnquiryFax,
-                           EnquiryMessage, EnquiryStatus, EnquiryType, CreatedBy, CreatedDate)
-  VALUES (EnquiryName, CompanyName, EnquiryEmail, EnquiryTelephone, EnquiryFax,
-          EnquiryMessage, EnquiryStatus, EnquiryType, UserID, NOW());
+  INSERT INTO MainEnquiry (EnquiryName, BusinessName, Town, County, Postcode, EnquiryEmail,
+                           EnquiryTelephone, EnquiryFax, EnquiryMessage, EnquiryNotes,
+                           EnquiryStatus, EnquiryType, CreatedBy, CreatedDate)
+  VALUES (EnquiryName, CompanyName, Town, County, Postcode, EnquiryEmail,
+          EnquiryTelephone, EnquiryFax, EnquiryMessage, EnquiryNotes,
+          EnquiryStatus, EnquiryType, UserID, NOW());
   SET NewID = LAST_INSERT_ID();
 END //
 

@@ -354,6 +354,24 @@ BEGIN
   DEALLOCATE PREPARE cydafen_stmt;
 END //
 
+-- Column 2 must be the choice value (dbMainSelectorBox.GetSelectedCategories): for TableName
+-- 'MainCaseStudy_Category', FieldName 'CaseStudyID' and FieldNameLookingAt 'CategoryID' this runs
+-- SELECT MainCaseStudy_CategoryID, CaseStudyID, CategoryID FROM MainCaseStudy_Category
+-- WHERE CaseStudyID = TheID.
+CREATE OR REPLACE PROCEDURE MainAdminGetSelectedCategories(
+  IN TableName VARCHAR(64), IN FieldName VARCHAR(64), IN FieldNameLookingAt VARCHAR(64),
+  IN TheID INT)
+BEGIN
+  SET @cydafen_sql = CONCAT(
+    'SELECT `', REPLACE(TableName, '`', '``'), 'ID`, `', REPLACE(FieldName, '`', '``'), '`, `',
+    REPLACE(FieldNameLookingAt, '`', '``'), '` FROM `', REPLACE(TableName, '`', '``'),
+    '` WHERE `', REPLACE(FieldName, '`', '``'), '` = ?');
+  SET @cydafen_id = TheID;
+  PREPARE cydafen_stmt FROM @cydafen_sql;
+  EXECUTE cydafen_stmt USING @cydafen_id;
+  DEALLOCATE PREPARE cydafen_stmt;
+END //
+
 DELIMITER ;
 
 SET SESSION sql_mode = @cydafen_saved_sql_mode;

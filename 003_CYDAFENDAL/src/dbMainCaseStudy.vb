@@ -157,9 +157,7 @@ Public Class dbMainCaseStudy
         Try
 
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyGet")
-                ' CaseStudyID is sent as Int16, so an ID above 32767 cannot be passed through this
-                ' parameter. The same holds for the other Int16 ID and UserID parameters.
-                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int16, intCaseStudyID)
+                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int32, intCaseStudyID)
 
                 Dim dr As IDataReader
 
@@ -217,8 +215,8 @@ Public Class dbMainCaseStudy
         Try
             ' Any failure, including a failure to connect, is caught and reported as False.
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyDelete")
-                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int16, intCaseStudyID)
-                db.AddInParameter(DbCmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int32, intCaseStudyID)
+                db.AddInParameter(DbCmd, "UserID", DbType.Int32, intUserID)
 
                 db.ExecuteNonQuery(DbCmd)
             End Using
@@ -252,7 +250,7 @@ Public Class dbMainCaseStudy
         ' SaveItemPage3 return 0 instead.
         Using DbCmd As DbCommand = db.GetStoredProcCommand(strSQL)
             If (Not (intCaseStudyID = 0)) Then
-                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int16, intCaseStudyID)
+                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int32, intCaseStudyID)
             End If
             db.AddInParameter(DbCmd, "CaseStudyHeadline", DbType.String, strHeadline)
             db.AddInParameter(DbCmd, "CaseStudySummary", DbType.String, strCaseStudySummary)
@@ -265,7 +263,7 @@ Public Class dbMainCaseStudy
             End If
 
             db.AddInParameter(DbCmd, "Active", DbType.Int16, intActive)
-            db.AddInParameter(DbCmd, "UserID", DbType.Int16, intUserID)
+            db.AddInParameter(DbCmd, "UserID", DbType.Int32, intUserID)
 
             db.AddInParameter(DbCmd, "CaseStudyType", DbType.Int32, caseStudyType)
             ' The images start out empty in this step and are set later by SaveItemPage3.
@@ -274,7 +272,7 @@ Public Class dbMainCaseStudy
 
             If intCaseStudyID = 0 Then
                 ' NewID is only requested on insert. An update returns the ID it was given.
-                db.AddOutParameter(DbCmd, "NewID", DbType.Int16, 255)
+                db.AddOutParameter(DbCmd, "NewID", DbType.Int32, 255)
             End If
 
 
@@ -305,7 +303,7 @@ Public Class dbMainCaseStudy
             ' Removes every category link of this case study. Returns 1 on success and 0 on any
             ' error.
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyUPDATE1CategoriesDELETE")
-                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int16, intCaseStudyID)
+                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int32, intCaseStudyID)
                 db.ExecuteNonQuery(DbCmd)
             End Using
 
@@ -328,11 +326,11 @@ Public Class dbMainCaseStudy
         Try
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyUPDATE2")
 
-                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int16, intCaseStudyID)
+                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int32, intCaseStudyID)
                 db.AddInParameter(DbCmd, "CaseStudyText", DbType.String, strCaseStudyText)
                 db.AddInParameter(DbCmd, "Testimonial", DbType.String, testimonial)
                 db.AddInParameter(DbCmd, "TestimonialSignature", DbType.String, testimonialSignature)
-                db.AddInParameter(DbCmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(DbCmd, "UserID", DbType.Int32, intUserID)
                 db.ExecuteNonQuery(DbCmd)
             End Using
 
@@ -356,10 +354,10 @@ Public Class dbMainCaseStudy
         Try
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyUPDATE3")
 
-                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int16, intCaseStudyID)
+                db.AddInParameter(DbCmd, "CaseStudyID", DbType.Int32, intCaseStudyID)
                 db.AddInParameter(DbCmd, "MainImage", DbType.String, strMainImage)
                 db.AddInParameter(DbCmd, "ThumbImage", DbType.String, strThumbnail)
-                db.AddInParameter(DbCmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(DbCmd, "UserID", DbType.Int32, intUserID)
                 db.ExecuteNonQuery(DbCmd)
             End Using
 

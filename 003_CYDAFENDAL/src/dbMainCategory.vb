@@ -27,9 +27,7 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminCategoryGet")
-                ' IDs go to the database as 16-bit values, so they must stay between -32768 and
-                ' 32767 even though the parameter is an Integer.
-                db.AddInParameter(dbCommand, "CategoryID", DbType.Int16, intParentCategoryID)
+                db.AddInParameter(dbCommand, "CategoryID", DbType.Int32, intParentCategoryID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 While dataReader.Read
@@ -62,7 +60,7 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminCategoryGet")
-                db.AddInParameter(dbCommand, "CategoryID", DbType.Int16, intCategoryID)
+                db.AddInParameter(dbCommand, "CategoryID", DbType.Int32, intCategoryID)
 
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
@@ -110,7 +108,7 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminSubCategoryGet")
-                db.AddInParameter(dbCommand, "CategoryID", DbType.Int16, intCategoryID)
+                db.AddInParameter(dbCommand, "CategoryID", DbType.Int32, intCategoryID)
 
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
@@ -196,8 +194,8 @@ Public Class dbMainCategory
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCategoryDelete")
-                db.AddInParameter(DBCommand, "CategoryID", DbType.Int16, intID)
-                db.AddInParameter(DBCommand, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(DBCommand, "CategoryID", DbType.Int32, intID)
+                db.AddInParameter(DBCommand, "UserID", DbType.Int32, intUserID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Dim bRes As Boolean
@@ -250,19 +248,17 @@ Public Class dbMainCategory
                 ' The insert procedure gets no CategoryID parameter, so the ID has to come from
                 ' the database.
                 If intCategoryID <> 0 Then
-                    db.AddInParameter(dbCommand, "CategoryID", DbType.Int16, intCategoryID)
+                    db.AddInParameter(dbCommand, "CategoryID", DbType.Int32, intCategoryID)
                 End If
                 db.AddInParameter(dbCommand, "CategoryName", DbType.String, strCategoryName)
-                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int16, intParentCategoryID)
+                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int32, intParentCategoryID)
                 db.AddInParameter(dbCommand, "CategorySummary", DbType.String, strCategorySummary)
                 db.AddInParameter(dbCommand, "BulletList", DbType.String, strBulletList)
                 db.AddInParameter(dbCommand, "ThumbImage", DbType.String, strThumbImage)
                 db.AddInParameter(dbCommand, "Active", DbType.Int16, intActive)
-                db.AddInParameter(dbCommand, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(dbCommand, "UserID", DbType.Int32, intUserID)
                 db.AddInParameter(dbCommand, "MetaTitleBar", DbType.String, strMetaTitleBar)
                 db.AddInParameter(dbCommand, "MetaDescription", DbType.String, strMetaDescription)
-                ' CategoryStyleID is the only ID sent as 32-bit. All the other IDs here are
-                ' 16-bit.
                 db.AddInParameter(dbCommand, "CategoryStyleID", DbType.Int32, intCategoryStyleID)
 
                 db.ExecuteNonQuery(dbCommand)
@@ -300,7 +296,7 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminCategoryUPDATECountOfSubs")
-                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int16, intParentCategoryID)
+                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int32, intParentCategoryID)
                 db.ExecuteNonQuery(dbCommand)
             End Using
             Return True
@@ -323,7 +319,7 @@ Public Class dbMainCategory
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("projGetITServiceDetail")
                 ' The argument is bound to ParentCategoryID, not CategoryID.
-                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int16, intCategoryID)
+                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int32, intCategoryID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 While dataReader.Read
@@ -364,7 +360,7 @@ Public Class dbMainCategory
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminNews_CategoryDelete")
                 ' Returns True once the procedure runs without error, whether or not any rows were
                 ' removed.
-                db.AddInParameter(DBCommand, "NewsID", DbType.Int16, intID)
+                db.AddInParameter(DBCommand, "NewsID", DbType.Int32, intID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -382,7 +378,7 @@ Public Class dbMainCategory
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryDelete")
-                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int16, intID)
+                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, intID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -398,7 +394,7 @@ Public Class dbMainCategory
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryDelete")
-                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int16, intID)
+                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, intID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -418,9 +414,9 @@ Public Class dbMainCategory
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminNews_CategoryINSERT")
-                db.AddInParameter(DBCommand, "NewsID", DbType.Int16, newsID)
-                db.AddInParameter(DBCommand, "CategoryID", DbType.Int16, categoryID)
-                db.AddInParameter(DBCommand, "ParentCategoryID", DbType.Int16, parentID)
+                db.AddInParameter(DBCommand, "NewsID", DbType.Int32, newsID)
+                db.AddInParameter(DBCommand, "CategoryID", DbType.Int32, categoryID)
+                db.AddInParameter(DBCommand, "ParentCategoryID", DbType.Int32, parentID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -435,9 +431,9 @@ Public Class dbMainCategory
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryINSERT")
-                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int16, caseStudyID)
-                db.AddInParameter(DBCommand, "CategoryID", DbType.Int16, categoryID)
-                db.AddInParameter(DBCommand, "ParentCategoryID", DbType.Int16, parentID)
+                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, caseStudyID)
+                db.AddInParameter(DBCommand, "CategoryID", DbType.Int32, categoryID)
+                db.AddInParameter(DBCommand, "ParentCategoryID", DbType.Int32, parentID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -453,9 +449,9 @@ Public Class dbMainCategory
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryINSERT")
-                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int16, caseStudyID)
-                db.AddInParameter(DBCommand, "CategoryID", DbType.Int16, categoryID)
-                db.AddInParameter(DBCommand, "ParentCategoryID", DbType.Int16, parentID)
+                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, caseStudyID)
+                db.AddInParameter(DBCommand, "CategoryID", DbType.Int32, categoryID)
+                db.AddInParameter(DBCommand, "ParentCategoryID", DbType.Int32, parentID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -475,8 +471,8 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminNews_CategoryGetSelected")
-                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int16, parentCategoryID)
-                db.AddInParameter(dbCommand, "NewsID", DbType.Int16, newsID)
+                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int32, parentCategoryID)
+                db.AddInParameter(dbCommand, "NewsID", DbType.Int32, newsID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 Dim ar As entmainCategory
@@ -506,8 +502,8 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryGetSelected")
-                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int16, parentCategoryID)
-                db.AddInParameter(dbCommand, "CaseStudyID", DbType.Int16, caseStudyID)
+                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int32, parentCategoryID)
+                db.AddInParameter(dbCommand, "CaseStudyID", DbType.Int32, caseStudyID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 Dim ar As entmainCategory
@@ -535,8 +531,8 @@ Public Class dbMainCategory
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryGetSelected")
-                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int16, parentCategoryID)
-                db.AddInParameter(dbCommand, "CaseStudyID", DbType.Int16, caseStudyID)
+                db.AddInParameter(dbCommand, "ParentCategoryID", DbType.Int32, parentCategoryID)
+                db.AddInParameter(dbCommand, "CaseStudyID", DbType.Int32, caseStudyID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 Dim ar As entmainCategory

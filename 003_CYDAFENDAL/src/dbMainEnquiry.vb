@@ -12,7 +12,7 @@ Public Class dbMainEnquiry
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminEnquiryGet")
-                db.AddInParameter(dbCommand, "EnquiryID", DbType.Int16, intEnquiryID)
+                db.AddInParameter(dbCommand, "EnquiryID", DbType.Int32, intEnquiryID)
                 Dim dr As IDataReader = db.ExecuteReader(dbCommand)
                 Do While dr.Read()
                     With dataItem
@@ -83,8 +83,8 @@ Public Class dbMainEnquiry
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminEnquiryDelete")
-                db.AddInParameter(dbCommand, "EnquiryID", DbType.Int16, intID)
-                db.AddInParameter(dbCommand, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(dbCommand, "EnquiryID", DbType.Int32, intID)
+                db.AddInParameter(dbCommand, "UserID", DbType.Int32, intUserID)
                 db.ExecuteNonQuery(dbCommand)
             End Using
             Return True
@@ -115,7 +115,7 @@ Public Class dbMainEnquiry
 
             Using dbCommand As DbCommand = db.GetStoredProcCommand(strProcedureName)
                 If intEnquiryID <> 0 Then
-                    db.AddInParameter(dbCommand, "EnquiryID", DbType.Int16, intEnquiryID)
+                    db.AddInParameter(dbCommand, "EnquiryID", DbType.Int32, intEnquiryID)
                 End If
                 db.AddInParameter(dbCommand, "EnquiryName", DbType.String, strEnquiryName)
                 db.AddInParameter(dbCommand, "EnquiryEmail", DbType.String, strEnquiryEmail)
@@ -124,11 +124,15 @@ Public Class dbMainEnquiry
                 db.AddInParameter(dbCommand, "EnquiryMessage", DbType.String, strEnquiryMessage)
                 db.AddInParameter(dbCommand, "EnquiryStatus", DbType.AnsiString, strEnquiryStatus)
                 db.AddInParameter(dbCommand, "CompanyName", DbType.String, strCompany)
+                db.AddInParameter(dbCommand, "Town", DbType.String, strTown)
+                db.AddInParameter(dbCommand, "County", DbType.String, strCounty)
+                db.AddInParameter(dbCommand, "Postcode", DbType.String, strPostcode)
+                db.AddInParameter(dbCommand, "EnquiryNotes", DbType.String, strEnquiryNotes)
                 db.AddInParameter(dbCommand, "EnquiryType", DbType.String, strEnquiryType)
-                db.AddInParameter(dbCommand, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(dbCommand, "UserID", DbType.Int32, intUserID)
 
                 If intEnquiryID = 0 Then
-                    db.AddOutParameter(dbCommand, "NewID", DbType.Int16, 255)
+                    db.AddOutParameter(dbCommand, "NewID", DbType.Int32, 255)
                 End If
                 db.ExecuteNonQuery(dbCommand)
 

@@ -27,9 +27,10 @@ Public Class dbMainMessage
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminMessageGet")
                 db.AddInParameter(cmd, "MessageID", DbType.Int64, intMessageID)
                 Dim dr As IDataReader = db.ExecuteReader(cmd)
-                dr.Read()
-
-                strMessage = Convert.ToString(dr("MessageText"))
+                ' An unknown ID leaves the message empty.
+                If dr.Read() Then
+                    strMessage = Convert.ToString(dr("MessageText"))
+                End If
 
                 dr.Close()
 
@@ -57,14 +58,15 @@ Public Class dbMainMessage
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminMessageGet")
                 db.AddInParameter(cmd, "MessageID", DbType.Int64, intMessageID)
                 Dim dr As IDataReader = db.ExecuteReader(cmd)
-                dr.Read()
+                ' An unknown ID leaves the entity empty.
+                If dr.Read() Then
+                    With entMainMessage
+                        .MessageDesc = Convert.ToString(dr("MessageDesc"))
+                        .MessageText = Convert.ToString(dr("MessageText"))
+                        .MessageID = Convert.ToInt32(dr("MessageID"))
 
-                With entMainMessage
-                    .MessageDesc = Convert.ToString(dr("MessageDesc"))
-                    .MessageText = Convert.ToString(dr("MessageText"))
-                    .MessageID = Convert.ToInt32(dr("MessageID"))
-
-                End With
+                    End With
+                End If
                 dr.Close()
 
             End Using
@@ -118,9 +120,9 @@ Public Class dbMainMessage
             strSQL = "MainAdminMessageUPDATE"
             Using comm As DbCommand = db.GetStoredProcCommand(strSQL)
 
-                db.AddInParameter(comm, "MessageID", DbType.Int16, intMessageID)
+                db.AddInParameter(comm, "MessageID", DbType.Int32, intMessageID)
                 db.AddInParameter(comm, "MessageText", DbType.String, strMessageText)
-                db.AddInParameter(comm, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(comm, "UserID", DbType.Int32, intUserID)
 
 
                 '--- gives us back the number of rows affected

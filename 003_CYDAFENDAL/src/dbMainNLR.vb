@@ -37,7 +37,7 @@ Public Class dbMainNLR
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainAdminNLRGet")
-                db.AddInParameter(dbCmd, "NLRID", DbType.Int16, intNLRID)
+                db.AddInParameter(dbCmd, "NLRID", DbType.Int32, intNLRID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
@@ -80,8 +80,8 @@ Public Class dbMainNLR
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainAdminNLRDelete")
-                db.AddInParameter(dbCmd, "NLRID", DbType.Int16, intNLRID)
-                db.AddInParameter(dbCmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(dbCmd, "NLRID", DbType.Int32, intNLRID)
+                db.AddInParameter(dbCmd, "UserID", DbType.Int32, intUserID)
 
                 db.ExecuteNonQuery(dbCmd)
             End Using
@@ -108,11 +108,11 @@ Public Class dbMainNLR
 
             Using dbCmd As DbCommand = db.GetStoredProcCommand(strSaveDB)
                 If intNLRID <> 0 Then
-                    db.AddInParameter(dbCmd, "NLRID", DbType.Int16, intNLRID)
+                    db.AddInParameter(dbCmd, "NLRID", DbType.Int32, intNLRID)
                 End If
                 db.AddInParameter(dbCmd, "NLRName", DbType.String, strNLRName)
                 db.AddInParameter(dbCmd, "NLREmail", DbType.String, strNLREmail)
-                db.AddInParameter(dbCmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(dbCmd, "UserID", DbType.Int32, intUserID)
 
                 db.ExecuteNonQuery(dbCmd)
             End Using

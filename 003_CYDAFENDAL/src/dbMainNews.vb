@@ -91,7 +91,7 @@ Public Class dbMainNews
         Try
 
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminNewsGet")
-                db.AddInParameter(cmd, "NewsID", DbType.Int16, intNewsID)
+                db.AddInParameter(cmd, "NewsID", DbType.Int32, intNewsID)
 
                 Dim dr As IDataReader = db.ExecuteReader(cmd)
 
@@ -145,8 +145,8 @@ Public Class dbMainNews
 
         Try
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminNewsDelete")
-                db.AddInParameter(cmd, "NewsID", DbType.Int16, intNewsID)
-                db.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(cmd, "NewsID", DbType.Int32, intNewsID)
+                db.AddInParameter(cmd, "UserID", DbType.Int32, intUserID)
                 db.ExecuteNonQuery(cmd)
             End Using
 
@@ -180,7 +180,7 @@ Public Class dbMainNews
             Using comm As DbCommand = db.GetStoredProcCommand(strSQL)
 
                 If (intNewsID <> 0) Then
-                    db.AddInParameter(comm, "NewsID", DbType.Int16, intNewsID)
+                    db.AddInParameter(comm, "NewsID", DbType.Int32, intNewsID)
                 End If
 
                 db.AddInParameter(comm, "NewsHeadline", DbType.String, strHeadline)
@@ -198,11 +198,11 @@ Public Class dbMainNews
                 db.AddInParameter(comm, "MainImage", DbType.String, strMainImage)
 
                 db.AddInParameter(comm, "Active", DbType.Int16, intActive)
-                db.AddInParameter(comm, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(comm, "UserID", DbType.Int32, intUserID)
 
 
                 If (intNewsID = 0) Then
-                    db.AddOutParameter(comm, "NewID", DbType.Int16, 255)
+                    db.AddOutParameter(comm, "NewID", DbType.Int32, 255)
                 End If
 
                 '--- gives us back the number of rows affected

@@ -111,7 +111,7 @@ Public Class dbMainPage
 
             Using dbCmd As DbCommand = db.GetStoredProcCommand(strSaveDB)
                 If intPageMainID <> 0 Then
-                    db.AddInParameter(dbCmd, "PageMainID", DbType.Int16, intPageMainID)
+                    db.AddInParameter(dbCmd, "PageMainID", DbType.Int32, intPageMainID)
                 End If
                 db.AddInParameter(dbCmd, "PageMainTitle", DbType.String, strPageMainTitle)
                 db.AddInParameter(dbCmd, "PageMainContent", DbType.String, strPageMainContent)
@@ -119,7 +119,7 @@ Public Class dbMainPage
                 db.AddInParameter(dbCmd, "PageMainMetaContent", DbType.String, strPageMainMetaContent)
                 db.AddInParameter(dbCmd, "PageMainMetaTitle", DbType.String, strPageMainMetaTitle)
                 db.AddInParameter(dbCmd, "PageMainImage", DbType.String, strMainImage)
-                db.AddInParameter(dbCmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(dbCmd, "UserID", DbType.Int32, intUserID)
 
                 db.ExecuteNonQuery(dbCmd)
             End Using

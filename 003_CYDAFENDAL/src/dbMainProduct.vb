@@ -150,7 +150,7 @@ Public Class dbMainProduct
         
         Try 
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminProductGet")
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
 
                 sdr = objDB.ExecuteReader(cmd)
                 While sdr.Read()
@@ -198,9 +198,9 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminProductDelete")
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, intCategoryID)
-                objDB.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, intCategoryID)
+                objDB.AddInParameter(cmd, "UserID", DbType.Int32, intUserID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
             '-------------------------------------------
@@ -235,21 +235,21 @@ Public Class dbMainProduct
                 ' Only the update procedure gets a ProductID parameter, and only the insert gets
                 ' NewID, so the two parameter lists differ.
                 If intProductID <> 0 Then
-                    objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
+                    objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
                 End If
                 objDB.AddInParameter(cmd, "ProductName", DbType.String, strProductName)
 
-                Dim intProductPrice As Integer
-                intProductPrice = Convert.ToInt32(Convert.ToDecimal(productPrice))
+                Dim intProductPrice As Decimal
+                intProductPrice = Convert.ToDecimal(productPrice)
                 objDB.AddInParameter(cmd, "ProductPrice", DbType.Decimal, intProductPrice)
 
                 objDB.AddInParameter(cmd, "ProductPriceText", DbType.String, strProductPriceText)
                 objDB.AddInParameter(cmd, "ShowPrice", DbType.Int32, showPrice)
 
                 objDB.AddInParameter(cmd, "Active", DbType.Int16, intActive)
-                objDB.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                objDB.AddInParameter(cmd, "UserID", DbType.Int32, intUserID)
                 If intProductID = 0 Then
-                    objDB.AddOutParameter(cmd, "NewID", DbType.Int16, 255)
+                    objDB.AddOutParameter(cmd, "NewID", DbType.Int32, 255)
                 End If
                 objDB.ExecuteNonQuery(cmd)
                 ' After the first procedure, the summary and detail are written through
@@ -288,11 +288,11 @@ Public Class dbMainProduct
         Try
             strStoredProcName = "MainAdminProductUPDATE2"
             Using cmd As DbCommand = objDB.GetStoredProcCommand(strStoredProcName)
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
                 objDB.AddInParameter(cmd, "ProductDesc1", DbType.String, strProductDesc1)
                 objDB.AddInParameter(cmd, "ProductDesc2", DbType.String, strProductDesc2)
                 objDB.AddInParameter(cmd, "ProductDesc3", DbType.String, strProductDesc3)
-                objDB.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                objDB.AddInParameter(cmd, "UserID", DbType.Int32, intUserID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
             Return 1
@@ -312,11 +312,11 @@ Public Class dbMainProduct
         Try
             strStoredProcName = "MainAdminProductUPDATE3"
             Using cmd As DbCommand = objDB.GetStoredProcCommand(strStoredProcName)
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
                 objDB.AddInParameter(cmd, "MainImage", DbType.String, strMainImage)
                 objDB.AddInParameter(cmd, "MediumImage", DbType.String, strMediumImage)
                 objDB.AddInParameter(cmd, "ThumbImage", DbType.String, strThumbnail)
-                objDB.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                objDB.AddInParameter(cmd, "UserID", DbType.Int32, intUserID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
             Return 1
@@ -333,7 +333,7 @@ Public Class dbMainProduct
         Dim objDB As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminProduct_CategoryUPDATE")
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
                 objDB.AddInParameter(cmd, "CategoryIDs", DbType.String, strCategoryIDs)
                 objDB.ExecuteNonQuery(cmd)
             End Using
@@ -355,8 +355,8 @@ Public Class dbMainProduct
         
         Try 
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainProductGet")
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, intProductID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, intCategoryID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, intProductID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, intCategoryID)
 
                 sdr = objDB.ExecuteReader(cmd)
                 While sdr.Read()
@@ -405,7 +405,7 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminGetProductLocationList")
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, productID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, productID)
 
                 sdr = objDB.ExecuteReader(cmd)
                 While sdr.Read()
@@ -467,7 +467,7 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminNews_ProductDelete")
-                objDB.AddInParameter(cmd, "NewsID", DbType.Int16, intID)
+                objDB.AddInParameter(cmd, "NewsID", DbType.Int32, intID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -489,7 +489,7 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductDelete")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int16, intID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, intID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -507,7 +507,7 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductDelete")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int16, intID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, intID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -529,9 +529,9 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminNews_ProductINSERT")
-                objDB.AddInParameter(cmd, "NewsID", DbType.Int16, newsID)
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, productID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, categoryID)
+                objDB.AddInParameter(cmd, "NewsID", DbType.Int32, newsID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, productID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, categoryID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -553,9 +553,9 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductINSERT")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int16, caseStudyID)
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, productID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, categoryID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, caseStudyID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, productID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, categoryID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -573,9 +573,9 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductINSERT")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int16, caseStudyID)
-                objDB.AddInParameter(cmd, "ProductID", DbType.Int16, productID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, categoryID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, caseStudyID)
+                objDB.AddInParameter(cmd, "ProductID", DbType.Int32, productID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, categoryID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -602,8 +602,8 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminNews_ProductGetSelected")
-                objDB.AddInParameter(cmd, "NewsID", DbType.Int16, newsID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, categoryID)
+                objDB.AddInParameter(cmd, "NewsID", DbType.Int32, newsID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, categoryID)
 
                 sdr = objDB.ExecuteReader(cmd)
                 While sdr.Read()
@@ -641,8 +641,8 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductGetSelected")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int16, caseStudyID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, categoryID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, caseStudyID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, categoryID)
 
                 sdr = objDB.ExecuteReader(cmd)
                 While sdr.Read()
@@ -675,8 +675,8 @@ Public Class dbMainProduct
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductGetSelected")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int16, caseStudyID)
-                objDB.AddInParameter(cmd, "CategoryID", DbType.Int16, categoryID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, caseStudyID)
+                objDB.AddInParameter(cmd, "CategoryID", DbType.Int32, categoryID)
 
                 sdr = objDB.ExecuteReader(cmd)
                 While sdr.Read()

@@ -127,8 +127,7 @@ Public Class dbMainSelectorBox
                 .AddInParameter(objCommand, "LinkTableNameIDFieldName", DbType.String, LinkTableNameIDFieldName)
                 .AddInParameter(objCommand, "FieldToCompareToTheID", DbType.String, FieldToCompareToTheID)
                 .AddInParameter(objCommand, "IDFieldToCompareAgainstChoicesSelectBox", DbType.String, IDFieldToCompareAgainstChoicesSelectBox)
-                ' TheID is sent as Int16, so intID must lie between -32768 and 32767.
-                .AddInParameter(objCommand, "TheID", DbType.Int16, intID)
+                .AddInParameter(objCommand, "TheID", DbType.Int32, intID)
                 .AddInParameter(objCommand, "AllOptionsTableName", DbType.String, AllOptionsTableName)
                 .AddInParameter(objCommand, "TableNameIDFieldName", DbType.String, TableNameIDFieldName)
                 .AddInParameter(objCommand, "FieldNameOfDisplayText", DbType.String, FieldNameOfDisplayText)
@@ -241,14 +240,13 @@ Public Class dbMainSelectorBox
         Dim dataReader As IDataReader
 
         Try
-            objCommand = db.GetStoredProcCommand("MainAdminGetSelected")
+            objCommand = db.GetStoredProcCommand("MainAdminGetSelectedCategories")
 
             With db
                 .AddInParameter(objCommand, "TableName", DbType.String, strTableName)
                 .AddInParameter(objCommand, "FieldName", DbType.String, strFieldname)
                 .AddInParameter(objCommand, "FieldNameLookingAt", DbType.String, strFieldnameLookingAt)
-                ' TheID is sent as Int16, so intID must lie between -32768 and 32767.
-                .AddInParameter(objCommand, "TheID", DbType.Int16, intID)
+                .AddInParameter(objCommand, "TheID", DbType.Int32, intID)
 
                 dataReader = .ExecuteReader(objCommand)
             End With

@@ -146,7 +146,7 @@ Public Class dbMainTestimonial
     Try
       Dim myCommand As DbCommand = db.GetStoredProcCommand("MainAdminTestimonialGet")
       Using myCommand
-        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int16, intCaseStudyID)
+        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int32, intCaseStudyID)
 
         myReader = db.ExecuteReader(myCommand)
         While myReader.Read()
@@ -196,8 +196,8 @@ Public Class dbMainTestimonial
 
     Try
       Using myCommand As DbCommand = db.GetStoredProcCommand("MainAdminTestimonialDelete")
-        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int16, intTestimonialID)
-        db.AddInParameter(myCommand, "UserID", DbType.Int16, intUserID)
+        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int32, intTestimonialID)
+        db.AddInParameter(myCommand, "UserID", DbType.Int32, intUserID)
 
         db.ExecuteNonQuery(myCommand)
       End Using
@@ -237,7 +237,7 @@ Public Class dbMainTestimonial
     Dim strNewID As String
     Try
       If intCaseStudyID <> 0 Then
-        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int16, intCaseStudyID)
+        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int32, intCaseStudyID)
       End If
       db.AddInParameter(myCommand, "CaseStudyHeadline", DbType.String, strHeadline)
       ' The summary column is always written as the literal "Testimonial", whatever summary text
@@ -251,7 +251,7 @@ Public Class dbMainTestimonial
         db.AddInParameter(myCommand, "CaseStudyDate", DbType.DateTime, strDate)
       End If
       db.AddInParameter(myCommand, "Active", DbType.Int16, intActive)
-      db.AddInParameter(myCommand, "UserID", DbType.Int16, intUserID)
+      db.AddInParameter(myCommand, "UserID", DbType.Int32, intUserID)
       db.AddInParameter(myCommand, "CaseStudyType", DbType.Int32, testimonialType)
       ' Both image columns are sent empty here. Images are written only by SaveItemPage3, which
       ' runs after this step.
@@ -260,7 +260,7 @@ Public Class dbMainTestimonial
 
 
       If intCaseStudyID = 0 Then
-        db.AddOutParameter(myCommand, "NewID", DbType.Int16, 255)
+        db.AddOutParameter(myCommand, "NewID", DbType.Int32, 255)
       End If
 
       db.ExecuteNonQuery(myCommand)
@@ -293,7 +293,7 @@ Public Class dbMainTestimonial
 
     Try
       Using myCommand As DbCommand = db.GetStoredProcCommand("MainAdminTestimonialUPDATE1CategoriesDELETE")
-        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int16, intCaseStudyID)
+        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int32, intCaseStudyID)
         db.ExecuteNonQuery(myCommand)
       End Using
 
@@ -322,11 +322,11 @@ Public Class dbMainTestimonial
 
     Try
       Using myCommand As DbCommand = db.GetStoredProcCommand(strStoredProcedure)
-        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int16, intCaseStudyID)
+        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int32, intCaseStudyID)
         db.AddInParameter(myCommand, "CaseStudyText", DbType.String, strCaseStudyText)
         db.AddInParameter(myCommand, "Testimonial", DbType.String, testimonial)
         db.AddInParameter(myCommand, "TestimonialSignature", DbType.String, testimonialSignature)
-        db.AddInParameter(myCommand, "UserID", DbType.Int16, intUserID)
+        db.AddInParameter(myCommand, "UserID", DbType.Int32, intUserID)
         ' The isTestimonial flag is always sent as True, so this step always marks the row as a
         ' testimonial.
         db.AddInParameter(myCommand, "isTestimonial", DbType.Boolean, True)
@@ -357,10 +357,10 @@ Public Class dbMainTestimonial
 
     Try
       Using myCommand As DbCommand = db.GetStoredProcCommand(strStoredProcedure)
-        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int16, intCaseStudyID)
+        db.AddInParameter(myCommand, "CaseStudyID", DbType.Int32, intCaseStudyID)
         db.AddInParameter(myCommand, "MainImage", DbType.String, strMainImage)
         db.AddInParameter(myCommand, "ThumbImage", DbType.String, strThumbnail)
-        db.AddInParameter(myCommand, "UserID", DbType.Int16, intUserID)
+        db.AddInParameter(myCommand, "UserID", DbType.Int32, intUserID)
         db.AddInParameter(myCommand, "isTestimonial", DbType.Boolean, True)
 
         db.ExecuteNonQuery(myCommand)

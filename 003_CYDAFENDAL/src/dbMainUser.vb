@@ -55,7 +55,7 @@ Public Class dbMainUser
         Try
             selectCMD = selectDB.GetStoredProcCommand("MainAdminLoginGet")
             With selectDB
-                .AddInParameter(selectCMD, "LoginID", DbType.Int16, intLoginID)
+                .AddInParameter(selectCMD, "LoginID", DbType.Int32, intLoginID)
             End With
             dr = selectDB.ExecuteReader(selectCMD)
             Do While dr.Read()
@@ -85,8 +85,8 @@ Public Class dbMainUser
 
         Try
             Using cmdDelete As DbCommand = dbUserLogin.GetStoredProcCommand("MainAdminLoginDelete")
-                dbUserLogin.AddInParameter(cmdDelete, "LoginID", DbType.Int16, intLoginID)
-                dbUserLogin.AddInParameter(cmdDelete, "UserID", DbType.Int16, intUserID)
+                dbUserLogin.AddInParameter(cmdDelete, "LoginID", DbType.Int32, intLoginID)
+                dbUserLogin.AddInParameter(cmdDelete, "UserID", DbType.Int32, intUserID)
                 dbUserLogin.ExecuteNonQuery(cmdDelete)
             End Using
             Return True
@@ -114,13 +114,13 @@ Public Class dbMainUser
             End If
             'Call the insert/update sp
             Using cmdSave As DbCommand = dbLogin.GetStoredProcCommand(strStoredProcName)
-                If Not (intLoginID = 0) Then dbLogin.AddInParameter(cmdSave, "LoginID", DbType.Int16, intLoginID)
+                If Not (intLoginID = 0) Then dbLogin.AddInParameter(cmdSave, "LoginID", DbType.Int32, intLoginID)
                 dbLogin.AddInParameter(cmdSave, "LoginName", DbType.String, strLoginName)
                 dbLogin.AddInParameter(cmdSave, "LoginFirstname", DbType.String, strLoginFirstname)
                 dbLogin.AddInParameter(cmdSave, "LoginSurname", DbType.String, strLoginSurname)
                 dbLogin.AddInParameter(cmdSave, "LoginType", DbType.Int16, intLoginType)
                 dbLogin.AddInParameter(cmdSave, "Active", DbType.Int16, intActive)
-                dbLogin.AddInParameter(cmdSave, "UserID", DbType.Int16, intUserID)
+                dbLogin.AddInParameter(cmdSave, "UserID", DbType.Int32, intUserID)
                 dbLogin.ExecuteNonQuery(cmdSave)
             End Using
             'error 000 all ok
@@ -138,7 +138,7 @@ Public Class dbMainUser
         Try
             strStoredProcName = "MainAdminLoginUPDATEPassword"
             Using cmdSave As DbCommand = dbLogin.GetStoredProcCommand(strStoredProcName)
-                dbLogin.AddInParameter(cmdSave, "LoginID", DbType.Int16, intLoginID)
+                dbLogin.AddInParameter(cmdSave, "LoginID", DbType.Int32, intLoginID)
                 dbLogin.AddInParameter(cmdSave, "LoginPWD", DbType.String, strLoginPWD)
                 dbLogin.ExecuteNonQuery(cmdSave)
             End Using

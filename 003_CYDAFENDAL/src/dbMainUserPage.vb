@@ -126,8 +126,8 @@ Public Class dbMainUserPage
 
         Try
             Using cmdDelete As DbCommand = dbUserPage.GetStoredProcCommand("MainAdminPageUserDELETE")
-                dbUserPage.AddInParameter(cmdDelete, "PageUserID", DbType.Int16, intID)
-                dbUserPage.AddInParameter(cmdDelete, "UserID", DbType.Int16, intUserID)
+                dbUserPage.AddInParameter(cmdDelete, "PageUserID", DbType.Int32, intID)
+                dbUserPage.AddInParameter(cmdDelete, "UserID", DbType.Int32, intUserID)
                 dbUserPage.ExecuteNonQuery(cmdDelete)
             End Using
             Return True  'no error
@@ -148,7 +148,7 @@ Public Class dbMainUserPage
             End If
 
             Using cmdSave As DbCommand = dbUserPage.GetStoredProcCommand(strStoredProcName)
-                If Not (intPageUserID = 0) Then dbUserPage.AddInParameter(cmdSave, "PageUserID", DbType.Int16, intPageUserID)
+                If Not (intPageUserID = 0) Then dbUserPage.AddInParameter(cmdSave, "PageUserID", DbType.Int32, intPageUserID)
                 dbUserPage.AddInParameter(cmdSave, "PageUserTitle", DbType.String, strPageUserTitle)
                 dbUserPage.AddInParameter(cmdSave, "PageUserContent", DbType.String, strPageUserContent)
                 dbUserPage.AddInParameter(cmdSave, "PageUserMetaName", DbType.String, strPageUserMetaName)
@@ -157,7 +157,7 @@ Public Class dbMainUserPage
                 dbUserPage.AddInParameter(cmdSave, "PageMainBullet", DbType.String, strBulletList)
                 dbUserPage.AddInParameter(cmdSave, "CategoryID", DbType.Int32, categoryID)
                 dbUserPage.AddInParameter(cmdSave, "Active", DbType.Int16, intActive)
-                dbUserPage.AddInParameter(cmdSave, "UserID", DbType.Int16, intUserID)
+                dbUserPage.AddInParameter(cmdSave, "UserID", DbType.Int32, intUserID)
                 dbUserPage.AddInParameter(cmdSave, "PageUserMetaTitle", DbType.String, strPageMainMetaTitle)
                 dbUserPage.ExecuteNonQuery(cmdSave)
             End Using

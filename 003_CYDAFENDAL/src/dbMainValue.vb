@@ -91,9 +91,9 @@ Public Class dbMainValue
         Try
             strProcName = "MainAdminValueUPDATE"
             Using cmd As DbCommand = db.GetStoredProcCommand(strProcName)
-                db.AddInParameter(cmd, "MainValueID", DbType.Int16, intValueID)
+                db.AddInParameter(cmd, "MainValueID", DbType.Int32, intValueID)
                 db.AddInParameter(cmd, "MainValueText", DbType.String, strValueText)
-                db.AddInParameter(cmd, "UserID", DbType.Int16, intUserID)
+                db.AddInParameter(cmd, "UserID", DbType.Int32, intUserID)
 
                 db.ExecuteNonQuery(cmd)
             End Using

@@ -151,10 +151,10 @@ Public Class CaseStudyListControl
             If clsPages.CurrentPageIndex + 3 >= clsPages.PageCount Then
                 intLastPage = clsPages.PageCount
             Else
-                ' Near the start the window is widened to m_DISPLAYEDROWS links. This only happens
-                ' when that many pages exist past the current index.
+                ' Near the start the window is widened to m_DISPLAYEDROWS links, or to the last page
+                ' when there are fewer.
                 If intLastPage < m_DISPLAYEDROWS Then
-                    intLastPage = m_DISPLAYEDROWS
+                    intLastPage = Math.Min(m_DISPLAYEDROWS, clsPages.PageCount)
                 End If
 
             End If

@@ -122,7 +122,7 @@ Partial Public Class NewsListControl
             If (PDS.CurrentPageIndex + 3) >= PDS.PageCount Then
                 intEnd = PDS.PageCount 'to ensure temp is higher that the last page.
             Else
-                If intEnd < 7 Then intEnd = 7 'ensure tempend is never less than m_PAGESIZE for page number
+                If intEnd < 7 Then intEnd = Math.Min(7, PDS.PageCount) 'ensure tempend is never less than m_PAGESIZE for page number, nor past the last page
             End If
 
             Dim strColor As String

@@ -190,6 +190,7 @@ Public Class contactusAddressList
 
                 Dim objStreamReader As New System.IO.StreamReader(strEmailDirectory & strEnquiryName)
                 Dim strMessage As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
                 Dim strSubject As String = "Enquiry sent from CYDAFEN website"
 
                 With objMainEnquiryEnt

@@ -40,8 +40,8 @@ Public Class miscFunctions
 
     Function GetFilenameTimestamp() As String
         ' This prefix is always 16 characters: eight date digits, an underscore, six time
-        ' digits and an underscore.
-        GetFilenameTimestamp = Format(Now, "yyyyMMdd") & "_" & Format(Now, "hhmmss") & "_"
+        ' digits (24-hour clock, one reading of it) and an underscore.
+        GetFilenameTimestamp = Format(Now, "yyyyMMdd_HHmmss") & "_"
     End Function
 
     ''' <summary>

@@ -55,9 +55,8 @@ Partial Class SidebarCaseStudy
                     citem = db2.GetItem(id)
                 End If
 
-                ' Appends to the markup value rather than replacing it, so each call on one
-                ' request adds another suffix.
-                lnkViewAllArticles.NavigateUrl &= ".html?cst=" & id.ToString
+                ' Set whole, so a second call on one request replaces it.
+                lnkViewAllArticles.NavigateUrl = "~/casestudy/CaseStudies.html?cst=" & id.ToString
 
                 lnkCaseStudy.Text = .CaseStudyHeadline
                 ' Example: id 4 and CaseStudyID 17 give "~/casestudy/case-<cleaned

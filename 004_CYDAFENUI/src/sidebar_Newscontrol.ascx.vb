@@ -62,10 +62,9 @@ Public Class SidebarNewsControl
                 lblNewsSummary.Text = .NewsSummary
                 lnkViewAllArticles.NavigateUrl = "~/news/lastestnews.html?n=" & categoryID & "&ns=" & subcategory
                 ' A Nothing ThumbImage also compares equal to "" in VB, so it hides the image link
-                ' too. The thumbnail is appended to the markup ImageUrl, which acts as a path
-                ' prefix.
+                ' too. The image URL is set whole, so a second call on one request replaces it.
                 If Not .ThumbImage = "" Then
-                    imgNewsImage.ImageUrl += .ThumbImage
+                    imgNewsImage.ImageUrl = System.Configuration.ConfigurationManager.AppSettings("UploadFileURL") & "images/" & .ThumbImage
                     ' This link uses the id argument instead of categoryID and has no subcategory
                     ' segment.
                     imgNewsImage.NavigateUrl = "~/news-" & misc.CleanUrlString(.NewsHeadline) & "-" & id.ToString & "-" & .NewsID.ToString

@@ -33,8 +33,8 @@ Partial Class Testimonial
     End Sub
 
     ''' <summary>
-    ''' The second argument selects the product lookup, so Page_Load's pid lands there. The labels
-    ''' are filled from item either way, and this method never hides pnlTestimonials.
+    ''' The second argument selects the product lookup, so Page_Load's pid lands there. With no
+    ''' testimonial, or one with empty text, pnlTestimonials is hidden.
     ''' </summary>
     Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
         Dim misc As New miscFunctions()
@@ -56,11 +56,7 @@ Partial Class Testimonial
 
             End With
         Else
-            With item
-                lblTestimonial.Text = .Testimonial
-                lblTestimonialSignature.Text = .TestimonialSignature
-
-            End With
+            pnlTestimonials.Visible = False
         End If
     End Sub
 

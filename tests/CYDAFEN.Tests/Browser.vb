@@ -78,6 +78,12 @@ Public Class Browser
         Return Send(request, fields, Nothing)
     End Function
 
+    ''' <summary>Follows the list's page-number link, which posts back with its number.</summary>
+    Public Function PageLink(number As Integer) As Browser
+        Dim target As String = Regex.Match(Html, "href=""javascript:__doPostBack\('([^']+)','" & number & "'\)"">" & number & "</a>").Groups(1).Value
+        Return Submit("__doPostBack:" & target, New Dictionary(Of String, String) From {{"__EVENTARGUMENT", CStr(number)}})
+    End Function
+
     ''' <summary>Full name of the form field whose name is, or ends with "$" and, the given ID.</summary>
     Public Function FieldName(id As String) As String
         For Each m As Match In Regex.Matches(Html, "name=""([^""]+)""")

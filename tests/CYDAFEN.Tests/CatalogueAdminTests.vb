@@ -78,6 +78,7 @@ Public Class CatalogueAdminTests
         b.Submit("btnDelete")
         Assert.EndsWith("/CategoryAdmin/List.aspx?cid=" & pid, b.Url.PathAndQuery)
         Assert.Equal("", Rows(b))
+        b.Open("List.aspx")
         Search(b, parent)
         Assert.Equal(parent & " 0 1 edit delete products", Rows(b))
     End Sub
@@ -98,7 +99,7 @@ Public Class CatalogueAdminTests
         Assert.Equal("", Rows(b))
         b.Submit("btnSearchClear")
         Assert.Equal(inside & " 1 delete", Rows(b))
-        b.Open(HttpUtility.HtmlDecode(Regex.Match(b.Html, "<a class=""alink [^""]*"" href=""([^""]+)"">1</a>").Groups(1).Value))
+        b.PageLink(1)
         Assert.Equal(inside & " 1 delete", Rows(b))
         b.Open("list.aspx")
         Search(b, outside)
@@ -169,7 +170,7 @@ Public Class CatalogueAdminTests
             AddCategory(b, parent, Unique("Child"))
         Next
         b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx?cid=" & parent)
-        b.Open(HttpUtility.HtmlDecode(Regex.Match(b.Html, "<a class=""alink [^""]*"" href=""([^""]+)"">2</a>").Groups(1).Value))
+        b.PageLink(2)
         Assert.Contains("Page 2 of 2", b.Text)
         Assert.Contains("Up one level", b.Text)
     End Sub

@@ -110,7 +110,7 @@ Public Class PublicSiteTests
     Public Sub SideBarsWithNothingToShowAreHidden()
         Dim b As New Browser()
         b.Open(Browser.SiteUrl & "solutions/CYDAFEN-IT Services-4")
-        Assert.Contains("ucTestimonial_lblTestimonial""></span>", b.Html)
+        Assert.DoesNotContain("ucTestimonial_pnlTestimonials", b.Html)
         Assert.DoesNotContain("ucCaseStudy_sideBar", b.Html)
         Assert.DoesNotContain("ucLatestNews_divNews", b.Html)
     End Sub
