@@ -4,6 +4,10 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 Imports System.Web
 
+' The admin writes each RSS feed to one file on every save, so saves from tests run side by side
+' could collide on it: the tests run one at a time.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Talks to the running sites the way a browser does: keeps cookies, follows redirects, and posts
 ''' a page's WebForms form back with its hidden fields, the current field values and the button
@@ -78,10 +82,12 @@ Public Class Browser
         Return Send(request, fields, Nothing)
     End Function
 
-    ''' <summary>Follows the list's page-number link, which posts back with its number.</summary>
+    ''' <summary>Follows the list's page-number link as a browser does: a javascript: link posts back with its number.</summary>
     Public Function PageLink(number As Integer) As Browser
-        Dim target As String = Regex.Match(Html, "href=""javascript:__doPostBack\('([^']+)','" & number & "'\)"">" & number & "</a>").Groups(1).Value
-        Return Submit("__doPostBack:" & target, New Dictionary(Of String, String) From {{"__EVENTARGUMENT", CStr(number)}})
+        Dim href As String = HttpUtility.HtmlDecode(Regex.Match(Html, "<a class=""alink [^""]*"" href=""([^""]+)"">" & number & "</a>").Groups(1).Value)
+        Dim target As Match = Regex.Match(href, "^javascript:__doPostBack\('([^']+)','\d+'\)$")
+        If Not target.Success Then Return Open(href)
+        Return Submit("__doPostBack:" & target.Groups(1).Value, New Dictionary(Of String, String) From {{"__EVENTARGUMENT", CStr(number)}})
     End Function
 
     ''' <summary>Full name of the form field whose name is, or ends with "$" and, the given ID.</summary>
@@ -202,6 +208,28 @@ Public Module Form
     ''' <summary>A name no earlier run has used: the prefix and eight hex digits.</summary>
     Public Function Unique(prefix As String) As String
         Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    ''' <summary>
+    ''' On an admin list: searches, sorts descending and follows page link 1, which must keep both
+    ''' (high listed before low); then Clear and the same search, which must list low before high.
+    ''' low and high are the link texts of two rows the search finds, unlisted that of one it does not.
+    ''' </summary>
+    Public Sub PageLinkKeepsAndClearResetsTheSort(b As Browser, search As Dictionary(Of String, String), descending As String, low As String, high As String, Optional unlisted As String = Nothing)
+        b.Submit("btnSearch", search)
+        b.Submit(descending)
+        b.PageLink(1)
+        Xunit.Assert.True(Listed(b, high, low), "the page link lost the search or sort")
+        If unlisted IsNot Nothing Then Xunit.Assert.DoesNotContain(">" & unlisted & "<", b.Html)
+        b.Submit("btnSearchClear")
+        b.Submit("btnSearch", search)
+        Xunit.Assert.True(Listed(b, low, high), "Clear's sort was not kept")
+    End Sub
+
+    ''' <summary>Whether the page lists the link text first, then second.</summary>
+    Public Function Listed(b As Browser, first As String, second As String) As Boolean
+        Dim i As Integer = b.Html.IndexOf(">" & first & "<")
+        Return i >= 0 AndAlso b.Html.IndexOf(">" & second & "<") > i
     End Function
 
     ''' <summary>Form values from name/value pairs: Fields("txtName", "x", "chkActive", "on").</summary>

@@ -43,9 +43,15 @@ Public Class CatalogueAdminTests
         b.Open("List.aspx")
         Search(b, parent)
         Assert.Equal(parent & " 1 1 edit delete products", Rows(b))
+        b.PageLink(1)
+        Assert.Equal(parent & " 1 1 edit delete products", Rows(b))
         b.Open("List.aspx?cid=" & pid)
         Assert.Contains("Categories > " & parent & " >", b.Text)
         Assert.Equal(child & " 0 1 edit delete products", Rows(b))
+        Search(b, parent)
+        Assert.Equal("", Rows(b))
+        b.PageLink(1)
+        Assert.Equal("", Rows(b))
     End Sub
 
     <Fact>
@@ -63,6 +69,7 @@ Public Class CatalogueAdminTests
         Assert.Equal(name & " renamed 0 1 edit delete products", Rows(b))
         b.Open("edit2.aspx?id=" & id)
         Assert.Contains("Name " & name & " renamed", b.Text)
+        Assert.Equal(200, b.Open("edit2.aspx?id=").Status)
     End Sub
 
     <Fact>
@@ -97,6 +104,8 @@ Public Class CatalogueAdminTests
         Assert.Equal(inside & " 1 delete", Rows(b))
         Search(b, outside)
         Assert.Equal("", Rows(b))
+        b.PageLink(1)
+        Assert.Equal("", Rows(b))
         b.Submit("btnSearchClear")
         Assert.Equal(inside & " 1 delete", Rows(b))
         b.PageLink(1)
@@ -130,7 +139,7 @@ Public Class CatalogueAdminTests
     <Fact>
     Public Sub A15_ProductDeleteFromTheList()
         Dim b As Browser = Browser.AdminLogin()
-        Dim name As String = Unique("Gone & co ")
+        Dim name As String = Unique("Gone & co <draft> ")
         AddProduct(b, name)
         b.Open("list.aspx")
         Search(b, name)

@@ -74,6 +74,10 @@ Public Class ContentAdminTests
         Assert.Contains(headline, b.Text)
         b.Submit("btnSearch", Fields("txtSearchHeadline", headline, "txtSearchDateFrom", "04/02/2025"))
         Assert.DoesNotContain(headline, b.Text)
+        AddCaseStudy(b, headline & " b")
+        AddCaseStudy(b, headline & " a")
+        b.Open("list.aspx")
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchHeadline", headline), "btnOB1d", headline & " a", headline & " b")
     End Sub
 
     <Fact>
@@ -149,12 +153,14 @@ Public Class ContentAdminTests
     Public Sub TestimonialListSearchesByDateAndSortsByTheTestimonialText()
         Dim b As Browser = Browser.AdminLogin()
         Dim day As String = UniqueDay()
-        AddTestimonial(b, Unique("Second"), day, "Bravo " & day)
-        AddTestimonial(b, Unique("First"), day, "Alpha " & day)
+        Dim second As String = Unique("Second"), first As String = Unique("First")
+        AddTestimonial(b, second, day, "Bravo " & day)
+        AddTestimonial(b, first, day, "Alpha " & day)
         SearchTestimonials(b, day).Submit("btnOB2a")
         Assert.True(b.Text.IndexOf("Alpha " & day) >= 0 AndAlso b.Text.IndexOf("Alpha " & day) < b.Text.IndexOf("Bravo " & day))
         b.Submit("btnOB2d")
         Assert.True(b.Text.IndexOf("Bravo " & day) < b.Text.IndexOf("Alpha " & day))
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchDateFrom", day, "txtSearchDateTo", day), "btnOB1d", first, second)
     End Sub
 
     <Fact>
@@ -229,6 +235,12 @@ Public Class ContentAdminTests
         Assert.True(IsChecked(b, "chkCategorySmall"))
         Assert.False(IsChecked(b, "chkCategoryMedium"))
         Assert.Contains("<title>" & headline & " edited</title>", New Browser().Open(Browser.SiteUrl & "rss/news.xml").Html)
+        For Each suffix As String In {" b", " a"}
+            b.Open("edit.aspx?id=0")
+            b.Submit("btnSaveNext", Fields("txtNewsHeadline", headline & suffix, "txtNewsSummary", "<p>Listed</p>", "chkRemoveThumbnailImage", "on", "chkRemoveMainImage", "on"))
+        Next
+        b.Open("list.aspx")
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchHeadline", headline & " "), "btnOB1d", headline & " a", headline & " b")
     End Sub
 
     <Fact>

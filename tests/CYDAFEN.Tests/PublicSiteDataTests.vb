@@ -10,21 +10,29 @@ Public Class PublicSiteDataTests
     ' Later than any date the admin tests type, so these items are the newest of their category.
     Private Const Latest As String = "31/12/9999"
 
-    ''' <summary>A news item on the Small Business list, with an uploaded thumbnail when given.</summary>
-    Private Sub AddNews(admin As Browser, headline As String, Optional thumb As String = Nothing)
+    ''' <summary>A news item on the Small Business list (and the one whose box is named), with an uploaded thumbnail when given.</summary>
+    Private Sub AddNews(admin As Browser, headline As String, Optional thumb As String = Nothing, Optional box As String = "chkCategorySmall")
         admin.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")
         admin.Submit("btnSaveNext", Fields("txtNewsHeadline", headline, "txtDate", today, "txtNewsSummary", "Summary of " & headline,
                                            "txtNewstext", "<p>Story of " & headline & "</p>", "chkActive", "on",
                                            "filThumbnail", "file:" & thumb))
-        admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
+        admin.Submit("btnExit", Fields("chkCategorySmall", "on", box, "on"))
     End Sub
 
-    ''' <summary>A case study in Small Business, made in the three admin steps.</summary>
-    Private Sub AddCaseStudy(admin As Browser, headline As String)
+    ''' <summary>A case study in Small Business (and under the box named), made in the three admin steps.</summary>
+    Private Sub AddCaseStudy(admin As Browser, headline As String, Optional box As String = "chkCategorySmall")
         admin.Open(Browser.AdminUrl & "CaseStudyAdmin/edit1.aspx?id=0")
         admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", headline, "txtDate", Latest, "txtCaseStudySummary", "Summary of " & headline, "chkActive", "on"))
         admin.Submit("btnSaveNext", Fields("txtCaseStudytext", "<p>Story of " & headline & "</p>"))
-        admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
+        admin.Submit("btnExit", Fields("chkCategorySmall", "on", box, "on"))
+    End Sub
+
+    ''' <summary>The numbers of the page links on a public list, none past its page count.</summary>
+    Private Shared Sub AssertPageLinksStopAtTheLastPage(b As Browser, pages As Integer)
+        Assert.Contains("1 of " & pages, b.Text)
+        For Each link As Match In Regex.Matches(b.Html, "pageid=(\d+)")
+            Assert.InRange(CInt(link.Groups(1).Value), 1, pages)
+        Next
     End Sub
 
     <Fact>
@@ -96,6 +104,20 @@ Public Class PublicSiteDataTests
     End Sub
 
     <Fact>
+    Public Sub NewsListLinksOnlyItsPages()
+        Dim admin As Browser = Browser.AdminLogin()
+        For i As Integer = 1 To 22
+            admin.Open(Browser.AdminUrl & "NewsAdmin/edit.aspx?id=0")
+            admin.Submit("btnSaveNext", Fields("txtNewsHeadline", "Paged news " & tag & " " & i, "txtDate", "01/01/2001", "txtNewsSummary", "Summary",
+                                               "chkActive", "on", "chkRemoveThumbnailImage", "on", "chkRemoveMainImage", "on"))
+            admin.Submit("btnExit", Fields("chkCategoryDrarania", "on"))
+        Next
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "news/lastestnews.html?n=1")
+        AssertPageLinksStopAtTheLastPage(b, CInt(Regex.Match(b.Text, "1 of (\d+)").Groups(1).Value))
+    End Sub
+
+    <Fact>
     Public Sub CaseStudyOpensFromTheCaseStudyListAndLinksBack()
         Dim headline As String = "Case " & tag
         AddCaseStudy(Browser.AdminLogin(), headline)
@@ -111,14 +133,34 @@ Public Class PublicSiteDataTests
     End Sub
 
     <Fact>
+    Public Sub CaseStudyListLinksOnlyItsPages()
+        Dim admin As Browser = Browser.AdminLogin()
+        Dim cat As String = "Paged" & tag
+        admin.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=0&cid=3")
+        admin.Submit("btnSave", Fields("txtName", cat, "chkActive", "on"))
+        admin.Submit("btnSearch", Fields("txtSearchName", cat))
+        Dim catId As String = Regex.Match(admin.Html, "href=""List\.aspx\?cid=(\d+)"">" & cat & "<").Groups(1).Value
+        For i As Integer = 1 To 22
+            admin.Open(Browser.AdminUrl & "CaseStudyAdmin/edit1.aspx?id=0")
+            admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", cat & " " & i, "txtDate", today, "txtCaseStudySummary", "Summary", "chkActive", "on"))
+            admin.Submit("btnSaveNext", Fields("txtCaseStudytext", "<p>Story</p>"))
+            Dim row As String = Regex.Match(admin.Html, "name=""([^""]*)\$hid""[^>]*value=""" & catId & ",3""").Groups(1).Value
+            admin.Submit("btnExit", Fields(row & "$chkCategoryItemMedium", "on"))
+        Next
+        Dim b As New Browser()
+        b.Open(Browser.SiteUrl & "casestudy/CaseStudies.html?cst=" & catId)
+        AssertPageLinksStopAtTheLastPage(b, 4)
+    End Sub
+
+    <Fact>
     Public Sub SideBarsShowTheCategorysLatestTestimonialCaseStudyAndNews()
         Dim admin As Browser = Browser.AdminLogin()
         admin.Open(Browser.AdminUrl & "TestimonialAdmin/edit1.aspx?id=0")
         admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", "Testimonial " & tag, "txtDate", Latest, "chkActive", "on"))
         admin.Submit("btnSaveNext", Fields("txtTestimonial", "Quote " & tag, "txtTestimonialSignature", "Signed " & tag))
         admin.Submit("btnExit", Fields("chkCategorySmall", "on"))
-        AddCaseStudy(admin, "Side case " & tag)
-        AddNews(admin, "Side news " & tag, Png)
+        AddCaseStudy(admin, "Side case " & tag, "chkCategoryDrarania")
+        AddNews(admin, "Side news " & tag, Png, "chkCategoryDrarania")
 
         Dim b As New Browser()
         b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
@@ -136,6 +178,10 @@ Public Class PublicSiteDataTests
         b.Open(Browser.SiteUrl & "solutions/CYDAFEN-Small Business-2")
         Follow(b, "Side news " & tag)
         Assert.Contains("Story of Side news " & tag, b.Text)
+        b.Open(Browser.SiteUrl & "Categories.aspx?cid=1&id=1")
+        Assert.Equal(200, New Browser().Open(Regex.Match(b.Html, "imgNewsImage""[^>]*><img src=""([^""]*)""").Groups(1).Value).Status)
+        Follow(b, "View all case studies")
+        Assert.Equal("/casestudy/CaseStudies.html?cst=1", b.Url.PathAndQuery)
     End Sub
 
 End Class

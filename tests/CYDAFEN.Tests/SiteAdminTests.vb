@@ -42,6 +42,9 @@ Public Class SiteAdminTests
         Assert.Contains("Administrator", b.Text)
         b.Submit("btnSearch", Fields("txtSearchLogin", "no-such-user"))
         Assert.DoesNotContain(">" & name & "<", b.Html)
+        AddUser(b, "b" & name)
+        AddUser(b, "a" & name)
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchLogin", name), "btnOB1d", "a" & name, "b" & name)
     End Sub
 
     <Fact>
@@ -103,6 +106,9 @@ Public Class SiteAdminTests
         Assert.Contains(">" & name & "<", b.Html)
         b.Submit("btnSearch", Fields("txtSearchName", "no-such-enquirer"))
         Assert.DoesNotContain(">" & name & "<", b.Html)
+        ContactAndNewsletterTests.SendEnquiry(name & " b")
+        ContactAndNewsletterTests.SendEnquiry(name & " a")
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchName", name & " "), "btnOB1d", name & " a", name & " b", name)
     End Sub
 
     <Fact>
@@ -134,6 +140,7 @@ Public Class SiteAdminTests
         Dim text As String = "Thank you for your enquiry. We will be in touch shortly. " & Unique("ref ")
         Dim b As Browser = Browser.AdminLogin()
         b.Open(Browser.AdminUrl & "MessageAdmin/list.aspx")
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchMessageName", "received"), "btnOB1d", "Emailreceived", "Enquiryreceived")
         b.Open(LinkTo(b, "Enquiryreceived"))
         b.Submit("btnSave", Fields("txtMessageText", text))
         Assert.EndsWith("/MessageAdmin/list.aspx", b.Url.AbsolutePath)
@@ -148,6 +155,7 @@ Public Class SiteAdminTests
         Dim text As String = Unique("Ask us ")
         Dim b As Browser = Browser.AdminLogin()
         b.Open(Browser.AdminUrl & "ValueAdmin/list.aspx")
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtSearchValueName", ""), "btnOB1d", "Delivery", "VAT")
         b.Submit("btnSearch", Fields("txtSearchValueName", "SideEnquiry"))
         Assert.DoesNotContain(">VAT<", b.Html)
         b.Open(LinkTo(b, "SideEnquiryProductLinkText"))
@@ -158,7 +166,7 @@ Public Class SiteAdminTests
 
     <Fact>
     Public Sub SubPageIsAddedEditedAndDeleted()
-        Dim title As String = Unique("Sub page ")
+        Dim title As String = Unique("Sub page <draft> ")
         Dim editor As String = Unique("editor")
         Dim admin As Browser = Browser.AdminLogin()
         SetPassword(admin, AddUser(admin, editor, "1"), "secret3")
@@ -180,9 +188,36 @@ Public Class SiteAdminTests
         b.Submit("btnSearch", Fields("txtPageMainTitle", title))
         Assert.Contains(">" & title & " changed<", b.Html)
         b.Open(Regex.Match(b.Html, "href=""(userPageDelete\.aspx[^""]+)""").Groups(1).Value.Replace("&amp;", "&"))
+        Assert.Contains(title & " changed", b.Text)
         b.Submit("btnDelete")
         b.Submit("btnSearch", Fields("txtPageMainTitle", title))
         Assert.DoesNotContain(">" & title & " changed<", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub SubPageListKeepsItsCategoryAndAPageKeepsItsInactiveCategory()
+        Dim b As Browser = Browser.AdminLogin()
+        Dim tag As String = Unique("Listed sub ")
+        b.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=0&cid=0")
+        b.Submit("btnSave", Fields("txtName", tag, "chkActive", "on"))
+        b.Submit("btnSearch", Fields("txtSearchName", tag))
+        Dim cid As String = Regex.Match(b.Html, "href=""List\.aspx\?cid=(\d+)"">" & tag & "<").Groups(1).Value
+        For Each page As String() In {({"b", "2"}), ({"a", cid})}
+            b.Open(Browser.AdminUrl & "PageAdmin/userPageedit.aspx?id=0")
+            b.Submit("btnSave", Fields("txtPageTitle", tag & " " & page(0), "ddlCategories", page(1), "chkActive", "on"))
+        Next
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtPageMainTitle", tag), "btnOB1d", tag & " a", tag & " b")
+        b.Open("userPagelist.aspx?cid=" & cid)
+        b.Submit("btnSearch", Fields("txtPageMainTitle", tag))
+        Assert.Contains(">" & tag & " a<", b.Html)
+        Assert.DoesNotContain(">" & tag & " b<", b.Html)
+        b.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=" & cid & "&cid=0")
+        b.Submit("btnSave", Fields("chkActive", Nothing))
+        b.Open(Browser.AdminUrl & "PageAdmin/userPagelist.aspx?cid=" & cid)
+        b.Open(LinkTo(b, tag & " a"))
+        b.Submit("btnSave")
+        b.Open("userPagelist.aspx?cid=" & cid)
+        Assert.Contains(">" & tag & " a<", b.Html)
     End Sub
 
     <Fact>
@@ -191,6 +226,9 @@ Public Class SiteAdminTests
         ContactAndNewsletterTests.SignUp(email)
         Dim b As Browser = Browser.AdminLogin()
         b.Open(Browser.AdminUrl & "NewsletterAdmin/list.aspx")
+        ContactAndNewsletterTests.SignUp("a." & email)
+        ContactAndNewsletterTests.SignUp("b." & email)
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtRecipientEmail", email), "btnOB2d", "a." & email, "b." & email)
         b.Submit("btnSearch", Fields("txtRecipientEmail", email))
         b.Open(LinkTo(b, email))
         b.Submit("btnSave", Fields("txtEmail", "new." & email))
@@ -210,6 +248,7 @@ Public Class SiteAdminTests
         Dim b As Browser = Browser.AdminLogin()
         b.Open(Browser.AdminUrl & "PageAdmin/mainPagelist.aspx")
         Assert.DoesNotContain(">Administration<", b.Html)
+        PageLinkKeepsAndClearResetsTheSort(b, Fields("txtPageMainTitle", "P"), "btnOB1d", "Partners", "Privacy")
         b.Submit("btnSearch", Fields("txtPageMainTitle", "Contact"))
         b.Open(LinkTo(b, "Contact us"))
         b.Submit("btnSave", Fields("txtPageContent", text, "filMainImage", TempFile(".png")))
