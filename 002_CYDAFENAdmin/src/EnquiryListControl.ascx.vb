@@ -32,7 +32,7 @@ Partial Class EnquiryListControl
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsPostBack Then
-            ' pageid from the numbered links is 1-based and is stored 0-based. It is read only on
+            ' pageid in the URL is 1-based and is stored 0-based. It is read only on
             ' first load, so postbacks keep the page held in ViewState.
             If Request.QueryString("pageid") <> "" Then
                 CurrentPage = CType(Request.QueryString("pageid"), Double) - 1
