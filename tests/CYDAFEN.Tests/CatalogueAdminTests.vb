@@ -7,7 +7,7 @@ Imports Xunit
 Public Class CatalogueAdminTests
 
     ''' <summary>Adds a category through the "add" link of the list at level cid (the form always posts a file); returns its id.</summary>
-    Private Shared Function AddCategory(b As Browser, cid As String, name As String, Optional active As Boolean = True) As String
+    Friend Shared Function AddCategory(b As Browser, cid As String, name As String, Optional active As Boolean = True) As String
         b.Open(Browser.AdminUrl & "CategoryAdmin/List.aspx" & If(cid = "", "", "?cid=" & cid))
         b.Open(HttpUtility.HtmlDecode(Regex.Match(b.Html, "href=""(Edit\.aspx\?id=0[^""]*)""").Groups(1).Value))
         b.Submit("btnSave", New Dictionary(Of String, String) From {{"txtName", name}, {"filThumbnail", "file:" & Png}, {"chkActive", If(active, "on", Nothing)}})

@@ -136,10 +136,7 @@ Public Class PublicSiteDataTests
     Public Sub CaseStudyListLinksOnlyItsPages()
         Dim admin As Browser = Browser.AdminLogin()
         Dim cat As String = "Paged" & tag
-        admin.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=0&cid=3")
-        admin.Submit("btnSave", Fields("txtName", cat, "chkActive", "on"))
-        admin.Submit("btnSearch", Fields("txtSearchName", cat))
-        Dim catId As String = Regex.Match(admin.Html, "href=""List\.aspx\?cid=(\d+)"">" & cat & "<").Groups(1).Value
+        Dim catId As String = CatalogueAdminTests.AddCategory(admin, "3", cat)
         For i As Integer = 1 To 22
             admin.Open(Browser.AdminUrl & "CaseStudyAdmin/edit1.aspx?id=0")
             admin.Submit("btnSaveNext", Fields("txtCaseStudyHeadline", cat & " " & i, "txtDate", today, "txtCaseStudySummary", "Summary", "chkActive", "on"))

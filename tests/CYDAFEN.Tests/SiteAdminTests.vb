@@ -198,10 +198,7 @@ Public Class SiteAdminTests
     Public Sub SubPageListKeepsItsCategoryAndAPageKeepsItsInactiveCategory()
         Dim b As Browser = Browser.AdminLogin()
         Dim tag As String = Unique("Listed sub ")
-        b.Open(Browser.AdminUrl & "CategoryAdmin/Edit.aspx?id=0&cid=0")
-        b.Submit("btnSave", Fields("txtName", tag, "chkActive", "on"))
-        b.Submit("btnSearch", Fields("txtSearchName", tag))
-        Dim cid As String = Regex.Match(b.Html, "href=""List\.aspx\?cid=(\d+)"">" & tag & "<").Groups(1).Value
+        Dim cid As String = CatalogueAdminTests.AddCategory(b, "", tag)
         For Each page As String() In {({"b", "2"}), ({"a", cid})}
             b.Open(Browser.AdminUrl & "PageAdmin/userPageedit.aspx?id=0")
             b.Submit("btnSave", Fields("txtPageTitle", tag & " " & page(0), "ddlCategories", page(1), "chkActive", "on"))
