@@ -21,7 +21,7 @@ Partial Class CaseStudyDeleteControl
         Dim objCaseStudyEntry As New CYDAFEN.DAL.dbMainCaseStudy
 
         ' call the delete item function
-        If objCaseStudyEntry.DeleteItem(intID, Session("passover")) = True Then
+        If objCaseStudyEntry.DeleteItem(intID, Session("LoginID")) = True Then
             ' redirect to the list page when complete
             Response.Redirect("List.aspx")
         Else

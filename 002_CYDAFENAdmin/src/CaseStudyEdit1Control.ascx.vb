@@ -111,7 +111,7 @@ Partial Class CaseStudyEdit1Control
         divErrorPanel.InnerHtml = ""
         ' SaveItemPage1 returns the saved item's ID, which is used below for the next page's link.
         ' A return of 0 is treated as a failed save.
-        rtn = d.SaveItemPage1(itemID, txtCaseStudyHeadline.Text, sum, txtDate.Text, IIf(chkActive.Checked = True, 1, 0), CInt(Session("passover")), 0)
+        rtn = d.SaveItemPage1(itemID, txtCaseStudyHeadline.Text, sum, txtDate.Text, IIf(chkActive.Checked = True, 1, 0), CInt(Session("LoginID")), 0)
 
         Select Case rtn
             Case 0

@@ -142,7 +142,7 @@ Partial Class CategoryEditControl
                 txtCaseStudySummary.Value.ToString, _
                 strFileThumb, _
                 IIf(chkActive.Checked, 1, 0), _
-                CInt(Session("passover")), _
+                CInt(Session("LoginID")), _
                 txtMetaTitleText.Text.ToString, _
                 txtMetaDescription.Text.ToString, _
                 CInt(txtHiddenStyleID.Value), _

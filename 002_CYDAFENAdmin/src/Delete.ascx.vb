@@ -29,7 +29,7 @@ Partial Class CategoryDeleteControl
     Private Sub Deleteit(ByVal intID As Integer)
         Dim db As New dbMainCategory
 
-        If db.DeleteItem(intID, CInt(txtParentCategory.Value), CInt(Session("passover"))) Then
+        If db.DeleteItem(intID, CInt(txtParentCategory.Value), CInt(Session("LoginID"))) Then
             ' Redirect ends the response, so the error text is set only on failure.
             Response.Redirect("List.aspx?cid=" & Request.QueryString("cid"))
         Else

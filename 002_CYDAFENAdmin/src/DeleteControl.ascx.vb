@@ -17,7 +17,7 @@ Public Class EnquiryDeleteControl
 
     Private Sub Deleteit(ByVal intID As Integer)
         Dim objDb As New dbMainEnquiry()
-        Dim blnResult As Boolean = objDb.DeleteItem(intID, Session("passover"))
+        Dim blnResult As Boolean = objDb.DeleteItem(intID, Session("LoginID"))
         If blnResult = True Then
             Response.Redirect("list.aspx")
         Else

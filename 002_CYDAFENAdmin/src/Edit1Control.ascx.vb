@@ -59,7 +59,7 @@ Public Class TestimonialEdit1Control
 
         divErrorPanel.InnerHtml = ""
         ' A result of 0 is failure; any other value is used as the item id for the next page.
-        items = dbAccess1.SaveItemPage1(cases, txtCaseStudyHeadline.Text, "", txtDate.Text, IIf(chkActive.Checked, 1, 0), Session("passover"), 0)
+        items = dbAccess1.SaveItemPage1(cases, txtCaseStudyHeadline.Text, "", txtDate.Text, IIf(chkActive.Checked, 1, 0), Session("LoginID"), 0)
         Select Case items
             Case 0
                 divErrorPanel.InnerHtml = "Error saving case study"

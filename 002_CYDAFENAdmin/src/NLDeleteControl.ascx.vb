@@ -20,7 +20,7 @@ Partial Public Class NLDeleteControl
         Dim objdbs As New CYDAFEN.DAL.dbMainNLR()
         Dim blnDeleted As Boolean
 
-        blnDeleted = objdbs.DeleteItem(intID, Session("passover"))
+        blnDeleted = objdbs.DeleteItem(intID, Session("LoginID"))
 
         If blnDeleted = True Then
             'redirect to list page

@@ -48,7 +48,7 @@ Partial Public Class NLEditControl
         Else
             intLoginID = txtID.Value
         End If
-        strResult = objdbs.SaveItem(intLoginID, txtName.Value, txtEmail.Text, Session("passover"))
+        strResult = objdbs.SaveItem(intLoginID, txtName.Value, txtEmail.Text, Session("LoginID"))
 
         Select Case strResult
             Case CYDAFEN.DAL.dbMainNLR.eSave.saved

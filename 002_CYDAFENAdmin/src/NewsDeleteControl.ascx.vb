@@ -20,7 +20,7 @@ Partial Class NewsDeleteControl
 
     Private Sub Deleteit(ByVal intID As Integer)
         Dim db As New dbMainNews
-        If db.DeleteItem(intID, CInt(Session("passover"))) Then
+        If db.DeleteItem(intID, CInt(Session("LoginID"))) Then
             Response.Redirect("List.aspx")
         Else
             divErrorPanel.InnerHtml = "Error deleting news item"

@@ -156,7 +156,7 @@ Public Partial Class NewsEditControl
                     strThumb, _
                     strMain, _
                     IIf(chkActive.Checked = True, 1, 0), _
-                    Session("passover"))
+                    Session("LoginID"))
 
                 ' A zero result means the save failed. Any other value is the article's id, which
                 ' becomes the new id for a new article.

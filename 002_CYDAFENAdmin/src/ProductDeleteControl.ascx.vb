@@ -38,7 +38,7 @@ Public Class ProductDeleteControl
 
         Dim db As New dbMainProduct
 
-        If db.DeleteItem(intID, intCategoryID, Session("passover")) = True Then
+        If db.DeleteItem(intID, intCategoryID, Session("LoginID")) = True Then
             If Request.QueryString("type") = "C" Then
                 Response.Redirect("listCourse.aspx")
             Else

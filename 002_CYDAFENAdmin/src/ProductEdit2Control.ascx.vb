@@ -59,7 +59,7 @@ Public Class ProductEdit2Control
 
         divErrorPanel.InnerHtml = ""
 
-        intResult = objDBMainProduct.SaveItemPage2(CInt(txtID.Value), txtProductDesc1.Value, txtProductDesc2.Value, txtProductDesc3.Text, CInt(Session("passover")))
+        intResult = objDBMainProduct.SaveItemPage2(CInt(txtID.Value), txtProductDesc1.Value, txtProductDesc2.Value, txtProductDesc3.Text, CInt(Session("LoginID")))
 
         ' Zero means the save failed; any other result counts as success.
         Select Case intResult

@@ -150,7 +150,7 @@ Public Class ProductEdit3Control
         '---------------------------------------------------
 
         If boolContinueWithUpload = True Then
-            intSaveResult = db.SaveItemPage3(CInt(txtID.Value), "", "", strthumbImageFullPath, CInt(Session("passover")))
+            intSaveResult = db.SaveItemPage3(CInt(txtID.Value), "", "", strthumbImageFullPath, CInt(Session("LoginID")))
             If intSaveResult = 1 Then intSaveResult = db.SaveItemCategories(CInt(txtID.Value), Replace(ctlCategories.TheSelectedValuesCSV, Chr(167), ","))
             ' Only 0 and 1 are handled. Any other result leaves the page as it is with no message.
             Select Case intSaveResult

@@ -48,7 +48,7 @@ Partial Class ValueEdit
         End If
 
         'send to db
-        Select Case dbValue.SaveItem(intValueID, txtValueText.Text, CInt(Session("passover")))
+        Select Case dbValue.SaveItem(intValueID, txtValueText.Text, CInt(Session("LoginID")))
             Case 0
                 Response.Redirect("List.aspx")
             Case 1

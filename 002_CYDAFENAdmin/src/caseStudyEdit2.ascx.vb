@@ -53,7 +53,7 @@ Public Class CaseStudyEdit2Control
                 txtCaseStudytext.Value.ToString(), _
                 "", _
                 "", _
-                Session("passover"))
+                Session("LoginID"))
 
         ' A status of 0 means the save failed, so the page stays and shows the error.
         Select Case lngStatus

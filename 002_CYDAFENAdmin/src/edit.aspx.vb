@@ -75,7 +75,7 @@ Partial Public Class MessageEdit
 
         ' Result codes are 0 for success, 1 for a save error and 2 for a duplicate name. Any
         ' other code also returns to the list.
-        Select Case dbMess.SaveItem(intID, Me.txtMessageText.Value.ToString, Session("passover"))
+        Select Case dbMess.SaveItem(intID, Me.txtMessageText.Value.ToString, Session("LoginID"))
             Case 0
                 'save successful
                 Response.Redirect("list.aspx")

@@ -50,7 +50,7 @@ Partial Public Class TestimonialEdit2Control
 
         divErrorPanel.InnerHtml = ""
 
-        returnCode = dbExp.SaveItemPage2(txtID.Value, txtTestimonial.Text, txtTestimonial.Text, txtTestimonialSignature.Text, Session("passover"))
+        returnCode = dbExp.SaveItemPage2(txtID.Value, txtTestimonial.Text, txtTestimonial.Text, txtTestimonialSignature.Text, Session("LoginID"))
 
         ' A return of 0 means the save failed and the page stays to show the message. Any other
         ' value is treated as success and redirects.

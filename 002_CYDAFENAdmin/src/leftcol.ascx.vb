@@ -3,7 +3,7 @@ Inherits System.Web.UI.UserControl
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        If Session("ramadan") = "0" Then
+        If Session("LoginType") = "0" Then
             ' ADMINISTRATOR
             ' make areas visible
             lnkMainPages.Visible = True
@@ -17,7 +17,7 @@ Inherits System.Web.UI.UserControl
             lnkNewsArticles.Visible = True
             lnkNewsletter.Visible = True
             lnkEnquiries.Visible = True
-        ElseIf Session("ramadan") = "2" Then
+        ElseIf Session("LoginType") = "2" Then
             ' MANAGER
             ' make areas visible
             lnkUserAdmin.Visible = True
@@ -25,7 +25,7 @@ Inherits System.Web.UI.UserControl
             lnkNewsArticles.Visible = True
             lnkNewsletter.Visible = True
             lnkEnquiries.Visible = True
-        ElseIf Session("ramadan") = "3" Then
+        ElseIf Session("LoginType") = "3" Then
             ' CONTRIBUTOR
         Else
             lnkHome.Visible = True

@@ -62,10 +62,10 @@ Public Class Login
 
             If oLogin.LoginID > 0 Then
 
-                Session("passover") = oLogin.LoginID
-                Session("hanukkah") = oLogin.Firstname & " " & oLogin.Surname
-                Session("hanukkah") = Trim(Session("hanukkah"))
-                Session("ramadan") = oLogin.LoginType
+                Session("LoginID") = oLogin.LoginID
+                Session("LoginFullName") = oLogin.Firstname & " " & oLogin.Surname
+                Session("LoginFullName") = Trim(Session("LoginFullName"))
+                Session("LoginType") = oLogin.LoginType
 
                 Return True
 

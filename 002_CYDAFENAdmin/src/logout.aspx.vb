@@ -9,8 +9,8 @@ Public Class Logout
 
         If IsPostBack Then
 
-            Session("hanukkah") = ""
-            Session("Ramadan") = ""
+            Session("LoginFullName") = ""
+            Session("LoginType") = ""
             Session("dewali") = ""
 
             Session.Clear()

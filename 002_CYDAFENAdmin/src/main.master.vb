@@ -15,7 +15,7 @@ Public Class main
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If InStr(Me.Page.Request.CurrentExecutionFilePath.ToLower, "login.aspx") = 0 Then
-            If Me.Session("hanukkah") Is Nothing OrElse Me.Session("hanukkah").ToString = "" Then
+            If Me.Session("LoginFullName") Is Nothing OrElse Me.Session("LoginFullName").ToString = "" Then
                 Me.Response.Redirect("~/login.aspx")
             End If
         End If

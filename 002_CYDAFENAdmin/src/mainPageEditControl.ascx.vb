@@ -97,7 +97,7 @@ Partial Class mainPageEditControl
         If bolCanUpdate Then
             ' Only a result of 1 keeps the user on this form; every other result returns to the
             ' list.
-            Select Case objEntity.SaveItem(intPageID, txtPageTitle.Text, txtPageContent.Value.ToString, txtPageMetaName.Text, txtPageMetaContent.Text, txtMetaTitle.Text, strReturn, Session("passover"))
+            Select Case objEntity.SaveItem(intPageID, txtPageTitle.Text, txtPageContent.Value.ToString, txtPageMetaName.Text, txtPageMetaContent.Text, txtMetaTitle.Text, strReturn, Session("LoginID"))
                 Case 0
                     Response.Redirect("mainPagelist.aspx")
                 Case 1

@@ -32,7 +32,7 @@ Partial Class userPageDeleteControl
 #Region "Sub"
     Private Sub Deleteit(ByVal intID As Integer)
         Dim dbuserPage As New dbMainUserPage
-        If dbuserPage.DeleteItem(intID, Session("passover")) Then
+        If dbuserPage.DeleteItem(intID, Session("LoginID")) Then
 
             Response.Redirect("userPagelist.aspx")
         Else

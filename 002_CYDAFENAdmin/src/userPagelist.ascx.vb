@@ -25,7 +25,7 @@ Public Class userPageListControl
     ' Page Load function
     '----------------------------------------------------------------------------------------    
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If (Session("ramadan") = "1") Then
+        If (Session("LoginType") = "1") Then
             repHypEdit.Visible = True
         End If
 

@@ -17,7 +17,7 @@ Partial Class UserDeleteControl
 
     Private Sub Deleteit(ByVal intID As Integer)
         Dim oDB As New DAL.dbMainUser
-        If oDB.DeleteItem(intID, CInt(Session("passover"))) Then
+        If oDB.DeleteItem(intID, CInt(Session("LoginID"))) Then
             Response.Redirect("List.aspx")
         Else
             divErrorPanel.InnerHtml = "Error deleting user"

@@ -61,7 +61,7 @@ Partial Class UserEditControl
         Dim oDB As New DAL.dbMainUser
         Dim intID As Integer
         If txtID.Value = "" Then intID = 0 Else intID = CInt(txtID.Value)
-        Select Case oDB.SaveItem(intID, txtName.Text, txtFirstName.Text, txtSurname.Text, CInt(ddlUserType.SelectedValue), CInt(IIf(radActive.Checked, 1, 0)), CInt(Session("passover")))
+        Select Case oDB.SaveItem(intID, txtName.Text, txtFirstName.Text, txtSurname.Text, CInt(ddlUserType.SelectedValue), CInt(IIf(radActive.Checked, 1, 0)), CInt(Session("LoginID")))
             Case 0 ' Added OK
                 Response.Redirect("List.aspx")
             Case 1 ' Error

@@ -16,7 +16,7 @@ Public Class TestimonialDeleteControl
     End Sub
     Private Sub Deleteit(ByVal intID As Integer)
         Dim dbAccess1 As New dbMainTestimonial
-        If dbAccess1.DeleteItem(intID, Session("passover")) = True Then
+        If dbAccess1.DeleteItem(intID, Session("LoginID")) = True Then
             Response.Redirect("List.aspx")
         Else
             divErrorPanel.InnerHtml = "Error deleting Testimonial item"
