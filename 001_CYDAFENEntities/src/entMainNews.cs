@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entMainNews
@@ -82,11 +78,6 @@ namespace CYDAFEN.Entities
 			{
 				intDeletedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entMainNews()
-		{
 		}
 
 		public int Active

@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entMainNewsLetterRecipients
@@ -74,11 +70,6 @@ namespace CYDAFEN.Entities
 			{
 				intDeletedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entMainNewsLetterRecipients()
-		{
 		}
 
 		public int Active

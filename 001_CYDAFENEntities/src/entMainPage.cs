@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entMainPage
@@ -88,11 +84,6 @@ namespace CYDAFEN.Entities
 			{
 				intDeletedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entMainPage()
-		{
 		}
 
 		public int Active

@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entMainProduct : entMainDropDown
@@ -104,11 +100,6 @@ namespace CYDAFEN.Entities
 			{
 				strDeletedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entMainProduct()
-		{
 		}
 
 		public int Active

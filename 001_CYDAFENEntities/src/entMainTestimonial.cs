@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entMainTestimonial
@@ -92,11 +88,6 @@ namespace CYDAFEN.Entities
 			{
 				intDeletedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entMainTestimonial()
-		{
 		}
 
 		public int Active

@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entMainValue
@@ -38,11 +34,6 @@ namespace CYDAFEN.Entities
 			{
 				strModifiedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entMainValue()
-		{
 		}
 
 		public int ValueID

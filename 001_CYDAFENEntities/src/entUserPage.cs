@@ -1,7 +1,3 @@
-using CYDAFEN.Entities.My.Resources;
-using System.Diagnostics;
-using System.Runtime.CompilerServices;
-
 namespace CYDAFEN.Entities
 {
 	public class entUserPage : entmainCategory
@@ -90,11 +86,6 @@ namespace CYDAFEN.Entities
 			{
 				intDeletedDate = value;
 			}
-		}
-
-		[DebuggerNonUserCode]
-		public entUserPage()
-		{
 		}
 
 		public int Active
