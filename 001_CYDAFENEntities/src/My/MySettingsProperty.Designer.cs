@@ -1,10 +1,7 @@
-using CYDAFEN.Entities;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
-using System.CodeDom.Compiler;
 using System.ComponentModel.Design;
 using System.Diagnostics;
-using System.Runtime.CompilerServices;
 
 namespace CYDAFEN.Entities.My
 {

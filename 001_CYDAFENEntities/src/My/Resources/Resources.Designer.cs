@@ -5,7 +5,6 @@ using System.ComponentModel;
 using System.Diagnostics;
 using System.Globalization;
 using System.Resources;
-using System.Runtime.CompilerServices;
 
 namespace CYDAFEN.Entities.My.Resources
 {
@@ -39,8 +38,7 @@ namespace CYDAFEN.Entities.My.Resources
 			{
 				if (object.ReferenceEquals(resourceMan, null))
 				{
-					ResourceManager resourceManager = new ResourceManager("CYDAFEN.Entities.Resources", typeof(Resources).Assembly);
-					resourceMan = resourceManager;
+					resourceMan = new ResourceManager("CYDAFEN.Entities.Resources", typeof(Resources).Assembly);
 				}
 				return resourceMan;
 			}
