@@ -24,9 +24,9 @@ namespace CYDAFEN.Entities
 
 		private string strCreatedDate;
 
-		private string intDeletedBy;
+		private string strDeletedBy;
 
-		private string intDeletedDate;
+		private string strDeletedDate;
 
 		private string strModifiedBy;
 
@@ -60,11 +60,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedBy;
+				return strDeletedBy;
 			}
 			set
 			{
-				intDeletedBy = value;
+				strDeletedBy = value;
 			}
 		}
 
@@ -72,11 +72,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedDate;
+				return strDeletedDate;
 			}
 			set
 			{
-				intDeletedDate = value;
+				strDeletedDate = value;
 			}
 		}
 

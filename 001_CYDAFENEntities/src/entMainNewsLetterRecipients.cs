@@ -16,9 +16,9 @@ namespace CYDAFEN.Entities
 
 		private string strCreatedDate;
 
-		private string intDeletedBy;
+		private string strDeletedBy;
 
-		private string intDeletedDate;
+		private string strDeletedDate;
 
 		private string strModifiedBy;
 
@@ -52,11 +52,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedBy;
+				return strDeletedBy;
 			}
 			set
 			{
-				intDeletedBy = value;
+				strDeletedBy = value;
 			}
 		}
 
@@ -64,11 +64,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedDate;
+				return strDeletedDate;
 			}
 			set
 			{
-				intDeletedDate = value;
+				strDeletedDate = value;
 			}
 		}
 

@@ -28,9 +28,9 @@ namespace CYDAFEN.Entities
 
 		private string strCreatedDate;
 
-		private string intDeletedBy;
+		private string strDeletedBy;
 
-		private string intDeletedDate;
+		private string strDeletedDate;
 
 		private string strModifiedBy;
 
@@ -66,11 +66,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedBy;
+				return strDeletedBy;
 			}
 			set
 			{
-				intDeletedBy = value;
+				strDeletedBy = value;
 			}
 		}
 
@@ -78,11 +78,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedDate;
+				return strDeletedDate;
 			}
 			set
 			{
-				intDeletedDate = value;
+				strDeletedDate = value;
 			}
 		}
 

@@ -28,9 +28,9 @@ namespace CYDAFEN.Entities
 
 		private string strCreatedDate;
 
-		private string intDeletedBy;
+		private string strDeletedBy;
 
-		private string intDeletedDate;
+		private string strDeletedDate;
 
 		private string strModifiedBy;
 
@@ -70,11 +70,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedBy;
+				return strDeletedBy;
 			}
 			set
 			{
-				intDeletedBy = value;
+				strDeletedBy = value;
 			}
 		}
 
@@ -82,11 +82,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedDate;
+				return strDeletedDate;
 			}
 			set
 			{
-				intDeletedDate = value;
+				strDeletedDate = value;
 			}
 		}
 

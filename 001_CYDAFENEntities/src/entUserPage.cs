@@ -30,9 +30,9 @@ namespace CYDAFEN.Entities
 
 		private string strCreatedDate;
 
-		private string intDeletedBy;
+		private string strDeletedBy;
 
-		private string intDeletedDate;
+		private string strDeletedDate;
 
 		private string strModifiedBy;
 
@@ -68,11 +68,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedBy;
+				return strDeletedBy;
 			}
 			set
 			{
-				intDeletedBy = value;
+				strDeletedBy = value;
 			}
 		}
 
@@ -80,11 +80,11 @@ namespace CYDAFEN.Entities
 		{
 			get
 			{
-				return intDeletedDate;
+				return strDeletedDate;
 			}
 			set
 			{
-				intDeletedDate = value;
+				strDeletedDate = value;
 			}
 		}
 

@@ -26,8 +26,8 @@ namespace CYDAFEN.Entities
         string strMetaDescription;
         public string MetaDescription { get => strMetaDescription; set => strMetaDescription = value; }
 
-        int intCategoryStypeID;
-        public int CategoryStyleID { get => intCategoryStypeID; set => intCategoryStypeID = value; }
+        int intCategoryStyleID;
+        public int CategoryStyleID { get => intCategoryStyleID; set => intCategoryStyleID = value; }
 
         string strMetaTitleBar;
         public string MetaTitleBar { get => strMetaTitleBar; set => strMetaTitleBar = value; }
@@ -47,11 +47,11 @@ namespace CYDAFEN.Entities
         string strCreatedDate;
         public string CreatedDate { get => strCreatedDate; set => strCreatedDate = value; }
 
-        string intDeletedBy;
-        public string DeletedBy { get => intDeletedBy; set => intDeletedBy = value; }
+        string strDeletedBy;
+        public string DeletedBy { get => strDeletedBy; set => strDeletedBy = value; }
 
-        string intDeletedDate;
-        public string DeletedDate { get => intDeletedDate; set => intDeletedDate = value; }
+        string strDeletedDate;
+        public string DeletedDate { get => strDeletedDate; set => strDeletedDate = value; }
 
         string strModifiedBy;
         public string ModifiedBy { get => strModifiedBy; set => strModifiedBy = value; }
