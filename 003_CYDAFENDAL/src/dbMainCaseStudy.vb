@@ -322,7 +322,6 @@ Public Class dbMainCaseStudy
         Dim db As Database
         db = DatabaseFactory.CreateDatabase(strMainConnString)
 
-        Dim strSQL As String = ""
         Try
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyUPDATE2")
 
@@ -350,7 +349,6 @@ Public Class dbMainCaseStudy
         Dim db As Database
         db = DatabaseFactory.CreateDatabase(strMainConnString)
 
-        Dim strSQL As String = ""
         Try
             Using DbCmd As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudyUPDATE3")
 

@@ -22,7 +22,6 @@ Public Class dbMainCategory
     Public Function GetTheParentsID(ByVal intParentCategoryID As Integer) As Integer
 
         Dim result As Integer
-        Dim myObj As New entmainCategory
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
@@ -559,7 +558,7 @@ Public Class dbMainCategory
     ''' are walked, so deeper subcategories do not appear.
     ''' </summary>
     Public Function GetListForEnquiryForm() As List(Of entMainDropDown)
-        Dim theCats As New List(Of entmainCategory)
+        Dim theCats As List(Of entmainCategory)
         Dim result As New List(Of entMainDropDown)
 
 
@@ -575,7 +574,7 @@ Public Class dbMainCategory
                     ddl.DropDownValue = .CategoryID & "|" & 0 & "|" & 0
                     ddl.TextDisplay = .CategoryName
                     result.Add(ddl)
-                    Dim Subcats As New List(Of entmainCategory)
+                    Dim Subcats As List(Of entmainCategory)
                     ' Queries once per top-level category, and once more for products per
                     ' subcategory, so the number of calls grows with the size of the tree.
                     Subcats = GetAll(" AND ParentCategoryID = " & .CategoryID & " AND Active = 1  ", " Order By CategoryName ASC")
@@ -587,7 +586,7 @@ Public Class dbMainCategory
                         ddlSub.TextDisplay = " -- " & subcat.CategoryName
                         result.Add(ddlSub)
                         Dim dbProduct As New dbMainProduct
-                        Dim products As New List(Of entMainProduct)
+                        Dim products As List(Of entMainProduct)
                         ' Product 40 in subcategory 12 gives "12|5|40". Products keep whatever
                         ' order GetAllByCategoryID returns.
                         products = dbProduct.GetAllByCategoryID(subcat.CategoryID)

@@ -65,7 +65,6 @@ Public Class dbMainDropDownFunctions
             Try
                 Using dr As IDataReader = db.ExecuteReader(dbCommand)
                     If dr.Read() Then
-                        Dim dataCategory As New Entities.entMainDropDown
                         Return dr("TextDisplay").ToString()
                     Else
                         Return ""

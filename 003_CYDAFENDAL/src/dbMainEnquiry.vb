@@ -146,7 +146,6 @@ Public Class dbMainEnquiry
     Public Function GetEnquiryAreasOfInterest(ByVal enquiryID As Integer) As String
         Dim strResultString As String = ""
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
-        Dim listItems As New List(Of Entities.entMainEnquiry)
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminGetAreasOfInterest_Enquiry")
@@ -166,7 +165,7 @@ Public Class dbMainEnquiry
                         intProductID = Convert.ToInt32(dr("productID"))
 
                         Dim dataProduct As New dbMainCategory
-                        Dim daCategory As New Entities.entMainCategory
+                        Dim daCategory As Entities.entMainCategory
                         daCategory = dataProduct.GetItem(intParentID)
                         strResultString = strResultString + daCategory.CategoryName.ToString
 
@@ -179,7 +178,7 @@ Public Class dbMainEnquiry
 
                         If intProductID > 0 Then
                             Dim strProduct As New dbMainProduct
-                            Dim dataStandard As New Entities.entMainProduct
+                            Dim dataStandard As Entities.entMainProduct
                             dataStandard = strProduct.GetItem(intProductID)
                             strResultString = strResultString + " > " + dataStandard.ProductName
                         Else

@@ -51,8 +51,6 @@ Public Class dbMainMessage
         Dim entMainMessage As New entMainMessage
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
-        Dim strDate As String = ""
-
         Try
 
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminMessageGet")

@@ -57,7 +57,6 @@ Public Class dbMainNLR
     End Function
 
     Public Function CheckEmailAddressExists(ByVal emailAddress As String) As Boolean
-        Dim NLRList As New entMainNewsLetterRecipients
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Dim blnExists As Boolean = False
         Try

@@ -239,9 +239,7 @@ Public Class dbMainProduct
                 End If
                 objDB.AddInParameter(cmd, "ProductName", DbType.String, strProductName)
 
-                Dim intProductPrice As Decimal
-                intProductPrice = Convert.ToDecimal(productPrice)
-                objDB.AddInParameter(cmd, "ProductPrice", DbType.Decimal, intProductPrice)
+                objDB.AddInParameter(cmd, "ProductPrice", DbType.Decimal, productPrice)
 
                 objDB.AddInParameter(cmd, "ProductPriceText", DbType.String, strProductPriceText)
                 objDB.AddInParameter(cmd, "ShowPrice", DbType.Int32, showPrice)

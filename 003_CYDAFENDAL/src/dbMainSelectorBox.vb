@@ -87,7 +87,7 @@ Public Class dbMainSelectorBox
 
                 ''Now add subitems
                 Dim objMainCategory As New dbMainCategory()
-                Dim objsubItems As New List(Of entmainCategory)
+                Dim objsubItems As List(Of entmainCategory)
 
                 ' Only one level of children is listed, and categories 4 and 5 are left out. Both
                 ' clauses begin with " AND", so GetAll must take them as text to append.

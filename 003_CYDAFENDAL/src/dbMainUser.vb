@@ -149,7 +149,6 @@ Public Class dbMainUser
     End Function
 
     Private Function SaveDoesLoginExist(ByVal strLoginName As String) As Boolean
-        Dim colLoginDetails As New List(Of entMainLoginDetails)
         Dim selectDB As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Dim selectCMD As DbCommand
         Dim dr As IDataReader

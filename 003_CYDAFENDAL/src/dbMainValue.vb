@@ -35,8 +35,6 @@ Public Class dbMainValue
         Dim db As Database
         db = DatabaseFactory.CreateDatabase(strMainConnString)
 
-        Dim strValue As String = ""
-
         Try
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminValueGet")
                 db.AddInParameter(cmd, "MainValueID", DbType.Int64, intValueID)
