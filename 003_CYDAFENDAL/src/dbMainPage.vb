@@ -18,7 +18,7 @@ Public Class dbMainPage
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
                     With pageList
-                        .PageID = CInt(Convert.ToString(dataReader("PageMainID")))
+                        .PageID = Convert.ToInt32(dataReader("PageMainID"))
                         .PageName = Convert.ToString(dataReader("PageMainName"))
                         .PageContent = Convert.ToString(dataReader("PageMainContent"))
                         .PageTitle = Convert.ToString(dataReader("PageMainTitle"))
@@ -49,7 +49,7 @@ Public Class dbMainPage
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
                     With pageList
-                        .PageID = CInt(Convert.ToString(dataReader("PageMainID")))
+                        .PageID = Convert.ToInt32(dataReader("PageMainID"))
                         .PageName = Convert.ToString(dataReader("PageMainName"))
                         .PageContent = Convert.ToString(dataReader("PageMainContent"))
                         .PageTitle = Convert.ToString(dataReader("PageMainTitle"))

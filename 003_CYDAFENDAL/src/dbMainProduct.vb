@@ -262,7 +262,7 @@ Public Class dbMainProduct
                     SaveItemPage2(CType(good, Integer), strProductSummary, strProductDetail, "", intUserID)
                     Return CType(good, Integer)
                 Else
-                    SaveItemPage2(Convert.ToInt32(intProductID), strProductSummary, strProductDetail, GetItem(intProductID).ProductDesc3, intUserID)
+                    SaveItemPage2(intProductID, strProductSummary, strProductDetail, GetItem(intProductID).ProductDesc3, intUserID)
                     Return intProductID
                 End If
             End Using

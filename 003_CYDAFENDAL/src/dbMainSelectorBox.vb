@@ -95,8 +95,8 @@ Public Class dbMainSelectorBox
 
                 For Each objsubItem As entmainCategory In objsubItems
                     Dim subItem As New ListItem()
-                    subItem.Value = Convert.ToString(objsubItem.CategoryID & "," & objsubItem.ParentCategoryID)
-                    subItem.Text = Convert.ToString(objsubItem.CategoryName)
+                    subItem.Value = objsubItem.CategoryID & "," & objsubItem.ParentCategoryID
+                    subItem.Text = objsubItem.CategoryName
                     subItem.Attributes.CssStyle.Add("padding-left", "10px")
                     items.Add(subItem)
                 Next

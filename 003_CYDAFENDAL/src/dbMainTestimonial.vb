@@ -39,7 +39,7 @@ Public Class dbMainTestimonial
         ' with a leading space, and for 0 or a negative value it is an empty string, so no limit
         ' applies.
         If intLimit > 0 Then
-          db.AddInParameter(myCommand, "LIMIT", DbType.String, " LIMIT " & CStr(intLimit))
+          db.AddInParameter(myCommand, "LIMIT", DbType.String, " LIMIT " & intLimit)
         Else
           db.AddInParameter(myCommand, "LIMIT", DbType.String, "")
         End If

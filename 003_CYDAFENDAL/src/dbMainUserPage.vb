@@ -24,7 +24,7 @@ Public Class dbMainUserPage
             dr = selectDB.ExecuteReader(selectCMD)
             Do While dr.Read()
                 With entPageUser
-                    .PageID = Convert.ToString(dr("PageUserID"))
+                    .PageID = Convert.ToInt32(dr("PageUserID"))
                     .PageName = Convert.ToString(dr("PageUserName"))
                     .PageContent = Convert.ToString(dr("PageUserContent"))
                     .PageTitle = Convert.ToString(dr("PageUserTitle"))
@@ -60,7 +60,7 @@ Public Class dbMainUserPage
             dr = selectDB.ExecuteReader(selectCMD)
             Do While dr.Read()
                 With entPageUser
-                    .PageID = Convert.ToString(dr("PageUserID"))
+                    .PageID = Convert.ToInt32(dr("PageUserID"))
                     .PageName = Convert.ToString(dr("PageUserName"))
                     .PageContent = Convert.ToString(dr("PageUserContent"))
                     .PageTitle = Convert.ToString(dr("PageUserTitle"))
@@ -72,7 +72,7 @@ Public Class dbMainUserPage
                     .BulletList = Convert.ToString(dr("PageMainBullet"))
                     .Active = Convert.ToString(dr("Active"))
                     '3rd jan 2012
-                    CType(entPageUser, entMainDropDown).DropDownValue = Convert.ToString(dr("DropDownValue"))
+                    .DropDownValue = Convert.ToString(dr("DropDownValue"))
                 End With
             Loop
             dr.Close()

@@ -40,7 +40,7 @@ Public Class dbMainValue
                 db.AddInParameter(cmd, "MainValueID", DbType.Int64, intValueID)
                 Dim dr As IDataReader = db.ExecuteReader(cmd)
                 dr.Read()
-                item.ValueID = CInt(Convert.ToString(dr.Item("MainValueID")))
+                item.ValueID = Convert.ToInt32(dr.Item("MainValueID"))
                 item.ValueDesc = Convert.ToString(dr.Item("MainValueDesc"))
                 item.Valuetext = Convert.ToString(dr.Item("MainValueText"))
                 dr.Close()
