@@ -19,14 +19,14 @@ Public Class dbMainCategory
     ''' Returns ParentCategoryID from the first row for the category. Returns 0 when there is no
     ''' row, which looks the same as a top-level category, since those have ParentCategoryID = 0.
     ''' </summary>
-    Public Function GetTheParentsID(ByVal intParentCategoryID As Integer) As Integer
+    Public Function GetTheParentsID(ByVal intCategoryID As Integer) As Integer
 
         Dim result As Integer
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
             Using dbCommand As DbCommand = db.GetStoredProcCommand("MainAdminCategoryGet")
-                db.AddInParameter(dbCommand, "CategoryID", DbType.Int32, intParentCategoryID)
+                db.AddInParameter(dbCommand, "CategoryID", DbType.Int32, intCategoryID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
                 While dataReader.Read
@@ -348,9 +348,9 @@ Public Class dbMainCategory
 
     End Function
     ''' <summary>
-    ''' intID is bound to the NewsID parameter, so it must be a news ID, not a category ID.
+    ''' Removes the category links of one news item.
     ''' </summary>
-    Public Function DeleteAllRelatedNews(ByVal intID As Integer) As Boolean
+    Public Function DeleteAllRelatedNews(ByVal newsID As Integer) As Boolean
 
 
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
@@ -359,7 +359,7 @@ Public Class dbMainCategory
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminNews_CategoryDelete")
                 ' Returns True once the procedure runs without error, whether or not any rows were
                 ' removed.
-                db.AddInParameter(DBCommand, "NewsID", DbType.Int32, intID)
+                db.AddInParameter(DBCommand, "NewsID", DbType.Int32, newsID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -370,14 +370,14 @@ Public Class dbMainCategory
         End Try
     End Function
 
-    Public Function DeleteAllRelatedCaseStudies(ByVal intID As Integer) As Boolean
+    Public Function DeleteAllRelatedCaseStudies(ByVal caseStudyID As Integer) As Boolean
 
 
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryDelete")
-                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, intID)
+                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, caseStudyID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -388,12 +388,12 @@ Public Class dbMainCategory
         End Try
     End Function
 
-    Public Function DeleteAllRelatedTestimonials(ByVal intID As Integer) As Boolean
+    Public Function DeleteAllRelatedTestimonials(ByVal caseStudyID As Integer) As Boolean
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
             Using DBCommand As DbCommand = db.GetStoredProcCommand("MainAdminCaseStudy_CategoryDelete")
-                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, intID)
+                db.AddInParameter(DBCommand, "CaseStudyID", DbType.Int32, caseStudyID)
                 db.ExecuteNonQuery(DBCommand)
             End Using
             Return True
@@ -474,15 +474,15 @@ Public Class dbMainCategory
                 db.AddInParameter(dbCommand, "NewsID", DbType.Int32, newsID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
-                Dim ar As entmainCategory
+                Dim category As entmainCategory
                 While dataReader.Read
-                    ar = New entmainCategory
-                    With ar
+                    category = New entmainCategory
+                    With category
                         ' An empty list means nothing is selected for this news item under the
                         ' given parent.
                         .CategoryID = Convert.ToInt32(dataReader("CategoryID"))
                     End With
-                    results.Add(ar)
+                    results.Add(category)
                 End While
                 dataReader.Close()
             End Using
@@ -505,13 +505,13 @@ Public Class dbMainCategory
                 db.AddInParameter(dbCommand, "CaseStudyID", DbType.Int32, caseStudyID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
-                Dim ar As entmainCategory
+                Dim category As entmainCategory
                 While dataReader.Read
-                    ar = New entmainCategory
-                    With ar
+                    category = New entmainCategory
+                    With category
                         .CategoryID = Convert.ToInt32(dataReader("CategoryID"))
                     End With
-                    results.Add(ar)
+                    results.Add(category)
                 End While
                 dataReader.Close()
             End Using
@@ -534,13 +534,13 @@ Public Class dbMainCategory
                 db.AddInParameter(dbCommand, "CaseStudyID", DbType.Int32, caseStudyID)
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCommand)
-                Dim ar As entmainCategory
+                Dim category As entmainCategory
                 While dataReader.Read
-                    ar = New entmainCategory
-                    With ar
+                    category = New entmainCategory
+                    With category
                         .CategoryID = Convert.ToInt32(dataReader("CategoryID"))
                     End With
-                    results.Add(ar)
+                    results.Add(category)
                 End While
                 dataReader.Close()
             End Using

@@ -7,55 +7,55 @@ Public Class dbMainDropDownFunctions
     Private Shared strMainConnString As String = "MainConnString"
 
     Public Function GetDropDownValues(ByVal intType As Integer) As List(Of Entities.entMainDropDown)
-        Dim dataCategory As Entities.entMainDropDown
-        Dim listCategories As New List(Of Entities.entMainDropDown)
+        Dim dataItem As Entities.entMainDropDown
+        Dim listItems As New List(Of Entities.entMainDropDown)
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Using dbCommand As DbCommand = db.GetStoredProcCommand("MainGetDropDownReference")
             db.AddInParameter(dbCommand, "DropDownType", DbType.Int32, intType)
             Try
                 Dim dr As IDataReader = db.ExecuteReader(dbCommand)
                 Do While dr.Read()
-                    dataCategory = New Entities.entMainDropDown
-                    With dataCategory
+                    dataItem = New Entities.entMainDropDown
+                    With dataItem
                         .DropDownValue = dr("DropDownValue").ToString()
                         .TextDisplay = dr("TextDisplay").ToString()
                         .SecondaryValue = dr("SecondaryValue").ToString()
                         .DropDownID = Convert.ToInt32(dr("DropDownID"))
                     End With
-                    listCategories.Add(dataCategory)
+                    listItems.Add(dataItem)
                 Loop
                 dr.Close()
             Catch ex As Exception
                 Throw ex
             End Try
         End Using
-        Return listCategories
+        Return listItems
     End Function
 
     Public Function GetSingularValue(ByVal strValue As String, ByVal intType As Integer) As Entities.entMainDropDown
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
-        Dim dataCategory As Entities.entMainDropDown
+        Dim dataItem As Entities.entMainDropDown
         Using dbCommand As DbCommand = db.GetStoredProcCommand("MainGetDropDownReferenceValue")
             db.AddInParameter(dbCommand, "DropDownValue", DbType.String, strValue)
             db.AddInParameter(dbCommand, "DropDownType", DbType.Int32, intType)
             Try
                 Dim dr As IDataReader = db.ExecuteReader(dbCommand)
                 If dr.Read() Then
-                    dataCategory = New Entities.entMainDropDown
-                    With dataCategory
+                    dataItem = New Entities.entMainDropDown
+                    With dataItem
                         .DropDownValue = dr("DropDownValue").ToString()
                         .TextDisplay = dr("TextDisplay").ToString()
                         .SecondaryValue = dr("SecondaryValue").ToString()
                     End With
                 Else
-                    dataCategory = Nothing
+                    dataItem = Nothing
                 End If
                 dr.Close()
             Catch ex As Exception
                 Throw ex
             End Try
         End Using
-        Return dataCategory
+        Return dataItem
     End Function
 
     Public Function GetTextDisplayForDDL(ByVal intDropDownID As Integer) As String

@@ -164,23 +164,23 @@ Public Class dbMainEnquiry
                         intCategoryID = Convert.ToInt32(dr("categoryID"))
                         intProductID = Convert.ToInt32(dr("productID"))
 
-                        Dim dataProduct As New dbMainCategory
+                        Dim dbCategory As New dbMainCategory
                         Dim daCategory As Entities.entMainCategory
-                        daCategory = dataProduct.GetItem(intParentID)
+                        daCategory = dbCategory.GetItem(intParentID)
                         strResultString = strResultString + daCategory.CategoryName.ToString
 
                         If intCategoryID > 0 Then
-                            daCategory = dataProduct.GetItem(intCategoryID)
+                            daCategory = dbCategory.GetItem(intCategoryID)
                             strResultString = strResultString + " > " + daCategory.CategoryName
                         Else
                             strResultString = strResultString + " > " + "No sub category selected"
                         End If
 
                         If intProductID > 0 Then
-                            Dim strProduct As New dbMainProduct
-                            Dim dataStandard As Entities.entMainProduct
-                            dataStandard = strProduct.GetItem(intProductID)
-                            strResultString = strResultString + " > " + dataStandard.ProductName
+                            Dim dbProduct As New dbMainProduct
+                            Dim dataProduct As Entities.entMainProduct
+                            dataProduct = dbProduct.GetItem(intProductID)
+                            strResultString = strResultString + " > " + dataProduct.ProductName
                         Else
                             strResultString = strResultString + " > " + "No product selected"
                         End If

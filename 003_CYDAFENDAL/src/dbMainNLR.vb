@@ -33,7 +33,7 @@ Public Class dbMainNLR
     End Function
 
     Public Function GetItem(ByVal intNLRID As Integer) As entMainNewsLetterRecipients
-        Dim NLRList As New entMainNewsLetterRecipients
+        Dim recipient As New entMainNewsLetterRecipients
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainAdminNLRGet")
@@ -41,7 +41,7 @@ Public Class dbMainNLR
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
-                    With NLRList
+                    With recipient
                         .NLRID = Convert.ToInt32(dataReader("NLRID"))
                         .RecipientName = Convert.ToString(dataReader("NLRName"))
                         .RecipientEmail = Convert.ToString(dataReader("NLREmail"))
@@ -50,7 +50,7 @@ Public Class dbMainNLR
                 Loop
                 dataReader.Close()
             End Using
-            Return NLRList
+            Return recipient
         Catch ex As Exception
             Throw ex
         End Try
@@ -97,15 +97,15 @@ Public Class dbMainNLR
 
     Public Function SaveItem(ByVal intNLRID As Integer, ByVal strNLRName As String, ByVal strNLREmail As String, ByVal intUserID As Integer) As Integer
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
-        Dim strSaveDB As String = ""
+        Dim strStoredProcName As String = ""
         Try
             If intNLRID = 0 Then
-                strSaveDB = "MainAdminNLRINSERT"
+                strStoredProcName = "MainAdminNLRINSERT"
             Else
-                strSaveDB = "MainAdminNLRUPDATE"
+                strStoredProcName = "MainAdminNLRUPDATE"
             End If
 
-            Using dbCmd As DbCommand = db.GetStoredProcCommand(strSaveDB)
+            Using dbCmd As DbCommand = db.GetStoredProcCommand(strStoredProcName)
                 If intNLRID <> 0 Then
                     db.AddInParameter(dbCmd, "NLRID", DbType.Int32, intNLRID)
                 End If

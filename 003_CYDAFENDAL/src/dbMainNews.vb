@@ -283,7 +283,7 @@ Public Class dbMainNews
 
     End Function
 
-    Public Function GetItemSideBar_Product(ByVal caseStudyType As Integer, ByVal productID As Integer) As entMainNews
+    Public Function GetItemSideBar_Product(ByVal newsType As Integer, ByVal productID As Integer) As entMainNews
 
         Dim entMainNews As New entMainNews
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
@@ -293,7 +293,7 @@ Public Class dbMainNews
         Try
 
             Using cmd As DbCommand = db.GetStoredProcCommand("MainNewsArticleGetByProductAndType")
-                db.AddInParameter(cmd, "Type", DbType.Int32, caseStudyType)
+                db.AddInParameter(cmd, "Type", DbType.Int32, newsType)
                 db.AddInParameter(cmd, "productID", DbType.Int32, productID)
 
                 Dim dr As IDataReader = db.ExecuteReader(cmd)

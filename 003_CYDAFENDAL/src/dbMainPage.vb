@@ -101,15 +101,15 @@ Public Class dbMainPage
     Public Function SaveItem(ByVal intPageMainID As Integer, ByVal strPageMainTitle As String, ByVal strPageMainContent As String, ByVal strPageMainMetaName As String, ByVal strPageMainMetaContent As String,
                              ByVal strPageMainMetaTitle As String, ByVal strMainImage As String, ByVal intUserID As Integer) As Integer
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
-        Dim strSaveDB As String = ""
+        Dim strStoredProcName As String = ""
         Try
             If intPageMainID = 0 Then
-                strSaveDB = "MainAdminPageMainINSERT"
+                strStoredProcName = "MainAdminPageMainINSERT"
             Else
-                strSaveDB = "MainAdminPageMainUPDATE"
+                strStoredProcName = "MainAdminPageMainUPDATE"
             End If
 
-            Using dbCmd As DbCommand = db.GetStoredProcCommand(strSaveDB)
+            Using dbCmd As DbCommand = db.GetStoredProcCommand(strStoredProcName)
                 If intPageMainID <> 0 Then
                     db.AddInParameter(dbCmd, "PageMainID", DbType.Int32, intPageMainID)
                 End If

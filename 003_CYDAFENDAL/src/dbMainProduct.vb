@@ -255,12 +255,12 @@ Public Class dbMainProduct
                 ' stored. The 0/1 result of that call is not checked, so a non-zero
                 ' return only shows that the first procedure ran.
                 If intProductID = 0 Then
-                    Dim good As String
+                    Dim strNewID As String
                     ' If the procedure leaves NewID null, this cast throws, the catch returns 0,
                     ' and the description step never runs.
-                    good = CType(objDB.GetParameterValue(cmd, "NewID"), String)
-                    SaveItemPage2(CType(good, Integer), strProductSummary, strProductDetail, "", intUserID)
-                    Return CType(good, Integer)
+                    strNewID = CType(objDB.GetParameterValue(cmd, "NewID"), String)
+                    SaveItemPage2(CType(strNewID, Integer), strProductSummary, strProductDetail, "", intUserID)
+                    Return CType(strNewID, Integer)
                 Else
                     SaveItemPage2(intProductID, strProductSummary, strProductDetail, GetItem(intProductID).ProductDesc3, intUserID)
                     Return intProductID
@@ -456,16 +456,16 @@ Public Class dbMainProduct
 #Region " Related Data " '=================================================================
 
     ''' <summary>
-    ''' Removes the product links of one news item, so intID is a news ID, not a product ID. Returns
+    ''' Removes the product links of one news item. Returns
     ''' True on success and False on any failure.
     ''' </summary>
-    Public Function DeleteAllRelatedNews(ByVal intID As Integer) As Boolean
+    Public Function DeleteAllRelatedNews(ByVal newsID As Integer) As Boolean
 
         Dim objDB As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminNews_ProductDelete")
-                objDB.AddInParameter(cmd, "NewsID", DbType.Int32, intID)
+                objDB.AddInParameter(cmd, "NewsID", DbType.Int32, newsID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -478,16 +478,16 @@ Public Class dbMainProduct
     End Function
 
     ''' <summary>
-    ''' Removes the product links of one case study, so intID is sent as CaseStudyID. Returns True
+    ''' Removes the product links of one case study. Returns True
     ''' on success and False on any failure.
     ''' </summary>
-    Public Function DeleteAllRelatedCaseStudies(ByVal intID As Integer) As Boolean
+    Public Function DeleteAllRelatedCaseStudies(ByVal caseStudyID As Integer) As Boolean
 
         Dim objDB As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductDelete")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, intID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, caseStudyID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 
@@ -499,13 +499,13 @@ Public Class dbMainProduct
         End Try
     End Function
 
-    Public Function DeleteAllRelatedTestimonials(ByVal intID As Integer) As Boolean
+    Public Function DeleteAllRelatedTestimonials(ByVal caseStudyID As Integer) As Boolean
 
         Dim objDB As Database = DatabaseFactory.CreateDatabase(strMainConnString)
 
         Try
             Using cmd As DbCommand = objDB.GetStoredProcCommand("MainAdminCaseStudy_ProductDelete")
-                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, intID)
+                objDB.AddInParameter(cmd, "CaseStudyID", DbType.Int32, caseStudyID)
                 objDB.ExecuteNonQuery(cmd)
             End Using
 

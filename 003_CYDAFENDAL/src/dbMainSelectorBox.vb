@@ -214,14 +214,10 @@ Public Class dbMainSelectorBox
     End Sub
 
 
-    ''' <summary>
-    ''' The intWidth parameter hides the field of the same name. Here it is the depth, not the Width
-    ''' property.
-    ''' </summary>
-    Private Function AddInset(ByVal intWidth As Integer) As String
+    Private Function AddInset(ByVal intDepth As Integer) As String
         Dim strOutput As String = ""
 
-        For x As Integer = 1 To intWidth
+        For x As Integer = 1 To intDepth
             strOutput &= Chr(187)
         Next
 
