@@ -115,9 +115,9 @@ Public Class dbMainNLR
 
                 db.ExecuteNonQuery(dbCmd)
             End Using
-            Return 0
+            Return eSave.saved
         Catch ex As Exception
-            Return 1
+            Return eSave.error
         End Try
     End Function
 End Class
