@@ -9,7 +9,7 @@ Public Class dbMainPage
     Private Shared strMainConnString As String = "MainConnString"
 
     Public Function GetPageDetails(ByVal strPageName As String) As entMainPage
-        Dim pageList As New entMainPage
+        Dim mainPage As New entMainPage
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainGetPageMain")
@@ -17,7 +17,7 @@ Public Class dbMainPage
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
-                    With pageList
+                    With mainPage
                         .PageID = Convert.ToInt32(dataReader("PageMainID"))
                         .PageName = Convert.ToString(dataReader("PageMainName"))
                         .PageContent = Convert.ToString(dataReader("PageMainContent"))
@@ -32,7 +32,7 @@ Public Class dbMainPage
                 Loop
                 dataReader.Close()
             End Using
-            Return pageList
+            Return mainPage
         Catch ex As Exception
             Throw ex
         End Try
@@ -40,7 +40,7 @@ Public Class dbMainPage
 
 
     Public Function GetItem(ByVal intPageMainID As Integer) As entMainPage
-        Dim pageList As New entMainPage
+        Dim mainPage As New entMainPage
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainAdminPageMainGet")
@@ -48,7 +48,7 @@ Public Class dbMainPage
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
-                    With pageList
+                    With mainPage
                         .PageID = Convert.ToInt32(dataReader("PageMainID"))
                         .PageName = Convert.ToString(dataReader("PageMainName"))
                         .PageContent = Convert.ToString(dataReader("PageMainContent"))
@@ -63,7 +63,7 @@ Public Class dbMainPage
                 Loop
                 dataReader.Close()
             End Using
-            Return pageList
+            Return mainPage
         Catch ex As Exception
             Throw ex
         End Try
