@@ -9,7 +9,7 @@ Public Class dbMainPage
     Private Shared strMainConnString As String = "MainConnString"
 
     Public Function GetPageDetails(ByVal strPageName As String) As entMainPage
-        Dim pageList As New entMainPage
+        Dim mainPage As New entMainPage
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainGetPageMain")
@@ -17,8 +17,8 @@ Public Class dbMainPage
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
-                    With pageList
-                        .PageID = CInt(Convert.ToString(dataReader("PageMainID")))
+                    With mainPage
+                        .PageID = Convert.ToInt32(dataReader("PageMainID"))
                         .PageName = Convert.ToString(dataReader("PageMainName"))
                         .PageContent = Convert.ToString(dataReader("PageMainContent"))
                         .PageTitle = Convert.ToString(dataReader("PageMainTitle"))
@@ -32,7 +32,7 @@ Public Class dbMainPage
                 Loop
                 dataReader.Close()
             End Using
-            Return pageList
+            Return mainPage
         Catch ex As Exception
             Throw ex
         End Try
@@ -40,7 +40,7 @@ Public Class dbMainPage
 
 
     Public Function GetItem(ByVal intPageMainID As Integer) As entMainPage
-        Dim pageList As New entMainPage
+        Dim mainPage As New entMainPage
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
         Try
             Using dbCmd As DbCommand = db.GetStoredProcCommand("MainAdminPageMainGet")
@@ -48,8 +48,8 @@ Public Class dbMainPage
 
                 Dim dataReader As IDataReader = db.ExecuteReader(dbCmd)
                 Do While dataReader.Read
-                    With pageList
-                        .PageID = CInt(Convert.ToString(dataReader("PageMainID")))
+                    With mainPage
+                        .PageID = Convert.ToInt32(dataReader("PageMainID"))
                         .PageName = Convert.ToString(dataReader("PageMainName"))
                         .PageContent = Convert.ToString(dataReader("PageMainContent"))
                         .PageTitle = Convert.ToString(dataReader("PageMainTitle"))
@@ -63,7 +63,7 @@ Public Class dbMainPage
                 Loop
                 dataReader.Close()
             End Using
-            Return pageList
+            Return mainPage
         Catch ex As Exception
             Throw ex
         End Try
@@ -101,15 +101,15 @@ Public Class dbMainPage
     Public Function SaveItem(ByVal intPageMainID As Integer, ByVal strPageMainTitle As String, ByVal strPageMainContent As String, ByVal strPageMainMetaName As String, ByVal strPageMainMetaContent As String,
                              ByVal strPageMainMetaTitle As String, ByVal strMainImage As String, ByVal intUserID As Integer) As Integer
         Dim db As Database = DatabaseFactory.CreateDatabase(strMainConnString)
-        Dim strSaveDB As String = ""
+        Dim strStoredProcName As String = ""
         Try
             If intPageMainID = 0 Then
-                strSaveDB = "MainAdminPageMainINSERT"
+                strStoredProcName = "MainAdminPageMainINSERT"
             Else
-                strSaveDB = "MainAdminPageMainUPDATE"
+                strStoredProcName = "MainAdminPageMainUPDATE"
             End If
 
-            Using dbCmd As DbCommand = db.GetStoredProcCommand(strSaveDB)
+            Using dbCmd As DbCommand = db.GetStoredProcCommand(strStoredProcName)
                 If intPageMainID <> 0 Then
                     db.AddInParameter(dbCmd, "PageMainID", DbType.Int32, intPageMainID)
                 End If

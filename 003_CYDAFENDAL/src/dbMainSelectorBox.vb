@@ -87,7 +87,7 @@ Public Class dbMainSelectorBox
 
                 ''Now add subitems
                 Dim objMainCategory As New dbMainCategory()
-                Dim objsubItems As New List(Of entmainCategory)
+                Dim objsubItems As List(Of entmainCategory)
 
                 ' Only one level of children is listed, and categories 4 and 5 are left out. Both
                 ' clauses begin with " AND", so GetAll must take them as text to append.
@@ -95,8 +95,8 @@ Public Class dbMainSelectorBox
 
                 For Each objsubItem As entmainCategory In objsubItems
                     Dim subItem As New ListItem()
-                    subItem.Value = Convert.ToString(objsubItem.CategoryID & "," & objsubItem.ParentCategoryID)
-                    subItem.Text = Convert.ToString(objsubItem.CategoryName)
+                    subItem.Value = objsubItem.CategoryID & "," & objsubItem.ParentCategoryID
+                    subItem.Text = objsubItem.CategoryName
                     subItem.Attributes.CssStyle.Add("padding-left", "10px")
                     items.Add(subItem)
                 Next
@@ -214,14 +214,10 @@ Public Class dbMainSelectorBox
     End Sub
 
 
-    ''' <summary>
-    ''' The intWidth parameter hides the field of the same name. Here it is the depth, not the Width
-    ''' property.
-    ''' </summary>
-    Private Function AddInset(ByVal intWidth As Integer) As String
+    Private Function AddInset(ByVal intDepth As Integer) As String
         Dim strOutput As String = ""
 
-        For x As Integer = 1 To intWidth
+        For x As Integer = 1 To intDepth
             strOutput &= Chr(187)
         Next
 

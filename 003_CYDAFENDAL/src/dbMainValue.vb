@@ -35,14 +35,12 @@ Public Class dbMainValue
         Dim db As Database
         db = DatabaseFactory.CreateDatabase(strMainConnString)
 
-        Dim strValue As String = ""
-
         Try
             Using cmd As DbCommand = db.GetStoredProcCommand("MainAdminValueGet")
                 db.AddInParameter(cmd, "MainValueID", DbType.Int64, intValueID)
                 Dim dr As IDataReader = db.ExecuteReader(cmd)
                 dr.Read()
-                item.ValueID = CInt(Convert.ToString(dr.Item("MainValueID")))
+                item.ValueID = Convert.ToInt32(dr.Item("MainValueID"))
                 item.ValueDesc = Convert.ToString(dr.Item("MainValueDesc"))
                 item.Valuetext = Convert.ToString(dr.Item("MainValueText"))
                 dr.Close()
