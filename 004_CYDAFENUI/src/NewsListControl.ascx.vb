@@ -111,7 +111,7 @@ Partial Public Class NewsListControl
             ' links: page 1 of 20 gives 1 to 7, and page 20 of 20 gives 14 to 20.
             intStart = PDS.CurrentPageIndex - 1 'to ensure temp starts on start of the page
             If (PDS.CurrentPageIndex - 1) < 1 Then intStart = 1 'to ensure temp is higher that the first page.
-            If intStart > (TotalPageCount - 7) Then intStart = TotalPageCount - m_PAGESIZE + 1 'to ensure navigation indicator is properly aligned.
+            If intStart > (TotalPageCount - m_DISPLAYEDROWS) Then intStart = TotalPageCount - m_DISPLAYEDROWS + 1 'to ensure navigation indicator is properly aligned.
             ' With fewer than 7 pages the alignment step goes below 1, e.g. 3 pages gives 3 - 7 +
             ' 1 = -3, so the start is clamped back to 1.
             If intStart < 1 Then intStart = 1 'ensure tempStart is never less than 1 for page number
@@ -122,7 +122,7 @@ Partial Public Class NewsListControl
             If (PDS.CurrentPageIndex + 3) >= PDS.PageCount Then
                 intEnd = PDS.PageCount 'to ensure temp is higher that the last page.
             Else
-                If intEnd < 7 Then intEnd = Math.Min(7, PDS.PageCount) 'ensure tempend is never less than m_PAGESIZE for page number, nor past the last page
+                If intEnd < m_DISPLAYEDROWS Then intEnd = Math.Min(m_DISPLAYEDROWS, PDS.PageCount) 'ensure tempend is never less than m_DISPLAYEDROWS for page number, nor past the last page
             End If
 
             Dim strColor As String

@@ -9,7 +9,7 @@ Public Class NewsletterSignup
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objMessage As New dbMainMessage
-        divThankYou.InnerHtml = objMessage.GetMessage(1)
+        divThankYou.InnerHtml = objMessage.GetMessage(TheGlobals.Messages.Emailreceived)
         ' The script handlers use a fixed client ID, so they rely on this control's placement and
         ' naming containers on the page.
         txtEmail.Attributes.Add("onfocus", "selectclear('ctl00_rightcol1_ucNewsletter_txtEmail', 'Email Address');")
@@ -25,11 +25,11 @@ Public Class NewsletterSignup
             ' A result of 0 replaces the form with the thank-you message. A result of 1 shows an
             ' error, and any other result changes nothing.
             Select Case objDb.SaveItem(0, txtEmail.Text, txtEmail.Text, CInt(strUserID))
-                Case 0
+                Case dbMainNLR.eSave.saved
                     divFields.Visible = False
                     divErrorPanel.Visible = False
                     divThankYou.Visible = True
-                Case 1
+                Case dbMainNLR.eSave.error
                     divErrorPanel.InnerHtml = "Error saving request"
             End Select
         End If

@@ -46,7 +46,7 @@ Public Class contactusAddressList
         ' The form is hidden here, so the thank-you message replaces it.
         If Request.QueryString.Item("t") = "Thankyou" Then
             Dim objDBMainMessage As New DAL.dbMainMessage
-            divThankyou.InnerHtml = objDBMainMessage.GetMessage(2).ToString
+            divThankyou.InnerHtml = objDBMainMessage.GetMessage(TheGlobals.Messages.Enquiryreceived).ToString
             divThankyou.Visible = True
             enquiryform.Visible = False
         End If
