@@ -12,22 +12,22 @@ Partial Class SidebarCaseStudy
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As Integer = Nothing
-        Dim parentID As Integer = Nothing
         Dim productID As Integer = Nothing
+        Dim parentID As Integer = Nothing
 
         If Request.QueryString("pid") = "" Then
             If Request.QueryString("cid") <> "" Then
                 id = Convert.ToInt32(Request.QueryString("cid"))
-                GetCaseStudyDetails(id, 0, productID)
+                GetCaseStudyDetails(id, 0, parentID)
             End If
             If Request.QueryString("id") = "1" Then
                 id = Convert.ToInt32(Request.QueryString("id"))
-                GetCaseStudyDetails(id, 0, productID)
+                GetCaseStudyDetails(id, 0, parentID)
             End If
         Else
             id = Convert.ToInt32(Request.QueryString("cid"))
-            parentID = Convert.ToInt32(Request.QueryString("pid"))
-            GetCaseStudyDetails(id, parentID, productID)
+            productID = Convert.ToInt32(Request.QueryString("pid"))
+            GetCaseStudyDetails(id, productID, parentID)
         End If
 
     End Sub

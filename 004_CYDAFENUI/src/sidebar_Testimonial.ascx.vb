@@ -7,27 +7,27 @@ Partial Class Testimonial
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As Integer = Nothing
-        Dim parentID As Integer = Nothing
         Dim productID As Integer = Nothing
+        Dim parentID As Integer = Nothing
 
         If Request.QueryString("pid") = "" Then
             If Request.QueryString("cid") <> "" Then
                 id = Convert.ToInt32(Request.QueryString("cid"))
-                GetCaseStudyDetails(id, 0, productID)
+                GetTestimonialDetails(id, 0, parentID)
             End If
             If Request.QueryString("id") = "1" Then
                 id = Convert.ToInt32(Request.QueryString("id"))
-                GetCaseStudyDetails(id, 0, productID)
+                GetTestimonialDetails(id, 0, parentID)
             End If
             ' id is still 0 when neither branch above set it, or when cid was "0", so a random
             ' testimonial is loaded.
             If (id = 0) Then
-                GetCaseStudyDetails(0, 0, productID)
+                GetTestimonialDetails(0, 0, parentID)
             End If
         Else
             id = Convert.ToInt32(Request.QueryString("cid"))
-            parentID = Convert.ToInt32(Request.QueryString("pid"))
-            GetCaseStudyDetails(id, parentID, productID)
+            productID = Convert.ToInt32(Request.QueryString("pid"))
+            GetTestimonialDetails(id, productID, parentID)
         End If
 
     End Sub
@@ -36,7 +36,7 @@ Partial Class Testimonial
     ''' The second argument selects the product lookup, so Page_Load's pid lands there. With no
     ''' testimonial, or one with empty text, pnlTestimonials is hidden.
     ''' </summary>
-    Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
+    Private Sub GetTestimonialDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
         Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainTestimonial
         Dim item = New entMainTestimonial
