@@ -54,11 +54,11 @@ Public Class BaseDropDownValues
     ''' Adds quantities in list order, selects the one matching quantityOrder, and stops after
     ''' inStock items.
     ''' </summary>
-    Protected Sub BindQuantityDropDownValues(ByVal control As RepeaterItemEventArgs, ByVal listControl As String, ByVal quantityOrder As Integer, ByVal inStock As Integer)
+    Protected Sub BindQuantityDropDownValues(ByVal e As RepeaterItemEventArgs, ByVal listControl As String, ByVal quantityOrder As Integer, ByVal inStock As Integer)
 
         Dim dbFunctions As New dbMainDropDownFunctions
         Dim returnedList As List(Of entMainDropDown)
-        Dim drpDownList As DropDownList = control.Item.FindControl("ddlCourseQuantity")
+        Dim drpDownList As DropDownList = e.Item.FindControl("ddlCourseQuantity")
 
         returnedList = dbFunctions.GetDropDownValues(6)
 

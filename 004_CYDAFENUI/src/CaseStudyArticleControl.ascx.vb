@@ -28,10 +28,10 @@ Partial Class CaseStudyArticleControl
         Dim page_title As Label = CType(Me.Parent.FindControl("labelPageTitle"), Label)
         page_title.Text = casestudy.CaseStudyHeadline
 
-        Dim mmater As main = CType(Page.Master, main)
+        Dim masterObj As main = CType(Page.Master, main)
         ' The body class is the category's DropDownValue; the cast requires entmainCategory to be
         ' an entMainDropDown.
-        mmater.BodyTag.Attributes.Add("class", CType(category, entMainDropDown).DropDownValue.ToString)
+        masterObj.BodyTag.Attributes.Add("class", CType(category, entMainDropDown).DropDownValue.ToString)
 
         Dim tempImg As String = ""
         lblCaseStudyText.Text = CheckStringValue(casestudy.CaseStudyText)

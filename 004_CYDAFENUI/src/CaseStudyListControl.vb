@@ -66,9 +66,9 @@ Public Class CaseStudyListControl
 
     Private Sub LoadData()
 
-        Dim page As main
+        Dim masterObj As main
         Dim lblTitle As Label
-        Dim ctrlContentInner As UserControl
+        Dim ctrlBreadcrumb As UserControl
         Dim hplContentLink As HyperLink
         Dim intCaseStudyType As New Integer
         If Request.QueryString("cst") <> "" Then
@@ -82,14 +82,14 @@ Public Class CaseStudyListControl
 
         ' The hosting page must be a CaseStudy, otherwise this cast throws.
         CType(Me.Page, CaseStudy).SetMetaData("", Cat.CategoryName.ToString & " Case Studies")
-        page = CType(Me.Page.Master, main)
-        page.BodyTag.Attributes.Add("class", Cat.DropDownValue.ToString)
+        masterObj = CType(Me.Page.Master, main)
+        masterObj.BodyTag.Attributes.Add("class", Cat.DropDownValue.ToString)
 
         ' The parent must contain controls named "breadcrumb" and "labelPageTitle". FindControl
         ' returns Nothing otherwise and the following lines throw.
-        ctrlContentInner = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
+        ctrlBreadcrumb = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
 
-        hplContentLink = ctrlContentInner.FindControl("lnkPage")
+        hplContentLink = ctrlBreadcrumb.FindControl("lnkPage")
         hplContentLink.Text = Cat.CategoryName.ToString & " Case Studies"
 
         lblTitle = CType(Me.Parent.FindControl("labelPageTitle"), Label)
@@ -206,10 +206,10 @@ Public Class CaseStudyListControl
     End Function
 
     Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOuput As String = ""
+        Dim strOutput As String = ""
         Dim misc As New miscFunctions
-        strOuput = misc.CleanUrlString(strInput)
-        Return strOuput
+        strOutput = misc.CleanUrlString(strInput)
+        Return strOutput
     End Function
 
     Property LimitCaseStudylist As Integer

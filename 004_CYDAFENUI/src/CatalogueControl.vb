@@ -39,7 +39,7 @@ Public Class CatalogueControl
 
         Cat = GetCategory(intCatID)
 
-        Dim eventcat As entmainCategory = Cat
+        Dim catalogueCat As entmainCategory = Cat
         Dim content As ContentPlaceHolder
         ' TryCast yields Nothing if the placeholder or label is absent, and the label assignment
         ' below then throws.
@@ -49,44 +49,44 @@ Public Class CatalogueControl
         lblcatpagetitle = TryCast(content.FindControl("lblCatPageTitle"), Label)
 
 
-        Dim page As main
-        Dim clsProd As entmainCategory
-        Dim dbEventCat As dbMainCategory
-        clsProd = New entmainCategory
-        dbEventCat = New dbMainCategory
+        Dim masterObj As main
+        Dim objParentCat As entmainCategory
+        Dim dbParentCat As dbMainCategory
+        objParentCat = New entmainCategory
+        dbParentCat = New dbMainCategory
 
-        clsProd = dbEventCat.GetItem(System.Convert.ToInt32(Request.QueryString("cid")))
+        objParentCat = dbParentCat.GetItem(System.Convert.ToInt32(Request.QueryString("cid")))
         ' Passed to SetProductLinks as "ID,Name".
-        Dim link As String = clsProd.CategoryID.ToString() & "," & clsProd.CategoryName
+        Dim link As String = objParentCat.CategoryID.ToString() & "," & objParentCat.CategoryName
 
-        Dim ctrlContentInner As Breadcrumb
+        Dim ctrlBreadcrumb As Breadcrumb
         ' The parent must contain a Breadcrumb named "breadcrumb".
-        ctrlContentInner = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
-        ctrlContentInner.SetProductLinks(eventcat.CategoryName, link)
+        ctrlBreadcrumb = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
+        ctrlBreadcrumb.SetProductLinks(catalogueCat.CategoryName, link)
 
-        page = CType(Me.Page.Master, main)
-        page.BodyTag.Attributes.Add("class", clsProd.DropDownValue.ToString)
+        masterObj = CType(Me.Page.Master, main)
+        masterObj.BodyTag.Attributes.Add("class", objParentCat.DropDownValue.ToString)
 
-        lblcatpagetitle.Text = eventcat.CategoryName
-        divContent.InnerHtml = eventcat.CategorySummary
-        divBulletList.InnerHtml = eventcat.BulletList
+        lblcatpagetitle.Text = catalogueCat.CategoryName
+        divContent.InnerHtml = catalogueCat.CategorySummary
+        divBulletList.InnerHtml = catalogueCat.BulletList
 
         ' Appends to the text already set on the link.
-        hplContactUs.Text = hplContactUs.Text & " " & eventcat.CategoryName.ToString
+        hplContactUs.Text = hplContactUs.Text & " " & catalogueCat.CategoryName.ToString
 
         ' cid is re-encoded from the raw query. catid comes from the loaded category's ID, not the
         ' query text.
-        hplContactUs.NavigateUrl = hplContactUs.NavigateUrl & "?cid=" & Server.UrlEncode(Request.QueryString("cid")) & "&catid=" & eventcat.CategoryID.ToString + "&pid="
+        hplContactUs.NavigateUrl = hplContactUs.NavigateUrl & "?cid=" & Server.UrlEncode(Request.QueryString("cid")) & "&catid=" & catalogueCat.CategoryID.ToString + "&pid="
 
 
-        eventcat = Nothing
+        catalogueCat = Nothing
 
 
-        Dim Product As New List(Of entMainProduct)
+        Dim lstProducts As New List(Of entMainProduct)
 
-        Product = GetAllProducts(intCatID)
+        lstProducts = GetAllProducts(intCatID)
 
-        rptProducts.DataSource = Product
+        rptProducts.DataSource = lstProducts
         rptProducts.DataBind()
 
 
@@ -129,10 +129,10 @@ Public Class CatalogueControl
     End Function
 
     Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOuput As String = ""
+        Dim strOutput As String = ""
         Dim misc As New miscFunctions
-        strOuput = misc.CleanUrlString(strInput)
-        Return strOuput
+        strOutput = misc.CleanUrlString(strInput)
+        Return strOutput
     End Function
 
     Private Property CurrentPage() As Integer

@@ -29,8 +29,8 @@ Partial Public Class NewsArticle
 
         ' The breadcrumb control must contain a HyperLink with ID lnkPage; its text becomes the
         ' page title.
-        Dim m As HyperLink = breadcrumb.FindControl("lnkPage")
-        m.Text = entMP.PageTitle
+        Dim lnkPage As HyperLink = breadcrumb.FindControl("lnkPage")
+        lnkPage.Text = entMP.PageTitle
 
     End Sub
 

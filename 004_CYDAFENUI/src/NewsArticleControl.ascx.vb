@@ -22,7 +22,7 @@ Partial Public Class NewsArticleControl
         'Building the Breadcrumb links.
         Dim breadcrumbLink As String
         Dim rootLink As String
-        Dim rooText As String
+        Dim rootText As String
         ' In VB, a missing query value compares equal to "", so a missing "ns" and an empty one
         ' are treated the same.
         If Request.QueryString("ns") <> "" Then 'then it's a subcategory
@@ -41,16 +41,16 @@ Partial Public Class NewsArticleControl
                 Dim objCatParent As entmainCategory = objDbCat.GetItem(Convert.ToInt32(Request.QueryString("n")))
                 Dim masterObj As main = DirectCast(Me.Page.Master, main)
                 masterObj.BodyTag.Attributes.Add("class", objCatParent.DropDownValue.ToString)
-                rooText = objCat.CategoryName & " News Articles"
+                rootText = objCat.CategoryName & " News Articles"
             Else
                 Dim objCatParent As entmainCategory = objDbCat.GetItem(Convert.ToInt32(Request.QueryString("n")))
                 CType(Page, NewsArticle).SetMetaData("", objCatParent.CategoryName.ToString() & " News | " + objNews.NewsHeadline.ToString())
                 Dim masterObj As main = DirectCast(Me.Page.Master, main)
                 masterObj.BodyTag.Attributes.Add("class", objCatParent.DropDownValue.ToString)
-                rooText = objCatParent.CategoryName & " News Articles"
+                rootText = objCatParent.CategoryName & " News Articles"
             End If
         Else
-            rooText = "General News Articles"
+            rootText = "General News Articles"
             CType(Page, NewsArticle).SetMetaData("", "General News | " + objNews.NewsHeadline.ToString())
         End If
 
@@ -60,7 +60,7 @@ Partial Public Class NewsArticleControl
         ' The headline is HTML-encoded because it is placed inside a markup fragment.
         breadcrumbLink = "&nbsp;&nbsp;&raquo;&nbsp;&nbsp; <a>" & Server.HtmlEncode(objNews.NewsHeadline) & "</a> "
 
-        DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetHyperLinkField(rootLink, rooText, breadcrumbLink)
+        DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetHyperLinkField(rootLink, rootText, breadcrumbLink)
 
         'Set the H1 title visible in the page.
         Dim labelPageTitle As Label = CType(Me.Parent.FindControl("labelPageTitle"), Label)

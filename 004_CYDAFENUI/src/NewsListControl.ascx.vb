@@ -68,13 +68,13 @@ Partial Public Class NewsListControl
         End If
 
         '//2.0 Get the latest news via mainCategory or TypeID.
-        Dim iLimitItemCount As Integer = Nothing
-        If Request.QueryString("ns") <> "" Then iLimitItemCount = CInt(Request.QueryString("ns"))
+        Dim iSubCategoryID As Integer = Nothing
+        If Request.QueryString("ns") <> "" Then iSubCategoryID = CInt(Request.QueryString("ns"))
         Dim result As List(Of CYDAFEN.Entities.entMainNews)
         ' A positive ns takes precedence. Otherwise the category id goes to the same GetByTypeID
         ' call.
-        If iLimitItemCount > 0 Then
-            result = GetByTypeID(iLimitItemCount)
+        If iSubCategoryID > 0 Then
+            result = GetByTypeID(iSubCategoryID)
         Else
             result = GetByTypeID(iMainCategoryID)
         End If

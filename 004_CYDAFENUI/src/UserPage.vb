@@ -20,13 +20,13 @@ Public Class UserPage
 
     End Property
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim pagedID As String = Request.QueryString("id")
+        Dim pageID As String = Request.QueryString("id")
         ' A missing id and an empty id both compare equal to "" here, so either way the page
         ' keeps its markup defaults.
-        If pagedID <> "" Then
+        If pageID <> "" Then
             Dim objUserPage As New dbMainUserPage
             Dim enUserPage As New entUserPage
-            enUserPage = objUserPage.GetWithCategoryStyle(pagedID)
+            enUserPage = objUserPage.GetWithCategoryStyle(pageID)
 
             ' A PageID of "0" or an Active of "0" shows the invalid-page message in place of
             ' the content.

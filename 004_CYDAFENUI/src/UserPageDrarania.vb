@@ -20,11 +20,11 @@ Public Class UserPageDrarania
 
     End Property
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim pagedID As String = Request.QueryString("id")
-        If pagedID <> "" Then
+        Dim pageID As String = Request.QueryString("id")
+        If pageID <> "" Then
             Dim objUserPage As New dbMainUserPage
             Dim enUserPage As New entUserPage
-            enUserPage = objUserPage.GetWithCategoryStyle(pagedID)
+            enUserPage = objUserPage.GetWithCategoryStyle(pageID)
 
             ' A PageID of "0" or an Active of "0" shows the invalid-page message in place of
             ' the content.

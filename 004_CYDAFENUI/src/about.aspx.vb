@@ -44,9 +44,9 @@ Partial Public Class about
 
 
         ' BREADCRUMB SET
-        Dim m As HyperLink = breadcrumb.FindControl("lnkPage")
+        Dim lnkPage As HyperLink = breadcrumb.FindControl("lnkPage")
         ' The breadcrumb control must contain a HyperLink with ID lnkPage.
-        m.Text = entMP.PageTitle
+        lnkPage.Text = entMP.PageTitle
 
 
     End Sub

@@ -170,10 +170,10 @@ Public Class contactusAddressList
             ' error text instead.
             If intEnquiryID = 0 Then
                 'setup variable for email template and email image path
-                Dim strEnquiryName As String = ""
+                Dim strTemplateName As String = ""
 
                 'Assign the enquiry template to a temp variable
-                strEnquiryName = "Enquiry.htm"
+                strTemplateName = "Enquiry.htm"
 
                 'Get the email template location
                 Dim strFilePath As String = Server.MapPath("")
@@ -188,7 +188,7 @@ Public Class contactusAddressList
                 'Send application to thired party
                 Dim strTo As String = System.Configuration.ConfigurationManager.AppSettings.Item("emailAddress")
 
-                Dim objStreamReader As New System.IO.StreamReader(strEmailDirectory & strEnquiryName)
+                Dim objStreamReader As New System.IO.StreamReader(strEmailDirectory & strTemplateName)
                 Dim strMessage As String = objStreamReader.ReadToEnd()
                 objStreamReader.Close()
                 Dim strSubject As String = "Enquiry sent from CYDAFEN website"
