@@ -29,9 +29,8 @@ Partial Class CaseStudyArticleControl
         page_title.Text = casestudy.CaseStudyHeadline
 
         Dim masterObj As main = CType(Page.Master, main)
-        ' The body class is the category's DropDownValue; the cast requires entmainCategory to be
-        ' an entMainDropDown.
-        masterObj.BodyTag.Attributes.Add("class", CType(category, entMainDropDown).DropDownValue.ToString)
+        ' The body class is the category's DropDownValue.
+        masterObj.BodyTag.Attributes.Add("class", category.DropDownValue.ToString)
 
         Dim tempImg As String = ""
         lblCaseStudyText.Text = CheckStringValue(casestudy.CaseStudyText)

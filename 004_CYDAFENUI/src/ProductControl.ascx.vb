@@ -32,7 +32,7 @@ Partial Public Class ProductControl
             End If
 
             Dim ms As main = DirectCast(Page.Master, main)
-            ms.BodyTag.Attributes.Add("class", CType(.DropDownValue.ToString, String))
+            ms.BodyTag.Attributes.Add("class", .DropDownValue.ToString)
 
             Dim lnk As HyperLink = hplContactUs
             ' Appends a query string to the markup's NavigateUrl, so that URL must not carry its
