@@ -7,7 +7,7 @@ Public Class CaseStudy
 
         ' Get the Page data
         Dim modCaseStudy As New dbMainPage
-        Dim objPage As New Entities.entMainPage
+        Dim objPage As Entities.entMainPage
 
         objPage = modCaseStudy.GetPageDetails("CaseStudy")
 

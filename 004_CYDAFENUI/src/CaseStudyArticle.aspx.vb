@@ -6,7 +6,7 @@ Public Class CaseStudyArticle
 
         ' Get the Page data
         Dim modCaseStudy As New dbMainPage
-        Dim objPage As New Entities.entMainPage
+        Dim objPage As Entities.entMainPage
 
         objPage = modCaseStudy.GetPageDetails("CaseStudyArticle")
 

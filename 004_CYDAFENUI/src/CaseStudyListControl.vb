@@ -70,13 +70,13 @@ Public Class CaseStudyListControl
         Dim lblTitle As Label
         Dim ctrlBreadcrumb As UserControl
         Dim hplContentLink As HyperLink
-        Dim intCaseStudyType As New Integer
+        Dim intCaseStudyType As Integer
         If Request.QueryString("cst") <> "" Then
             ' A missing cst leaves the type at 0. A non-numeric one throws on conversion.
             intCaseStudyType = Request.QueryString("cst")
         End If
         Dim dbCat As New dbMainCategory
-        Dim Cat As New entMainCategory
+        Dim Cat As entMainCategory
         Dim lstCaseStudys As List(Of entMainCaseStudy)
         Cat = dbCat.GetItem(intCaseStudyType)
 

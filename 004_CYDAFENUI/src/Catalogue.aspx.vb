@@ -6,7 +6,7 @@ Public Class Catalogue
 
         ' Process Content of the Category 
         Dim objCatDAL As New dbMainCategory
-        Dim objCat As New Entities.entmainCategory
+        Dim objCat As Entities.entmainCategory
 
         ' A missing catid converts to 0, and a non-numeric catid throws a FormatException.
         objCat = objCatDAL.GetItem(Convert.ToInt32(Request.QueryString("catid")))

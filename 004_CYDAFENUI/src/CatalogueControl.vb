@@ -31,7 +31,7 @@ Public Class CatalogueControl
     End Sub
 
     Private Sub LoadData()
-        Dim Cat As New entmainCategory
+        Dim Cat As entmainCategory
         Dim intCatID As Integer
         ' Convert.ToInt32 turns a missing catid into 0 and throws FormatException on non-numeric
         ' text.
@@ -52,7 +52,6 @@ Public Class CatalogueControl
         Dim masterObj As main
         Dim objParentCat As entmainCategory
         Dim dbParentCat As dbMainCategory
-        objParentCat = New entmainCategory
         dbParentCat = New dbMainCategory
 
         objParentCat = dbParentCat.GetItem(System.Convert.ToInt32(Request.QueryString("cid")))
@@ -82,7 +81,7 @@ Public Class CatalogueControl
         catalogueCat = Nothing
 
 
-        Dim lstProducts As New List(Of entMainProduct)
+        Dim lstProducts As List(Of entMainProduct)
 
         lstProducts = GetAllProducts(intCatID)
 

@@ -5,7 +5,7 @@ Public Class Categories
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Process Content of the Category 
         Dim objCatDAL As New dbMainCategory
-        Dim objCat As New Entities.entmainCategory
+        Dim objCat As Entities.entmainCategory
 
         ' A missing cid converts to 0, and a non-numeric cid throws a FormatException.
         objCat = objCatDAL.GetItem(Convert.ToInt32(Request.QueryString("cid")))

@@ -6,7 +6,7 @@ Partial Public Class CategoriesControl
     Inherits System.Web.UI.UserControl
     Dim intLimit As Integer
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objCat As New entmainCategory
+        Dim objCat As entmainCategory
         Dim intCatID As Integer
         ' The control fills in only when a "cid" query value is present. Without it, the title,
         ' summary, product list and contact links keep their markup defaults.
@@ -29,7 +29,7 @@ Partial Public Class CategoriesControl
             Dim objMisc As New miscFunctions
             DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetProductLinks(objCat.CategoryName, "")
 
-            Dim arrProducts As New List(Of entMainProduct)
+            Dim arrProducts As List(Of entMainProduct)
             arrProducts = GetAllProducts(intCatID)
             rptProducts.DataSource = arrProducts
             rptProducts.DataBind()

@@ -6,7 +6,7 @@ Partial Class ITServicesPanel
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim Cid As Integer
-        Dim mainCategory As New entmainCategory()
+        Dim mainCategory As entmainCategory
         Cid = 0
 
         ' Without cid the panel renders empty. A non-numeric cid throws from Convert.ToInt32.
@@ -19,7 +19,7 @@ Partial Class ITServicesPanel
                 ' The summary is rendered as HTML.
                 divITContent.InnerHtml = .CategorySummary
 
-                Dim userPages As New List(Of entUserPage)()
+                Dim userPages As List(Of entUserPage)
                 ' This uses the CategoryID of the loaded record, not the raw query value.
                 userPages = GetAll(.CategoryID)
                 rptITSubcategories.DataSource = userPages

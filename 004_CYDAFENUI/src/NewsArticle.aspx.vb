@@ -17,7 +17,7 @@ Partial Public Class NewsArticle
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim mp As New dbMainPage()
 
-        Dim entMP As New entMainPage()
+        Dim entMP As entMainPage
 
         entMP = mp.GetPageDetails("NewsArticle")
 

@@ -13,7 +13,7 @@ Partial Public Class NewsArticleControl
     ''' </summary>
     Dim subcategory As Integer = Nothing
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objNews As New entMainNews
+        Dim objNews As entMainNews
         objNews = GetItem(Convert.ToInt32(Request.QueryString("id")))
 
         Dim objDbCat As New dbMainCategory

@@ -46,7 +46,7 @@ Partial Public Class NewsListControl
         ' category id is passed on as 0.
         If Request.QueryString("n") <> "" Then iMainCategoryID = CInt(Request.QueryString("n"))
         Dim dbCategory As New dbMainCategory
-        Dim entCategory As New entmainCategory
+        Dim entCategory As entmainCategory
         entCategory = dbCategory.GetItem(iMainCategoryID)
 
         '//1.1 Breadcrumb

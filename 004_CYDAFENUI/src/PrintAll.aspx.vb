@@ -6,7 +6,7 @@ Public Class PrintAll
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim objdbMainPage As New CYDAFEN.DAL.dbMainPage
-        Dim objentMainPage As New CYDAFEN.Entities.entMainPage
+        Dim objentMainPage As CYDAFEN.Entities.entMainPage
 
         ' Reuses the stored Home page record, so edits to the home page text also change this
         ' printable view.

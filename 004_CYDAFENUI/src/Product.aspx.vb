@@ -7,7 +7,7 @@ Public Class Product
         Dim objdbPage As New CYDAFEN.DAL.dbMainPage
         Dim objentPage As New CYDAFEN.Entities.entMainPage
         Dim objdbProduct As New CYDAFEN.DAL.dbMainProduct
-        Dim objentProduct As New CYDAFEN.Entities.entMainProduct
+        Dim objentProduct As CYDAFEN.Entities.entMainProduct
 
         objentProduct = objdbProduct.GetItemShowOnWebsite(Request.QueryString("pid"), Request.QueryString("cid"))
 

@@ -25,7 +25,7 @@ Public Class UserPage
         ' keeps its markup defaults.
         If pageID <> "" Then
             Dim objUserPage As New dbMainUserPage
-            Dim enUserPage As New entUserPage
+            Dim enUserPage As entUserPage
             enUserPage = objUserPage.GetWithCategoryStyle(pageID)
 
             ' A PageID of "0" or an Active of "0" shows the invalid-page message in place of

@@ -23,7 +23,7 @@ Public Class UserPageDrarania
         Dim pageID As String = Request.QueryString("id")
         If pageID <> "" Then
             Dim objUserPage As New dbMainUserPage
-            Dim enUserPage As New entUserPage
+            Dim enUserPage As entUserPage
             enUserPage = objUserPage.GetWithCategoryStyle(pageID)
 
             ' A PageID of "0" or an Active of "0" shows the invalid-page message in place of

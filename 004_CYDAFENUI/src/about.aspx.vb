@@ -15,7 +15,7 @@ Partial Public Class about
     ''' <param name="e"></param>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim mp As New dbMainPage()
-        Dim entMP As New entMainPage()
+        Dim entMP As entMainPage
 
         ' Load content data
         entMP = mp.GetPageDetails("About")

@@ -10,7 +10,7 @@ Public Class contactusAddressList
 
         'Setup ADO.net object
         Dim objDBMainPage As New DAL.dbMainPage
-        Dim objMainPageEnt As New Entities.entMainPage
+        Dim objMainPageEnt As Entities.entMainPage
 
         'Get page record
         objMainPageEnt = objDBMainPage.GetPageDetails("ContactUsAddressList")
@@ -60,7 +60,7 @@ Public Class contactusAddressList
         Dim lblContact As Label = DirectCast(breadcrumb.FindControl("lblContact"), Label)
         lblContact.Visible = True
 
-        Dim objmainCategoryEnt As New Entities.entmainCategory
+        Dim objmainCategoryEnt As Entities.entmainCategory
         Dim objDBmainCategory As New DAL.dbMainCategory
         ' Only reached when cid is non-empty.
         objmainCategoryEnt = objDBmainCategory.GetItem(Request.QueryString.Item("cid").ToString)
@@ -236,7 +236,7 @@ Public Class contactusAddressList
     ''' </summary>
     Protected Sub GetEnquiryList()
 
-        Dim objDropDownList As New List(Of Entities.entMainDropDown)
+        Dim objDropDownList As List(Of Entities.entMainDropDown)
         Dim objdbMainDropDownFunctions As New DAL.dbMainDropDownFunctions
 
         objDropDownList = objdbMainDropDownFunctions.GetDropDownValues(4)

@@ -147,7 +147,6 @@ Public Class miscFunctions
                         ' check.
                         Case ".pdf", ".doc", ".docx"
                             objFileUpload.PostedFile.SaveAs(strFilePath & "/cvsubmitted/" & strFilename)
-                            Dim objMainEnquiry As New dbMainEnquiry
 
                         Case Else
                             strFilename = "LorvatiaError:::Can not upload that file type <br /> You can only upload .pdf, .doc, .docx files"

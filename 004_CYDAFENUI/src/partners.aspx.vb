@@ -8,7 +8,7 @@ Public Class Partners
 
 
         Dim objDBMainPage As New DAL.dbMainPage
-        Dim objMainPageEnt As New Entities.entMainPage
+        Dim objMainPageEnt As Entities.entMainPage
 
         objMainPageEnt = objDBMainPage.GetPageDetails("Partners")
 

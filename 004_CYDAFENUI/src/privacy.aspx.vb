@@ -8,7 +8,7 @@ Public Class Privacy
 
 
         Dim objDBMainPage As New DAL.dbMainPage
-        Dim objMainPageEnt As New Entities.entMainPage
+        Dim objMainPageEnt As Entities.entMainPage
 
         ' "Privacy" is the content store key for this page's record.
         objMainPageEnt = objDBMainPage.GetPageDetails("Privacy")

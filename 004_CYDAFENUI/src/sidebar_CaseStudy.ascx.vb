@@ -39,7 +39,7 @@ Partial Class SidebarCaseStudy
     Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
         Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainCaseStudy
-        Dim item = New entMainCaseStudy
+        Dim item As entMainCaseStudy
         If productID > 0 Then
             item = db.GetItemSideBar_Product(id, productID)
         Else
@@ -47,7 +47,7 @@ Partial Class SidebarCaseStudy
         End If
         If Not item.CaseStudyID Is Nothing Then
             With item
-                Dim citem = New entmainCategory
+                Dim citem As entmainCategory
                 Dim db2 = New CYDAFEN.DAL.dbMainCategory
                 If parentID > 0 Then
                     citem = db2.GetItem(parentID)

@@ -46,7 +46,7 @@ Public Class SidebarNewsControl
     Public Sub GetNewsDetails(ByVal id As Integer, ByVal productID As Integer)
         Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainNews
-        Dim item = New entMainNews
+        Dim item As entMainNews
         If productID > 0 Then
             item = db.GetItemSideBar_Product(id, productID)
         Else

@@ -39,7 +39,7 @@ Partial Class Testimonial
     Private Sub GetTestimonialDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
         Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainTestimonial
-        Dim item = New entMainTestimonial
+        Dim item As entMainTestimonial
         If productID > 0 Then
             item = db.GetItemSideBar_Product(id, productID)
         Else

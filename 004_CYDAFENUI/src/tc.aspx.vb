@@ -7,7 +7,7 @@ Public Class tc
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim objdbMainPage As New CYDAFEN.DAL.dbMainPage
-        Dim objentMainPage As New CYDAFEN.Entities.entMainPage
+        Dim objentMainPage As CYDAFEN.Entities.entMainPage
 
         objentMainPage = objdbMainPage.GetPageDetails("tc")
 
