@@ -42,8 +42,7 @@ Partial Class CaseStudyArticleControl
     ''' </summary>
     Private Function GetItem() As entMainCaseStudy
         Dim db As New dbMainCaseStudy
-        Dim retVal As entMainCaseStudy = db.GetItem(Request.QueryString("id"))
-        Return retVal
+        Return db.GetItem(Request.QueryString("id"))
     End Function
     ''' <summary>
     ''' Returns "" for Nothing or empty input, otherwise the input unchanged.

@@ -185,16 +185,12 @@ Public Class CaseStudyListControl
 
     Private Function GetAll() As List(Of entMainCaseStudy)
         Dim db As New dbMainCaseStudy
-        Dim lstCase As List(Of entMainCaseStudy)
-        lstCase = db.GetAll(" AND Active = 1 AND isCaseStudy=true", "", LimitCaseStudylist)
-        Return lstCase
+        Return db.GetAll(" AND Active = 1 AND isCaseStudy=true", "", LimitCaseStudylist)
     End Function
 
     Private Function GetByTypeID(ByVal caseStudyTypeID As Integer) As List(Of entMainCaseStudy)
         Dim db As New dbMainCaseStudy
-        Dim lstCase As List(Of entMainCaseStudy)
-        lstCase = db.GetItemsByType(caseStudyTypeID)
-        Return lstCase
+        Return db.GetItemsByType(caseStudyTypeID)
     End Function
 
     Private Function CheckStringValue(ByVal strInput As String) As String
@@ -206,10 +202,8 @@ Public Class CaseStudyListControl
     End Function
 
     Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOutput As String = ""
         Dim misc As New miscFunctions
-        strOutput = misc.CleanUrlString(strInput)
-        Return strOutput
+        Return misc.CleanUrlString(strInput)
     End Function
 
     Property LimitCaseStudylist As Integer

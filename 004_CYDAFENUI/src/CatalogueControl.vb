@@ -93,27 +93,21 @@ Public Class CatalogueControl
 
     Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
         Dim db As New dbMainCategory
-        Dim item As entmainCategory
 
-        item = db.GetItem(intCategoryID)
-        Return item
+        Return db.GetItem(intCategoryID)
 
     End Function
 
     Private Function GetAll(ByVal strWHEREClause As String) As List(Of entMainProduct)
         Dim db As New dbMainProduct
-        Dim lstProducts As List(Of entMainProduct)
 
-        lstProducts = db.GetAll(strWHEREClause, " ORDER BY ProductName", 0)
+        Return db.GetAll(strWHEREClause, " ORDER BY ProductName", 0)
 
-        Return lstProducts
     End Function
 
     Private Function GetAllProducts(ByVal intCategoryID As Integer) As List(Of entMainProduct)
         Dim db As New dbMainProduct
-        Dim lstProducts As List(Of entMainProduct)
-        lstProducts = db.GetAllByCategoryID(intCategoryID)
-        Return lstProducts
+        Return db.GetAllByCategoryID(intCategoryID)
     End Function
 
     ''' <summary>
@@ -128,10 +122,8 @@ Public Class CatalogueControl
     End Function
 
     Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOutput As String = ""
         Dim misc As New miscFunctions
-        strOutput = misc.CleanUrlString(strInput)
-        Return strOutput
+        Return misc.CleanUrlString(strInput)
     End Function
 
     Private Property CurrentPage() As Integer

@@ -53,23 +53,18 @@ Partial Public Class CategoriesControl
         Dim objDb As New dbMainCategory
         ' Only active, non-unique child categories of the given parent are returned, sorted by
         ' OrderBy.
-        Dim arrCategories As List(Of entmainCategory) = objDb.GetAll("  AND ParentCategoryID = " & intCategoryID & " AND mainCategory.Active = 1 AND IsUnique = 0", "ORDER BY OrderBy ASC")
-        Return arrCategories
+        Return objDb.GetAll("  AND ParentCategoryID = " & intCategoryID & " AND mainCategory.Active = 1 AND IsUnique = 0", "ORDER BY OrderBy ASC")
     End Function
     Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
         Dim objDb As New dbMainCategory
-        Dim objCategory As entmainCategory = objDb.GetItem(intCategoryID)
-        Return objCategory
+        Return objDb.GetItem(intCategoryID)
     End Function
     Private Function GetAllProducts(ByVal intCategoryID As Integer) As List(Of entMainProduct)
         Dim objDb As New dbMainProduct
-        Dim arrProducts As List(Of entMainProduct) = objDb.GetAllByCategoryID(intCategoryID)
-        Return arrProducts
+        Return objDb.GetAllByCategoryID(intCategoryID)
     End Function
     Public Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOutput As String = ""
         Dim objMisc As New miscFunctions()
-        strOutput = objMisc.CleanUrlString(strInput)
-        Return strOutput
+        Return objMisc.CleanUrlString(strInput)
     End Function
 End Class

@@ -30,18 +30,14 @@ Partial Class ITServicesPanel
 
     Private Function GetAll(ByVal intCategoryID As Integer) As List(Of entUserPage)
         Dim _dbMainUser As New dbMainUserPage()
-        Dim _entUserPage As List(Of entUserPage)
-        _entUserPage = _dbMainUser.GetAllITServices(intCategoryID)
+        Return _dbMainUser.GetAllITServices(intCategoryID)
 
-        Return _entUserPage
     End Function
 
     Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
         Dim _dbCategory As New dbMainCategory()
-        Dim _entCategory As entmainCategory
 
-        _entCategory = _dbCategory.GetITServiceItem(intCategoryID)
+        Return _dbCategory.GetITServiceItem(intCategoryID)
 
-        Return _entCategory
     End Function
 End Class

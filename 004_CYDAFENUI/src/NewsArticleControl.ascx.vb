@@ -112,7 +112,6 @@ Partial Public Class NewsArticleControl
     End Property
     Private Function GetItem(ByVal newsID As Integer) As entMainNews
         Dim objDb As New dbMainNews
-        Dim objNews As entMainNews = objDb.GetItem(newsID)
-        Return objNews
+        Return objDb.GetItem(newsID)
     End Function
 End Class

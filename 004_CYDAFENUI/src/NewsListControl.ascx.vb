@@ -147,8 +147,7 @@ Partial Public Class NewsListControl
 
     Private Function GetAll() As List(Of entMainNews)
         Dim dbNews As New dbMainNews
-        Dim result As List(Of entMainNews) = dbNews.GetAll(" AND Active = 1 ", "", Me.LimitNewslist)
-        Return result
+        Return dbNews.GetAll(" AND Active = 1 ", "", Me.LimitNewslist)
     End Function
 
     Private Function ConvertDateToLongDisplayFormat(ByVal strInputDate As String) As String
@@ -164,8 +163,7 @@ Partial Public Class NewsListControl
 
     Private Function GetByTypeID(ByVal newsTypeID As Integer) As List(Of entMainNews)
         Dim dbNews As New dbMainNews
-        Dim result As List(Of entMainNews) = dbNews.GetItemsByType(newsTypeID)
-        Return result
+        Return dbNews.GetItemsByType(newsTypeID)
     End Function
 
     Private Function CheckStringValue(ByVal strInput As String) As String
@@ -179,10 +177,8 @@ Partial Public Class NewsListControl
     End Function
 
     Public Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOutput As String = ""
         Dim cFunc As New miscFunctions
-        strOutput = cFunc.CleanUrlString(strInput)
-        Return strOutput
+        Return cFunc.CleanUrlString(strInput)
     End Function
 
     Public Property LimitNewslist() As Integer

@@ -50,7 +50,6 @@ Partial Public Class ProductControl
 
     Private Function GetProduct(ByVal intProductID As Integer, ByVal intCategoryID As Integer) As entMainProduct
         Dim db As New dbMainProduct
-        Dim result As entMainProduct = db.GetItemShowOnWebsite(intProductID, intCategoryID)
-        Return result
+        Return db.GetItemShowOnWebsite(intProductID, intCategoryID)
     End Function
 End Class

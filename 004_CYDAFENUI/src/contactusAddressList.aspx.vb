@@ -253,10 +253,8 @@ Public Class contactusAddressList
 
     Private Function GetProduct(ByVal intProductID As Integer, ByVal intCategoryID As Integer) As Entities.entMainProduct
         Dim objDBMainProduct As New DAL.dbMainProduct
-        Dim objMainProduct As Entities.entMainProduct
 
-        objMainProduct = objDBMainProduct.GetItemShowOnWebsite(intProductID, intCategoryID)
-        Return objMainProduct
+        Return objDBMainProduct.GetItemShowOnWebsite(intProductID, intCategoryID)
     End Function
 
 End Class

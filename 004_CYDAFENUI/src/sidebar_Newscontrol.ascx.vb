@@ -97,10 +97,8 @@ Public Class SidebarNewsControl
     End Property
 
     Public Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim myString As String = ""
         Dim objmisc As New miscFunctions
-        myString = objmisc.CleanUrlString(strInput)
+        Return objmisc.CleanUrlString(strInput)
 
-        Return myString
     End Function
 End Class
