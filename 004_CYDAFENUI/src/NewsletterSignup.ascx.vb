@@ -14,9 +14,8 @@ Public Class NewsletterSignup
         ' naming containers on the page.
         txtEmail.Attributes.Add("onfocus", "selectclear('ctl00_rightcol1_ucNewsletter_txtEmail', 'Email Address');")
         txtEmail.Attributes.Add("onblur", "selectpopulate('ctl00_rightcol1_ucNewsletter_txtEmail', 'Email Address');")
-        Dim url As String = Request.RawUrl.ToString()
         ' Posting back to the raw URL keeps the current query string.
-        lnkButton.PostBackUrl = url
+        lnkButton.PostBackUrl = Request.RawUrl.ToString()
     End Sub
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' IsValid includes CustomValidator1, so an already-registered address is never saved.

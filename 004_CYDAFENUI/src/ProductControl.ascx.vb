@@ -34,10 +34,9 @@ Partial Public Class ProductControl
             Dim ms As main = DirectCast(Page.Master, main)
             ms.BodyTag.Attributes.Add("class", .DropDownValue.ToString)
 
-            Dim lnk As HyperLink = hplContactUs
             ' Appends a query string to the markup's NavigateUrl, so that URL must not carry its
             ' own "?".
-            lnk.NavigateUrl &= "?cid=" & Request.QueryString("cid") & "&pid=" & .ProductID.ToString
+            hplContactUs.NavigateUrl &= "?cid=" & Request.QueryString("cid") & "&pid=" & .ProductID.ToString
             hplContactUs.Text &= " " & .ProductName.ToString
 
             '//non-standard product request

@@ -56,11 +56,8 @@ Public Class UserPage
                 Me.MetaName = enUserPage.PageMetaName
                 Me.MetaContent = enUserPage.PageMetaContent
 
-                Dim hpl As HyperLink
-                hpl = hplContactUs
-                hpl.NavigateUrl &= "?cid=" & enUserPage.CategoryID.ToString
-                hpl = hplContactUs
-                hpl.Text &= " " & enUserPage.PageTitle
+                hplContactUs.NavigateUrl &= "?cid=" & enUserPage.CategoryID.ToString
+                hplContactUs.Text &= " " & enUserPage.PageTitle
 
                 ' FindControl returns Nothing if the breadcrumb has no control with ID
                 ' lnkPage, and the next line would then throw.
