@@ -18,7 +18,6 @@ Partial Class CaseStudyArticleControl
         Dim category As entmainCategory = db.GetItem(Convert.ToInt32(Request.QueryString("cst")))
         Dim toolBarTitle As String = category.CategoryName & " Case Studies"
 
-        Dim miscfunc As New miscFunctions
         Dim hplnkPath As String = "~/casestudy/CaseStudies.html?cst=" & Request.QueryString("cst")
         Dim hplnkText As String = "&nbsp;&nbsp;&raquo;&nbsp;&nbsp; <a>" & casestudy.CaseStudyHeadline & "</a> "
 
@@ -32,7 +31,6 @@ Partial Class CaseStudyArticleControl
         ' The body class is the category's DropDownValue.
         masterObj.BodyTag.Attributes.Add("class", category.DropDownValue.ToString)
 
-        Dim tempImg As String = ""
         lblCaseStudyText.Text = CheckStringValue(casestudy.CaseStudyText)
         repHyp2.NavigateUrl = "~/CaseStudy/CaseStudies.html?cst=" & Request.QueryString("cst")
 

@@ -26,7 +26,6 @@ Partial Public Class CategoriesControl
             ' The category's DropDownValue becomes the body tag's CSS class.
             masterObj.BodyTag.Attributes.Add("class", objCat.DropDownValue.ToString)
 
-            Dim objMisc As New miscFunctions
             DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetProductLinks(objCat.CategoryName, "")
 
             Dim arrProducts As List(Of entMainProduct)

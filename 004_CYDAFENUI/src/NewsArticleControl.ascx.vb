@@ -66,7 +66,6 @@ Partial Public Class NewsArticleControl
         Dim labelPageTitle As Label = CType(Me.Parent.FindControl("labelPageTitle"), Label)
         labelPageTitle.Text = Server.HtmlEncode(objNews.NewsHeadline)
 
-        Dim strPrintGroup As String = ""
         Dim boolThumb As Boolean = False
         ' The image is shown only when MainImage is non-empty. Otherwise imgArticle keeps its
         ' markup visibility.

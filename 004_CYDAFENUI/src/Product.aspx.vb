@@ -4,8 +4,6 @@ Public Class Product
     Inherits BasePage
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objdbPage As New CYDAFEN.DAL.dbMainPage
-        Dim objentPage As New CYDAFEN.Entities.entMainPage
         Dim objdbProduct As New CYDAFEN.DAL.dbMainProduct
         Dim objentProduct As CYDAFEN.Entities.entMainProduct
 

@@ -10,7 +10,6 @@ Partial Public Class ProductControl
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Both pid and cid must be numeric, since CInt throws on a missing or non-numeric value.
         Dim entCurrent As entMainProduct = GetProduct(CInt(Request.QueryString("pid")), CInt(Request.QueryString("cid")))
-        Dim bc As New miscFunctions '//Breadcrumb
         With entCurrent
 
             DirectCast(Parent.FindControl("breadcrumb"), Breadcrumb).SetProductLinks(.ProductName, .CategoryTrail)

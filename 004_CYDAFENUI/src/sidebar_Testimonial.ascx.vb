@@ -37,7 +37,6 @@ Partial Class Testimonial
     ''' testimonial, or one with empty text, pnlTestimonials is hidden.
     ''' </summary>
     Private Sub GetTestimonialDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
-        Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainTestimonial
         Dim item As entMainTestimonial
         If productID > 0 Then
