@@ -18,7 +18,6 @@ Partial Class CaseStudyArticleControl
         Dim category As entmainCategory = db.GetItem(Convert.ToInt32(Request.QueryString("cst")))
         Dim toolBarTitle As String = category.CategoryName & " Case Studies"
 
-        Dim miscfunc As New miscFunctions
         Dim hplnkPath As String = "~/casestudy/CaseStudies.html?cst=" & Request.QueryString("cst")
         Dim hplnkText As String = "&nbsp;&nbsp;&raquo;&nbsp;&nbsp; <a>" & casestudy.CaseStudyHeadline & "</a> "
 
@@ -28,12 +27,10 @@ Partial Class CaseStudyArticleControl
         Dim page_title As Label = CType(Me.Parent.FindControl("labelPageTitle"), Label)
         page_title.Text = casestudy.CaseStudyHeadline
 
-        Dim mmater As main = CType(Page.Master, main)
-        ' The body class is the category's DropDownValue; the cast requires entmainCategory to be
-        ' an entMainDropDown.
-        mmater.BodyTag.Attributes.Add("class", CType(category, entMainDropDown).DropDownValue.ToString)
+        Dim masterObj As main = CType(Page.Master, main)
+        ' The body class is the category's DropDownValue.
+        masterObj.BodyTag.Attributes.Add("class", category.DropDownValue.ToString)
 
-        Dim tempImg As String = ""
         lblCaseStudyText.Text = CheckStringValue(casestudy.CaseStudyText)
         repHyp2.NavigateUrl = "~/CaseStudy/CaseStudies.html?cst=" & Request.QueryString("cst")
 
@@ -43,8 +40,7 @@ Partial Class CaseStudyArticleControl
     ''' </summary>
     Private Function GetItem() As entMainCaseStudy
         Dim db As New dbMainCaseStudy
-        Dim retVal As entMainCaseStudy = db.GetItem(Request.QueryString("id"))
-        Return retVal
+        Return db.GetItem(Request.QueryString("id"))
     End Function
     ''' <summary>
     ''' Returns "" for Nothing or empty input, otherwise the input unchanged.

@@ -66,30 +66,30 @@ Public Class CaseStudyListControl
 
     Private Sub LoadData()
 
-        Dim page As main
+        Dim masterObj As main
         Dim lblTitle As Label
-        Dim ctrlContentInner As UserControl
+        Dim ctrlBreadcrumb As UserControl
         Dim hplContentLink As HyperLink
-        Dim intCaseStudyType As New Integer
+        Dim intCaseStudyType As Integer
         If Request.QueryString("cst") <> "" Then
             ' A missing cst leaves the type at 0. A non-numeric one throws on conversion.
             intCaseStudyType = Request.QueryString("cst")
         End If
         Dim dbCat As New dbMainCategory
-        Dim Cat As New entMainCategory
+        Dim Cat As entMainCategory
         Dim lstCaseStudys As List(Of entMainCaseStudy)
         Cat = dbCat.GetItem(intCaseStudyType)
 
         ' The hosting page must be a CaseStudy, otherwise this cast throws.
         CType(Me.Page, CaseStudy).SetMetaData("", Cat.CategoryName.ToString & " Case Studies")
-        page = CType(Me.Page.Master, main)
-        page.BodyTag.Attributes.Add("class", Cat.DropDownValue.ToString)
+        masterObj = CType(Me.Page.Master, main)
+        masterObj.BodyTag.Attributes.Add("class", Cat.DropDownValue.ToString)
 
         ' The parent must contain controls named "breadcrumb" and "labelPageTitle". FindControl
         ' returns Nothing otherwise and the following lines throw.
-        ctrlContentInner = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
+        ctrlBreadcrumb = DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb)
 
-        hplContentLink = ctrlContentInner.FindControl("lnkPage")
+        hplContentLink = ctrlBreadcrumb.FindControl("lnkPage")
         hplContentLink.Text = Cat.CategoryName.ToString & " Case Studies"
 
         lblTitle = CType(Me.Parent.FindControl("labelPageTitle"), Label)
@@ -185,16 +185,12 @@ Public Class CaseStudyListControl
 
     Private Function GetAll() As List(Of entMainCaseStudy)
         Dim db As New dbMainCaseStudy
-        Dim lstCase As List(Of entMainCaseStudy)
-        lstCase = db.GetAll(" AND Active = 1 AND isCaseStudy=true", "", LimitCaseStudylist)
-        Return lstCase
+        Return db.GetAll(" AND Active = 1 AND isCaseStudy=true", "", LimitCaseStudylist)
     End Function
 
     Private Function GetByTypeID(ByVal caseStudyTypeID As Integer) As List(Of entMainCaseStudy)
         Dim db As New dbMainCaseStudy
-        Dim lstCase As List(Of entMainCaseStudy)
-        lstCase = db.GetItemsByType(caseStudyTypeID)
-        Return lstCase
+        Return db.GetItemsByType(caseStudyTypeID)
     End Function
 
     Private Function CheckStringValue(ByVal strInput As String) As String
@@ -206,10 +202,8 @@ Public Class CaseStudyListControl
     End Function
 
     Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOuput As String = ""
         Dim misc As New miscFunctions
-        strOuput = misc.CleanUrlString(strInput)
-        Return strOuput
+        Return misc.CleanUrlString(strInput)
     End Function
 
     Property LimitCaseStudylist As Integer

@@ -6,7 +6,7 @@ Partial Public Class CategoriesControl
     Inherits System.Web.UI.UserControl
     Dim intLimit As Integer
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objCat As New entmainCategory
+        Dim objCat As entmainCategory
         Dim intCatID As Integer
         ' The control fills in only when a "cid" query value is present. Without it, the title,
         ' summary, product list and contact links keep their markup defaults.
@@ -26,10 +26,9 @@ Partial Public Class CategoriesControl
             ' The category's DropDownValue becomes the body tag's CSS class.
             masterObj.BodyTag.Attributes.Add("class", objCat.DropDownValue.ToString)
 
-            Dim objMisc As New miscFunctions
             DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetProductLinks(objCat.CategoryName, "")
 
-            Dim arrProducts As New List(Of entMainProduct)
+            Dim arrProducts As List(Of entMainProduct)
             arrProducts = GetAllProducts(intCatID)
             rptProducts.DataSource = arrProducts
             rptProducts.DataBind()
@@ -53,23 +52,18 @@ Partial Public Class CategoriesControl
         Dim objDb As New dbMainCategory
         ' Only active, non-unique child categories of the given parent are returned, sorted by
         ' OrderBy.
-        Dim arrCategories As List(Of entmainCategory) = objDb.GetAll("  AND ParentCategoryID = " & intCategoryID & " AND mainCategory.Active = 1 AND IsUnique = 0", "ORDER BY OrderBy ASC")
-        Return arrCategories
+        Return objDb.GetAll("  AND ParentCategoryID = " & intCategoryID & " AND mainCategory.Active = 1 AND IsUnique = 0", "ORDER BY OrderBy ASC")
     End Function
     Private Function GetCategory(ByVal intCategoryID As Integer) As entmainCategory
         Dim objDb As New dbMainCategory
-        Dim objCategory As entmainCategory = objDb.GetItem(intCategoryID)
-        Return objCategory
+        Return objDb.GetItem(intCategoryID)
     End Function
     Private Function GetAllProducts(ByVal intCategoryID As Integer) As List(Of entMainProduct)
         Dim objDb As New dbMainProduct
-        Dim arrProducts As List(Of entMainProduct) = objDb.GetAllByCategoryID(intCategoryID)
-        Return arrProducts
+        Return objDb.GetAllByCategoryID(intCategoryID)
     End Function
     Public Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOutput As String = ""
         Dim objMisc As New miscFunctions()
-        strOutput = objMisc.CleanUrlString(strInput)
-        Return strOutput
+        Return objMisc.CleanUrlString(strInput)
     End Function
 End Class

@@ -13,7 +13,7 @@ Partial Public Class NewsArticleControl
     ''' </summary>
     Dim subcategory As Integer = Nothing
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objNews As New entMainNews
+        Dim objNews As entMainNews
         objNews = GetItem(Convert.ToInt32(Request.QueryString("id")))
 
         Dim objDbCat As New dbMainCategory
@@ -22,7 +22,7 @@ Partial Public Class NewsArticleControl
         'Building the Breadcrumb links.
         Dim breadcrumbLink As String
         Dim rootLink As String
-        Dim rooText As String
+        Dim rootText As String
         ' In VB, a missing query value compares equal to "", so a missing "ns" and an empty one
         ' are treated the same.
         If Request.QueryString("ns") <> "" Then 'then it's a subcategory
@@ -41,16 +41,16 @@ Partial Public Class NewsArticleControl
                 Dim objCatParent As entmainCategory = objDbCat.GetItem(Convert.ToInt32(Request.QueryString("n")))
                 Dim masterObj As main = DirectCast(Me.Page.Master, main)
                 masterObj.BodyTag.Attributes.Add("class", objCatParent.DropDownValue.ToString)
-                rooText = objCat.CategoryName & " News Articles"
+                rootText = objCat.CategoryName & " News Articles"
             Else
                 Dim objCatParent As entmainCategory = objDbCat.GetItem(Convert.ToInt32(Request.QueryString("n")))
                 CType(Page, NewsArticle).SetMetaData("", objCatParent.CategoryName.ToString() & " News | " + objNews.NewsHeadline.ToString())
                 Dim masterObj As main = DirectCast(Me.Page.Master, main)
                 masterObj.BodyTag.Attributes.Add("class", objCatParent.DropDownValue.ToString)
-                rooText = objCatParent.CategoryName & " News Articles"
+                rootText = objCatParent.CategoryName & " News Articles"
             End If
         Else
-            rooText = "General News Articles"
+            rootText = "General News Articles"
             CType(Page, NewsArticle).SetMetaData("", "General News | " + objNews.NewsHeadline.ToString())
         End If
 
@@ -60,13 +60,12 @@ Partial Public Class NewsArticleControl
         ' The headline is HTML-encoded because it is placed inside a markup fragment.
         breadcrumbLink = "&nbsp;&nbsp;&raquo;&nbsp;&nbsp; <a>" & Server.HtmlEncode(objNews.NewsHeadline) & "</a> "
 
-        DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetHyperLinkField(rootLink, rooText, breadcrumbLink)
+        DirectCast(Me.Parent.FindControl("breadcrumb"), Breadcrumb).SetHyperLinkField(rootLink, rootText, breadcrumbLink)
 
         'Set the H1 title visible in the page.
         Dim labelPageTitle As Label = CType(Me.Parent.FindControl("labelPageTitle"), Label)
         labelPageTitle.Text = Server.HtmlEncode(objNews.NewsHeadline)
 
-        Dim strPrintGroup As String = ""
         Dim boolThumb As Boolean = False
         ' The image is shown only when MainImage is non-empty. Otherwise imgArticle keeps its
         ' markup visibility.
@@ -112,7 +111,6 @@ Partial Public Class NewsArticleControl
     End Property
     Private Function GetItem(ByVal newsID As Integer) As entMainNews
         Dim objDb As New dbMainNews
-        Dim objNews As entMainNews = objDb.GetItem(newsID)
-        Return objNews
+        Return objDb.GetItem(newsID)
     End Function
 End Class

@@ -46,7 +46,7 @@ Partial Public Class NewsListControl
         ' category id is passed on as 0.
         If Request.QueryString("n") <> "" Then iMainCategoryID = CInt(Request.QueryString("n"))
         Dim dbCategory As New dbMainCategory
-        Dim entCategory As New entmainCategory
+        Dim entCategory As entmainCategory
         entCategory = dbCategory.GetItem(iMainCategoryID)
 
         '//1.1 Breadcrumb
@@ -68,13 +68,13 @@ Partial Public Class NewsListControl
         End If
 
         '//2.0 Get the latest news via mainCategory or TypeID.
-        Dim iLimitItemCount As Integer = Nothing
-        If Request.QueryString("ns") <> "" Then iLimitItemCount = CInt(Request.QueryString("ns"))
+        Dim iSubCategoryID As Integer = Nothing
+        If Request.QueryString("ns") <> "" Then iSubCategoryID = CInt(Request.QueryString("ns"))
         Dim result As List(Of CYDAFEN.Entities.entMainNews)
         ' A positive ns takes precedence. Otherwise the category id goes to the same GetByTypeID
         ' call.
-        If iLimitItemCount > 0 Then
-            result = GetByTypeID(iLimitItemCount)
+        If iSubCategoryID > 0 Then
+            result = GetByTypeID(iSubCategoryID)
         Else
             result = GetByTypeID(iMainCategoryID)
         End If
@@ -111,7 +111,7 @@ Partial Public Class NewsListControl
             ' links: page 1 of 20 gives 1 to 7, and page 20 of 20 gives 14 to 20.
             intStart = PDS.CurrentPageIndex - 1 'to ensure temp starts on start of the page
             If (PDS.CurrentPageIndex - 1) < 1 Then intStart = 1 'to ensure temp is higher that the first page.
-            If intStart > (TotalPageCount - 7) Then intStart = TotalPageCount - m_PAGESIZE + 1 'to ensure navigation indicator is properly aligned.
+            If intStart > (TotalPageCount - m_DISPLAYEDROWS) Then intStart = TotalPageCount - m_DISPLAYEDROWS + 1 'to ensure navigation indicator is properly aligned.
             ' With fewer than 7 pages the alignment step goes below 1, e.g. 3 pages gives 3 - 7 +
             ' 1 = -3, so the start is clamped back to 1.
             If intStart < 1 Then intStart = 1 'ensure tempStart is never less than 1 for page number
@@ -122,7 +122,7 @@ Partial Public Class NewsListControl
             If (PDS.CurrentPageIndex + 3) >= PDS.PageCount Then
                 intEnd = PDS.PageCount 'to ensure temp is higher that the last page.
             Else
-                If intEnd < 7 Then intEnd = Math.Min(7, PDS.PageCount) 'ensure tempend is never less than m_PAGESIZE for page number, nor past the last page
+                If intEnd < m_DISPLAYEDROWS Then intEnd = Math.Min(m_DISPLAYEDROWS, PDS.PageCount) 'ensure tempend is never less than m_DISPLAYEDROWS for page number, nor past the last page
             End If
 
             Dim strColor As String
@@ -147,8 +147,7 @@ Partial Public Class NewsListControl
 
     Private Function GetAll() As List(Of entMainNews)
         Dim dbNews As New dbMainNews
-        Dim result As List(Of entMainNews) = dbNews.GetAll(" AND Active = 1 ", "", Me.LimitNewslist)
-        Return result
+        Return dbNews.GetAll(" AND Active = 1 ", "", Me.LimitNewslist)
     End Function
 
     Private Function ConvertDateToLongDisplayFormat(ByVal strInputDate As String) As String
@@ -164,8 +163,7 @@ Partial Public Class NewsListControl
 
     Private Function GetByTypeID(ByVal newsTypeID As Integer) As List(Of entMainNews)
         Dim dbNews As New dbMainNews
-        Dim result As List(Of entMainNews) = dbNews.GetItemsByType(newsTypeID)
-        Return result
+        Return dbNews.GetItemsByType(newsTypeID)
     End Function
 
     Private Function CheckStringValue(ByVal strInput As String) As String
@@ -179,10 +177,8 @@ Partial Public Class NewsListControl
     End Function
 
     Public Function CleanUrlRewriter(ByVal strInput As String) As String
-        Dim strOutput As String = ""
         Dim cFunc As New miscFunctions
-        strOutput = cFunc.CleanUrlString(strInput)
-        Return strOutput
+        Return cFunc.CleanUrlString(strInput)
     End Function
 
     Public Property LimitNewslist() As Integer

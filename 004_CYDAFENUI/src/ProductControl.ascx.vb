@@ -10,7 +10,6 @@ Partial Public Class ProductControl
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Both pid and cid must be numeric, since CInt throws on a missing or non-numeric value.
         Dim entCurrent As entMainProduct = GetProduct(CInt(Request.QueryString("pid")), CInt(Request.QueryString("cid")))
-        Dim bc As New miscFunctions '//Breadcrumb
         With entCurrent
 
             DirectCast(Parent.FindControl("breadcrumb"), Breadcrumb).SetProductLinks(.ProductName, .CategoryTrail)
@@ -32,12 +31,11 @@ Partial Public Class ProductControl
             End If
 
             Dim ms As main = DirectCast(Page.Master, main)
-            ms.BodyTag.Attributes.Add("class", CType(.DropDownValue.ToString, String))
+            ms.BodyTag.Attributes.Add("class", .DropDownValue.ToString)
 
-            Dim lnk As HyperLink = hplContactUs
             ' Appends a query string to the markup's NavigateUrl, so that URL must not carry its
             ' own "?".
-            lnk.NavigateUrl &= "?cid=" & Request.QueryString("cid") & "&pid=" & .ProductID.ToString
+            hplContactUs.NavigateUrl &= "?cid=" & Request.QueryString("cid") & "&pid=" & .ProductID.ToString
             hplContactUs.Text &= " " & .ProductName.ToString
 
             '//non-standard product request
@@ -50,7 +48,6 @@ Partial Public Class ProductControl
 
     Private Function GetProduct(ByVal intProductID As Integer, ByVal intCategoryID As Integer) As entMainProduct
         Dim db As New dbMainProduct
-        Dim result As entMainProduct = db.GetItemShowOnWebsite(intProductID, intCategoryID)
-        Return result
+        Return db.GetItemShowOnWebsite(intProductID, intCategoryID)
     End Function
 End Class

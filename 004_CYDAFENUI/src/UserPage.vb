@@ -20,13 +20,13 @@ Public Class UserPage
 
     End Property
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim pagedID As String = Request.QueryString("id")
+        Dim pageID As String = Request.QueryString("id")
         ' A missing id and an empty id both compare equal to "" here, so either way the page
         ' keeps its markup defaults.
-        If pagedID <> "" Then
+        If pageID <> "" Then
             Dim objUserPage As New dbMainUserPage
-            Dim enUserPage As New entUserPage
-            enUserPage = objUserPage.GetWithCategoryStyle(pagedID)
+            Dim enUserPage As entUserPage
+            enUserPage = objUserPage.GetWithCategoryStyle(pageID)
 
             ' A PageID of "0" or an Active of "0" shows the invalid-page message in place of
             ' the content.
@@ -56,11 +56,8 @@ Public Class UserPage
                 Me.MetaName = enUserPage.PageMetaName
                 Me.MetaContent = enUserPage.PageMetaContent
 
-                Dim hpl As HyperLink
-                hpl = hplContactUs
-                hpl.NavigateUrl &= "?cid=" & enUserPage.CategoryID.ToString
-                hpl = hplContactUs
-                hpl.Text &= " " & enUserPage.PageTitle
+                hplContactUs.NavigateUrl &= "?cid=" & enUserPage.CategoryID.ToString
+                hplContactUs.Text &= " " & enUserPage.PageTitle
 
                 ' FindControl returns Nothing if the breadcrumb has no control with ID
                 ' lnkPage, and the next line would then throw.

@@ -15,7 +15,7 @@ Partial Public Class about
     ''' <param name="e"></param>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim mp As New dbMainPage()
-        Dim entMP As New entMainPage()
+        Dim entMP As entMainPage
 
         ' Load content data
         entMP = mp.GetPageDetails("About")
@@ -44,9 +44,9 @@ Partial Public Class about
 
 
         ' BREADCRUMB SET
-        Dim m As HyperLink = breadcrumb.FindControl("lnkPage")
+        Dim lnkPage As HyperLink = breadcrumb.FindControl("lnkPage")
         ' The breadcrumb control must contain a HyperLink with ID lnkPage.
-        m.Text = entMP.PageTitle
+        lnkPage.Text = entMP.PageTitle
 
 
     End Sub

@@ -10,7 +10,7 @@ Public Class contactusAddressList
 
         'Setup ADO.net object
         Dim objDBMainPage As New DAL.dbMainPage
-        Dim objMainPageEnt As New Entities.entMainPage
+        Dim objMainPageEnt As Entities.entMainPage
 
         'Get page record
         objMainPageEnt = objDBMainPage.GetPageDetails("ContactUsAddressList")
@@ -46,7 +46,7 @@ Public Class contactusAddressList
         ' The form is hidden here, so the thank-you message replaces it.
         If Request.QueryString.Item("t") = "Thankyou" Then
             Dim objDBMainMessage As New DAL.dbMainMessage
-            divThankyou.InnerHtml = objDBMainMessage.GetMessage(2).ToString
+            divThankyou.InnerHtml = objDBMainMessage.GetMessage(TheGlobals.Messages.Enquiryreceived).ToString
             divThankyou.Visible = True
             enquiryform.Visible = False
         End If
@@ -60,7 +60,7 @@ Public Class contactusAddressList
         Dim lblContact As Label = DirectCast(breadcrumb.FindControl("lblContact"), Label)
         lblContact.Visible = True
 
-        Dim objmainCategoryEnt As New Entities.entmainCategory
+        Dim objmainCategoryEnt As Entities.entmainCategory
         Dim objDBmainCategory As New DAL.dbMainCategory
         ' Only reached when cid is non-empty.
         objmainCategoryEnt = objDBmainCategory.GetItem(Request.QueryString.Item("cid").ToString)
@@ -170,10 +170,10 @@ Public Class contactusAddressList
             ' error text instead.
             If intEnquiryID = 0 Then
                 'setup variable for email template and email image path
-                Dim strEnquiryName As String = ""
+                Dim strTemplateName As String = ""
 
                 'Assign the enquiry template to a temp variable
-                strEnquiryName = "Enquiry.htm"
+                strTemplateName = "Enquiry.htm"
 
                 'Get the email template location
                 Dim strFilePath As String = Server.MapPath("")
@@ -188,7 +188,7 @@ Public Class contactusAddressList
                 'Send application to thired party
                 Dim strTo As String = System.Configuration.ConfigurationManager.AppSettings.Item("emailAddress")
 
-                Dim objStreamReader As New System.IO.StreamReader(strEmailDirectory & strEnquiryName)
+                Dim objStreamReader As New System.IO.StreamReader(strEmailDirectory & strTemplateName)
                 Dim strMessage As String = objStreamReader.ReadToEnd()
                 objStreamReader.Close()
                 Dim strSubject As String = "Enquiry sent from CYDAFEN website"
@@ -236,7 +236,7 @@ Public Class contactusAddressList
     ''' </summary>
     Protected Sub GetEnquiryList()
 
-        Dim objDropDownList As New List(Of Entities.entMainDropDown)
+        Dim objDropDownList As List(Of Entities.entMainDropDown)
         Dim objdbMainDropDownFunctions As New DAL.dbMainDropDownFunctions
 
         objDropDownList = objdbMainDropDownFunctions.GetDropDownValues(4)
@@ -253,10 +253,8 @@ Public Class contactusAddressList
 
     Private Function GetProduct(ByVal intProductID As Integer, ByVal intCategoryID As Integer) As Entities.entMainProduct
         Dim objDBMainProduct As New DAL.dbMainProduct
-        Dim objMainProduct As Entities.entMainProduct
 
-        objMainProduct = objDBMainProduct.GetItemShowOnWebsite(intProductID, intCategoryID)
-        Return objMainProduct
+        Return objDBMainProduct.GetItemShowOnWebsite(intProductID, intCategoryID)
     End Function
 
 End Class

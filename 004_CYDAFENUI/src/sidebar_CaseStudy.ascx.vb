@@ -12,22 +12,22 @@ Partial Class SidebarCaseStudy
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim id As Integer = Nothing
-        Dim parentID As Integer = Nothing
         Dim productID As Integer = Nothing
+        Dim parentID As Integer = Nothing
 
         If Request.QueryString("pid") = "" Then
             If Request.QueryString("cid") <> "" Then
                 id = Convert.ToInt32(Request.QueryString("cid"))
-                GetCaseStudyDetails(id, 0, productID)
+                GetCaseStudyDetails(id, 0, parentID)
             End If
             If Request.QueryString("id") = "1" Then
                 id = Convert.ToInt32(Request.QueryString("id"))
-                GetCaseStudyDetails(id, 0, productID)
+                GetCaseStudyDetails(id, 0, parentID)
             End If
         Else
             id = Convert.ToInt32(Request.QueryString("cid"))
-            parentID = Convert.ToInt32(Request.QueryString("pid"))
-            GetCaseStudyDetails(id, parentID, productID)
+            productID = Convert.ToInt32(Request.QueryString("pid"))
+            GetCaseStudyDetails(id, productID, parentID)
         End If
 
     End Sub
@@ -39,7 +39,7 @@ Partial Class SidebarCaseStudy
     Private Sub GetCaseStudyDetails(ByVal id As Integer, ByVal productID As Integer, ByVal parentID As Integer)
         Dim misc As New miscFunctions()
         Dim db = New CYDAFEN.DAL.dbMainCaseStudy
-        Dim item = New entMainCaseStudy
+        Dim item As entMainCaseStudy
         If productID > 0 Then
             item = db.GetItemSideBar_Product(id, productID)
         Else
@@ -47,7 +47,7 @@ Partial Class SidebarCaseStudy
         End If
         If Not item.CaseStudyID Is Nothing Then
             With item
-                Dim citem = New entmainCategory
+                Dim citem As entmainCategory
                 Dim db2 = New CYDAFEN.DAL.dbMainCategory
                 If parentID > 0 Then
                     citem = db2.GetItem(parentID)
