@@ -115,7 +115,7 @@ Public Partial Class NewsEditControl
                 ' An empty result means no file was posted, so the stored name is kept. A result
                 ' starting with the error marker is reported and blocks the save. Anything else is
                 ' the new file name.
-                strThumb = mf.UploadFile(filThumbnail, 1)
+                strThumb = mf.UploadFile(filThumbnail, TheGlobals.UploadFileTypes.Image)
                 If strThumb = "" Then
                     strThumb = txtThumbnail.Value
                     blnThumbSaved = True
@@ -132,7 +132,7 @@ Public Partial Class NewsEditControl
                 strMain = ""
                 blnMainSaved = True
             Else
-                strMain = mf.UploadFile(filMainImage, 1)
+                strMain = mf.UploadFile(filMainImage, TheGlobals.UploadFileTypes.Image)
                 If strMain = "" Then
                     strMain = txtMainImage.Value
                     blnMainSaved = True

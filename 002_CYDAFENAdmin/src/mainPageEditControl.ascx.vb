@@ -75,7 +75,7 @@ Partial Class mainPageEditControl
             bolCanUpdate = True
         Else
             'cal the upload function
-            strReturn = objMisc.UploadFile(filMainImage, 1)
+            strReturn = objMisc.UploadFile(filMainImage, TheGlobals.UploadFileTypes.Image)
 
             ' An empty return is taken to mean no file was sent, so the existing image is kept.
             If strReturn = "" Then

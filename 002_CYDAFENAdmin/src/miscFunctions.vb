@@ -96,7 +96,7 @@ Public Class miscFunctions
             'Checks that the file extension is correct for the type of file the user has selected
             Select Case intType
 
-                Case 1
+                Case TheGlobals.UploadFileTypes.Image
                     'Saves the files to the server
                     Select Case strFileExtension
                         Case ".jpg", ".gif", ".png"
@@ -116,7 +116,7 @@ Public Class miscFunctions
 
                     End Select
 
-                Case 2
+                Case TheGlobals.UploadFileTypes.PDF
                     'Saves the files to the server
                     Select Case strFileExtension
                         Case ".docx", ".doc", ".pdf"

@@ -88,7 +88,7 @@ Partial Public Class userPageEditControl
             ' The return value does double duty: when the upload adds no file, the name already
             ' held in txtMainImage is kept, and any other non-error return is passed to SaveItem
             ' as the new image file name.
-            _errorMSG = _misc.UploadFile(filMainImage, 1)
+            _errorMSG = _misc.UploadFile(filMainImage, TheGlobals.UploadFileTypes.Image)
             If _errorMSG = "" Then
                 _errorMSG = txtMainImage.Value
                 _blnPass = True
