@@ -97,8 +97,8 @@ Partial Class EnquiryListControl
         If objPage.CurrentPageIndex + 3 >= objPage.PageCount Then
             intEndPage = objPage.PageCount
         Else
-            If intEndPage < 5 Then
-                intEndPage = Math.Min(5, objPage.PageCount)
+            If intEndPage < m_PAGESIZE Then
+                intEndPage = Math.Min(m_PAGESIZE, objPage.PageCount)
             End If
         End If
         Dim strHTML As String = ""

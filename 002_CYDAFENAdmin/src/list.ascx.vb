@@ -58,8 +58,8 @@ Partial Class NLListControl
         If DTSource.CurrentPageIndex - 1 < 1 Then
             intDisplayLowPageIndex = 1
         End If
-        If intDisplayLowPageIndex > TotalPageCount - 5 Then
-            intDisplayLowPageIndex = TotalPageCount - 5 + 1
+        If intDisplayLowPageIndex > TotalPageCount - m_PAGESIZE Then
+            intDisplayLowPageIndex = TotalPageCount - m_PAGESIZE + 1
         End If
         If intDisplayLowPageIndex < 1 Then
             intDisplayLowPageIndex = 1
@@ -69,8 +69,8 @@ Partial Class NLListControl
         If DTSource.CurrentPageIndex + 3 >= DTSource.PageCount Then
             intDisplayHighPageIndex = DTSource.PageCount
         Else
-            If intDisplayHighPageIndex < 5 Then
-                intDisplayHighPageIndex = Math.Min(5, DTSource.PageCount)
+            If intDisplayHighPageIndex < m_PAGESIZE Then
+                intDisplayHighPageIndex = Math.Min(m_PAGESIZE, DTSource.PageCount)
             End If
         End If
 
