@@ -16,13 +16,13 @@ Partial Public Class NLEditControl
             End If
         End If
     End Sub
-    Private Sub GetDetails(ByVal intLoginID As Integer)
+    Private Sub GetDetails(ByVal intNLRID As Integer)
         Dim objdbs As New CYDAFEN.DAL.dbMainNLR
 
         'get a populated object of data
         Dim objItem As Entities.entMainNewsLetterRecipients
 
-        objItem = objdbs.GetItem(intLoginID)
+        objItem = objdbs.GetItem(intNLRID)
 
         'get the details
         txtID.Value = objItem.NLRID
@@ -38,19 +38,19 @@ Partial Public Class NLEditControl
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtEmail.Text) & "&r=e")
     End Sub
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
-        Dim strResult As Integer
-        Dim intLoginID As Integer
+        Dim intResult As Integer
+        Dim intNLRID As Integer
 
         Dim objdbs As New CYDAFEN.DAL.dbMainNLR
         ' An empty id, as when adding, is sent as 0.
         If txtID.Value = "" Then
-            intLoginID = 0
+            intNLRID = 0
         Else
-            intLoginID = txtID.Value
+            intNLRID = txtID.Value
         End If
-        strResult = objdbs.SaveItem(intLoginID, txtName.Value, txtEmail.Text, Session("LoginID"))
+        intResult = objdbs.SaveItem(intNLRID, txtName.Value, txtEmail.Text, Session("LoginID"))
 
-        Select Case strResult
+        Select Case intResult
             Case CYDAFEN.DAL.dbMainNLR.eSave.saved
                 'Saved returns to the list page
                 Response.Redirect("List.aspx")

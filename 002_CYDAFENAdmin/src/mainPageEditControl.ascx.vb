@@ -28,12 +28,12 @@ Partial Class mainPageEditControl
     ''' txtMainImage is only filled when the page has an image. On save it supplies the file name to
     ''' keep when nothing new is uploaded.
     ''' </summary>
-    Private Sub GetDetails(ByVal intLoginID As Integer)
+    Private Sub GetDetails(ByVal intPageID As Integer)
 
         Dim objdbMainPage As New dbMainPage()
         Dim objentMainPage As entMainPage
 
-        objentMainPage = objdbMainPage.GetItem(intLoginID)
+        objentMainPage = objdbMainPage.GetItem(intPageID)
 
         txtID.Value = objentMainPage.PageID
         txtPageTitle.Text = objentMainPage.PageTitle

@@ -25,12 +25,12 @@ Partial Public Class userPageEditControl
         End If
     End Sub
 
-    Private Sub GetDetails(ByVal intLoginID As Integer)
+    Private Sub GetDetails(ByVal intPageID As Integer)
         Dim _dba As New dbMainUserPage
         Dim _lentity As entUserPage
         Dim _filename As String
         
-        _lentity = _dba.GetItem(intLoginID)
+        _lentity = _dba.GetItem(intPageID)
 
         With _lentity
             txtID.Value = .PageID
