@@ -106,7 +106,7 @@ Public Class Edit21
         Dim objMisc As New miscFunctions
         Dim flag2 As Integer
         Dim flag3 As Integer
-        Dim objduplciateCheck As New TheGlobals
+        Dim objGlobals As New TheGlobals
         Dim objItem As New DAL.dbMainProduct
 
         Dim intCategoryTypeFlag As Integer

@@ -62,10 +62,10 @@ Partial Class EnquiryListControl
     Private Sub LoadData()
         Dim intEndPage As Integer
 
-        Dim arlAllMember As List(Of CYDAFEN.Entities.entMainEnquiry) = GetAll()
+        Dim lstEnquiries As List(Of CYDAFEN.Entities.entMainEnquiry) = GetAll()
 
         Dim objPage As PagedDataSource = New PagedDataSource
-        objPage.DataSource = arlAllMember
+        objPage.DataSource = lstEnquiries
         objPage.AllowPaging = True
         objPage.PageSize = m_DISPLAYEDROWS
         objPage.CurrentPageIndex = CurrentPage

@@ -51,36 +51,36 @@ Partial Public Class UserListControl
     Private Sub LoadData()
         Dim objICollection As List(Of entMainLoginDetails) = GetAll()
 
-        'Bind objarray to PageDataSource object pdsWebsiteStatusResults
-        Dim pdsWebsiteStatusResults As New PagedDataSource
-        pdsWebsiteStatusResults.DataSource = objICollection
-        pdsWebsiteStatusResults.AllowPaging = True
-        pdsWebsiteStatusResults.PageSize = m_DISPLAYEDROWS
-        pdsWebsiteStatusResults.CurrentPageIndex = CurrentPage
+        'Bind objarray to PageDataSource object pds
+        Dim pds As New PagedDataSource
+        pds.DataSource = objICollection
+        pds.AllowPaging = True
+        pds.PageSize = m_DISPLAYEDROWS
+        pds.CurrentPageIndex = CurrentPage
 
         ' Disable previous and first buttons if on the first page
-        btnFirst.Enabled = IIf(pdsWebsiteStatusResults.IsFirstPage = True, False, True)
-        btnPrev.Enabled = Not pdsWebsiteStatusResults.IsFirstPage
+        btnFirst.Enabled = IIf(pds.IsFirstPage = True, False, True)
+        btnPrev.Enabled = Not pds.IsFirstPage
         ' Disable next and last if it is the last page
-        btnNext.Enabled = Not pdsWebsiteStatusResults.IsLastPage
-        btnLast.Enabled = IIf(pdsWebsiteStatusResults.IsLastPage = True, False, True)
+        btnNext.Enabled = Not pds.IsLastPage
+        btnLast.Enabled = IIf(pds.IsLastPage = True, False, True)
 
         'Set total number of pages in viewstate
-        TotalPageCount = pdsWebsiteStatusResults.PageCount
+        TotalPageCount = pds.PageCount
 
         'Display the current page
         lblCurrentPage.Text = CurrentPage + 1 & " of " & TotalPageCount.ToString
 
         'The following code is for display the page number links.
-        Dim intFirstPageLink As Integer = pdsWebsiteStatusResults.CurrentPageIndex - 1
-        If pdsWebsiteStatusResults.CurrentPageIndex - 1 < 1 Then intFirstPageLink = 1
+        Dim intFirstPageLink As Integer = pds.CurrentPageIndex - 1
+        If pds.CurrentPageIndex - 1 < 1 Then intFirstPageLink = 1
         If intFirstPageLink > (TotalPageCount - m_PAGESIZE) Then intFirstPageLink = TotalPageCount - m_PAGESIZE + 1
         If intFirstPageLink < 1 Then intFirstPageLink = 1
-        Dim intLastPageLink As Integer = pdsWebsiteStatusResults.CurrentPageIndex + 3
-        If pdsWebsiteStatusResults.CurrentPageIndex + 3 >= pdsWebsiteStatusResults.PageCount Then
-            intLastPageLink = pdsWebsiteStatusResults.PageCount
+        Dim intLastPageLink As Integer = pds.CurrentPageIndex + 3
+        If pds.CurrentPageIndex + 3 >= pds.PageCount Then
+            intLastPageLink = pds.PageCount
         ElseIf intLastPageLink < m_PAGESIZE Then
-            intLastPageLink = Math.Min(m_PAGESIZE, pdsWebsiteStatusResults.PageCount)
+            intLastPageLink = Math.Min(m_PAGESIZE, pds.PageCount)
         End If
 
         Dim i As Integer
@@ -89,7 +89,7 @@ Partial Public Class UserListControl
 
         For i = intFirstPageLink To intLastPageLink
             strSELECTEDclass = ""
-            If i - 1 = pdsWebsiteStatusResults.CurrentPageIndex Then
+            If i - 1 = pds.CurrentPageIndex Then
                 strSELECTEDclass = "selected"
             End If
             strPageLink = strPageLink & "<a class=""alink " & strSELECTEDclass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(i)) & """>" & i & "</a>"
@@ -97,7 +97,7 @@ Partial Public Class UserListControl
         divPageIndicator.InnerHtml = strPageLink
 
         'Bind the datasource to repeater
-        repRepeater.DataSource = pdsWebsiteStatusResults
+        repRepeater.DataSource = pds
         repRepeater.DataBind()
 
     End Sub

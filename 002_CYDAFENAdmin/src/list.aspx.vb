@@ -79,15 +79,15 @@ Partial Public Class MessageList
         Dim intPageEnd As Integer
         Dim intCurrentPage As Integer
 
-        Dim strdpg As String
+        Dim strPageLinks As String
         Dim strCurrent As String
 
-        Dim lstProduct As List(Of entMainMessage) = GetAll()
+        Dim lstMessage As List(Of entMainMessage) = GetAll()
 
         Dim objPagedDS As PagedDataSource
 
         objPagedDS = New PagedDataSource()
-        objPagedDS.DataSource = lstProduct
+        objPagedDS.DataSource = lstMessage
         objPagedDS.AllowPaging = True
         objPagedDS.PageSize = m_DISPLAYEDROWS
         objPagedDS.CurrentPageIndex = Me.CurrentPage
@@ -129,7 +129,7 @@ Partial Public Class MessageList
         End If
 
 
-        strdpg = ""
+        strPageLinks = ""
 
         For intCurrentPage = intPageStart To intPageEnd
 
@@ -140,11 +140,11 @@ Partial Public Class MessageList
             End If
 
             ' These links post back, so search terms and sort saved in ViewState carry over.
-            strdpg += "<a class=""alink " & strCurrent & """ href=""" & ClientScript.GetPostBackClientHyperlink(Me, CStr(intCurrentPage)) & """>" & intCurrentPage & "</a>"
+            strPageLinks += "<a class=""alink " & strCurrent & """ href=""" & ClientScript.GetPostBackClientHyperlink(Me, CStr(intCurrentPage)) & """>" & intCurrentPage & "</a>"
         Next
 
         'assign the page index string to the label
-        Me.divPageIndicator.InnerHtml = strdpg
+        Me.divPageIndicator.InnerHtml = strPageLinks
 
         'assign the paged data source to the repeater
         repRepeater.DataSource = objPagedDS

@@ -56,7 +56,7 @@ Partial Class mainPageEditControl
         Dim objMisc As New miscFunctions
         Dim intPageID As Integer
         Dim Globals As New TheGlobals
-        Dim objEntity As New dbMainPage
+        Dim objDB As New dbMainPage
         Dim strReturn As String
         Dim bolCanUpdate As Boolean
 
@@ -97,7 +97,7 @@ Partial Class mainPageEditControl
         If bolCanUpdate Then
             ' Only a result of 1 keeps the user on this form; every other result returns to the
             ' list.
-            Select Case objEntity.SaveItem(intPageID, txtPageTitle.Text, txtPageContent.Value.ToString, txtPageMetaName.Text, txtPageMetaContent.Text, txtMetaTitle.Text, strReturn, Session("LoginID"))
+            Select Case objDB.SaveItem(intPageID, txtPageTitle.Text, txtPageContent.Value.ToString, txtPageMetaName.Text, txtPageMetaContent.Text, txtMetaTitle.Text, strReturn, Session("LoginID"))
                 Case 0
                     Response.Redirect("mainPagelist.aspx")
                 Case 1

@@ -42,65 +42,65 @@ Partial Class mainPageListControl
 #Region "Sub"
     Private Sub LoadData()
         Dim j As Int32
-        Dim ParagraphIndicator As String
+        Dim strPageLinks As String
         Dim StartPage As Integer
         Dim EndPage As Integer
         Dim CssClass As String
 
         Dim AllData As List(Of entMainPage) = GetAll()
 
-        Dim _PageOffeset As New PagedDataSource()
+        Dim pds As New PagedDataSource()
 
-        _PageOffeset.DataSource = AllData
-        _PageOffeset.AllowPaging = True
-        _PageOffeset.PageSize = m_DISPLAYEDROWS
-        _PageOffeset.CurrentPageIndex = CurrentPage
+        pds.DataSource = AllData
+        pds.AllowPaging = True
+        pds.PageSize = m_DISPLAYEDROWS
+        pds.CurrentPageIndex = CurrentPage
 
 
 
-        btnFirst.Enabled = IIf(_PageOffeset.IsFirstPage, False, True)
-        btnPrev.Enabled = Not _PageOffeset.IsFirstPage
-        btnNext.Enabled = Not _PageOffeset.IsLastPage
-        btnLast.Enabled = IIf(_PageOffeset.IsLastPage, False, True)
+        btnFirst.Enabled = IIf(pds.IsFirstPage, False, True)
+        btnPrev.Enabled = Not pds.IsFirstPage
+        btnNext.Enabled = Not pds.IsLastPage
+        btnLast.Enabled = IIf(pds.IsLastPage, False, True)
 
-        TotalPageCount = _PageOffeset.PageCount
+        TotalPageCount = pds.PageCount
 
         lblCurrentPage.Text = CurrentPage + 1 & " of " & TotalPageCount.ToString
 
-        StartPage = _PageOffeset.CurrentPageIndex - 1
+        StartPage = pds.CurrentPageIndex - 1
 
-        If (_PageOffeset.CurrentPageIndex - 1) < 1 Then startPage = 1
+        If (pds.CurrentPageIndex - 1) < 1 Then startPage = 1
 
         If StartPage > (TotalPageCount - m_PAGESIZE) Then StartPage = TotalPageCount - m_PAGESIZE + 1
 
         If StartPage < 1 Then StartPage = 1
 
-        EndPage = _PageOffeset.CurrentPageIndex + 3
+        EndPage = pds.CurrentPageIndex + 3
 
-        If (_PageOffeset.CurrentPageIndex + 3) >= _PageOffeset.PageCount Then
-            EndPage = _PageOffeset.PageCount
+        If (pds.CurrentPageIndex + 3) >= pds.PageCount Then
+            EndPage = pds.PageCount
         Else
-            If EndPage < m_PAGESIZE Then EndPage = Math.Min(m_PAGESIZE, _PageOffeset.PageCount)
+            If EndPage < m_PAGESIZE Then EndPage = Math.Min(m_PAGESIZE, pds.PageCount)
         End If
 
-        ParagraphIndicator = ""
+        strPageLinks = ""
         j = StartPage
 
         While j <= EndPage
 
             CssClass = ""
 
-            If (j - 1) = _PageOffeset.CurrentPageIndex Then CssClass = "selected"
+            If (j - 1) = pds.CurrentPageIndex Then CssClass = "selected"
 
-            ParagraphIndicator = ParagraphIndicator & _
+            strPageLinks = strPageLinks & _
                 "<a class=""alink " & CssClass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(j)) & """>" & _
                 j & "</a>"
             j += 1
         End While
 
-        divPageIndicator.InnerHtml = ParagraphIndicator
+        divPageIndicator.InnerHtml = strPageLinks
 
-        repRepeater.DataSource = _PageOffeset
+        repRepeater.DataSource = pds
         repRepeater.DataBind()
 
     End Sub
@@ -156,11 +156,11 @@ Partial Class mainPageListControl
 
         Dim Args As String = e.CommandArgument.ToString
         Dim values() As String = Args.Split(",")
-        Dim intColumn As String = values(0)
+        Dim strColumn As String = values(0)
         Dim bolOption As Boolean = IIf(values(1)="a",true,false)
         Dim strORDERBY As String = " ORDER BY "
 
-        Select Case intColumn
+        Select Case strColumn
             case(1)
                 strORDERBY &= " PageMainTitle "
         End Select

@@ -172,7 +172,7 @@ Public Class userPageListControl
         ' arg will TRUE for ASC or FALSE for DESC based on sort direction
         Dim strORDERBY As String
         Dim strCOLUMN As String
-        Dim strASC As Boolean
+        Dim blnASC As Boolean
 
         Dim params As String = e.CommandArgument.ToString()
 
@@ -182,21 +182,21 @@ Public Class userPageListControl
         Dim parameters As String() = params.Split(delimiter)
 
         strCOLUMN = parameters(0)
-        strASC = IIf(parameters(1) = "a", True, False)
+        blnASC = IIf(parameters(1) = "a", True, False)
 
-        strORDERBY = BuildOrderByClause(strCOLUMN, strASC)
+        strORDERBY = BuildOrderByClause(strCOLUMN, blnASC)
 
         Me.ORDERBYClause = strORDERBY
         ' save sort column and direction for next time loading of data occurs
         Me.ViewState("OrderColumn") = strCOLUMN
-        Me.ViewState("OrderAsc") = strASC
+        Me.ViewState("OrderAsc") = blnASC
         Me.CurrentPage = 0
 
         LoadData()
 
     End Sub
 
-    Private Function BuildOrderByClause(ByVal strCOLUMN As String, ByVal strASC As Boolean) As String
+    Private Function BuildOrderByClause(ByVal strCOLUMN As String, ByVal blnASC As Boolean) As String
         Dim strORDERBY As String = "ORDER BY "
 
         Select Case strCOLUMN
@@ -206,7 +206,7 @@ Public Class userPageListControl
                 strORDERBY = strORDERBY + "Active "
         End Select
 
-        If strASC = True Then
+        If blnASC = True Then
             strORDERBY = strORDERBY + "ASC"
         Else
             strORDERBY = strORDERBY + "DESC"
