@@ -9,7 +9,7 @@ Partial Public Class _Default
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' The "adminhome" record supplies title, body and meta values; every property read below
         ' fails if GetPageDetails returns Nothing.
         objMainPage = objDBMain.GetPageDetails("adminhome")

@@ -15,8 +15,8 @@ Public Class Edit21
         If Not IsPostBack Then
             If Not Request.QueryString("id") = "" Then
                 Dim objMainProduct As New DAL.dbMainProduct
-                Dim lisOfDraraniaSmallProduct As New List(Of Entities.entMainProduct)
-                Dim lisOfDraraniaMediumProduct As New List(Of Entities.entMainProduct)
+                Dim lisOfDraraniaSmallProduct As List(Of Entities.entMainProduct)
+                Dim lisOfDraraniaMediumProduct As List(Of Entities.entMainProduct)
                 ' Category 2 is the small product category and 3 the medium one, matching the
                 ' Select Case in GetDetails.
                 lisOfDraraniaSmallProduct = objMainProduct.GetRelatedNews(Convert.ToInt32(Request.QueryString("id")), 2)
@@ -47,7 +47,7 @@ Public Class Edit21
         txtID.Value = objNewsEnt.NewsID
         txtNewsArticle.Text = objNewsEnt.NewsHeadline
 
-        Dim lisOfNewsCat As New List(Of Entities.entmainCategory)
+        Dim lisOfNewsCat As List(Of Entities.entmainCategory)
         Dim objCatItem As New DAL.dbMainCategory
         lisOfNewsCat = objCatItem.GetRelatedNews(Convert.ToInt32(Request.QueryString("id")), 0)
 
@@ -65,8 +65,8 @@ Public Class Edit21
             End Select
         Next
         Dim objMainProduct As New DAL.dbMainProduct
-        Dim lisOfDraraniaSmallProduct As New List(Of Entities.entMainProduct)
-        Dim lisOfDraraniaMediumProduct As New List(Of Entities.entMainProduct)
+        Dim lisOfDraraniaSmallProduct As List(Of Entities.entMainProduct)
+        Dim lisOfDraraniaMediumProduct As List(Of Entities.entMainProduct)
         lisOfDraraniaSmallProduct = objMainProduct.GetAllByCategoryID(2)
         lisOfDraraniaMediumProduct = objMainProduct.GetAllByCategoryID(3)
 
@@ -161,8 +161,7 @@ Public Class Edit21
         For Each rptCategoryItem As RepeaterItem In mainRepeaterCollection
             Dim checkbox As CheckBox = DirectCast(rptCategoryItem.FindControl(productCheckboxName), CheckBox)
             If checkbox.Checked Then
-                Dim prodID As Integer = Nothing
-                prodID = CInt(DirectCast(rptCategoryItem.FindControl("hidProduct"), HiddenField).Value)
+                Dim prodID As Integer = CInt(DirectCast(rptCategoryItem.FindControl("hidProduct"), HiddenField).Value)
                 objproduct.InsertAllRelatedNews(newsID, categoryType, prodID)
             End If
         Next

@@ -5,7 +5,7 @@ Partial Class User2Edit
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim dbmain As New DAL.dbMainPage
-        Dim entmain As New entMainPage
+        Dim entmain As entMainPage
 
         ' Reuses the userAdminEdit row, so this page shows the same title and text as UserEdit.
         entmain = dbmain.GetPageDetails("userAdminEdit")

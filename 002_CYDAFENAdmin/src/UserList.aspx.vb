@@ -5,7 +5,7 @@ Partial Class UserList
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim dbmain As New DAL.dbMainPage
-        Dim entmain As New entMainPage
+        Dim entmain As entMainPage
 
         ' Content comes from the row keyed useradminList; the title has no company-name prefix.
         entmain = dbmain.GetPageDetails("useradminList")

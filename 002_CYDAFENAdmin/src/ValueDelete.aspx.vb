@@ -6,7 +6,7 @@ Partial Class ValueDelete
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim dbMain As New DAL.dbMainPage
-        Dim entMain As New entMainPage
+        Dim entMain As entMainPage
 
         ' Text and meta come from the row keyed ValueAdminDelete; the title is prefixed with the
         ' configured company name.

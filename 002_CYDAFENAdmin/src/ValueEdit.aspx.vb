@@ -5,7 +5,7 @@ Partial Class ValueEdit
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim dbmain As New DAL.dbMainPage
-        Dim entmain As New entMainPage
+        Dim entmain As entMainPage
 
         entmain = dbmain.GetPageDetails("ValueAdminEdit")
         Title = System.Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entmain.PageTitle

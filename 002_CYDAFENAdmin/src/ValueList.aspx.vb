@@ -23,7 +23,7 @@ Partial Public Class ValueList
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim clsMainPage As New dbMainPage
-        Dim entPage As New entMainPage
+        Dim entPage As entMainPage
 
         entPage = clsMainPage.GetPageDetails("ValueAdminList")
         Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entPage.PageTitle

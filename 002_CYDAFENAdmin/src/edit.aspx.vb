@@ -11,7 +11,7 @@ Partial Public Class MessageEdit
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim dbMsg As New dbMainPage
-        Dim entMsg As New entMainPage
+        Dim entMsg As entMainPage
 
         entMsg = dbMsg.GetPageDetails("MessageAdminEdit")
 

@@ -7,7 +7,7 @@ Public Class EnquiryEdit
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim objDB As DAL.dbMainPage = New DAL.dbMainPage
-        Dim objMain As New Entities.entMainPage
+        Dim objMain As Entities.entMainPage
         objMain = objDB.GetPageDetails("EnquiryAdminEdit")
 
         Page.Title = System.Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & objMain.PageTitle

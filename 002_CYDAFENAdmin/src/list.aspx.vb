@@ -33,7 +33,7 @@ Partial Public Class MessageList
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim dbMsg As New dbMainPage
-        Dim entMsg As New entMainPage
+        Dim entMsg As entMainPage
 
         entMsg = dbMsg.GetPageDetails("MessageAdminList")
 

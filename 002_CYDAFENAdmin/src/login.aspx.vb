@@ -23,7 +23,7 @@ Public Class Login
             Session("LoginCount") = 0
 
             Dim objDB As New CYDAFEN.DAL.dbMainPage
-            Dim objMain As New Entities.entMainPage
+            Dim objMain As Entities.entMainPage
             objMain = objDB.GetPageDetails("zoneLogin")
 
             Page.Title = System.Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & objMain.PageTitle

@@ -20,7 +20,7 @@ Public Class Logout
         End If
 
         Dim objDB As New CYDAFEN.DAL.dbMainPage
-        Dim objMain As New Entities.entMainPage
+        Dim objMain As Entities.entMainPage
         objMain = objDB.GetPageDetails("zoneLogout")
 
         Page.Title = System.Configuration.ConfigurationManager.AppSettings("BrowserTitleCompanyName") & objMain.PageTitle

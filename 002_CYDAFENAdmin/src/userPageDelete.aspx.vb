@@ -8,7 +8,7 @@ Partial Public Class userPageDelete
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' The fixed key "userpageDelete" picks the stored record that supplies this page's title,
         ' body and meta values.
         objMainPage = objDBMain.GetPageDetails("userpageDelete")

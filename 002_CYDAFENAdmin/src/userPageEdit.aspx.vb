@@ -8,7 +8,7 @@ Partial Public Class userPageEdit
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         objMainPage = objDBMain.GetPageDetails("userpageedit")
         Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & objMainPage.PageTitle
         ' Stored content is assigned as raw HTML without encoding, so markup saved for

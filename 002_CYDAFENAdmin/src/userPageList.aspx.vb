@@ -8,7 +8,7 @@ Partial Public Class userPageList
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         objMainPage = objDBMain.GetPageDetails("userPageList")
         ' No separator is inserted: a setting of "Admin - " and a stored title of "Page List" give
         ' "Admin - Page List".
