@@ -81,7 +81,7 @@ Partial Class EnquiryListControl
         lblCurrentPage.Text = CStr(CurrentPage + 1) + " of " + TotalPageCount.ToString
         ' The window starts two page numbers before the current page. With 12 pages: index 6 gives
         ' links 5 to 9, index 10 gives 8 to 12, and index 0 gives 1 to 5.
-        Dim intStartPage As Integer = CType(objPage.CurrentPageIndex - 1, Integer)
+        Dim intStartPage As Integer = objPage.CurrentPageIndex - 1
         If objPage.CurrentPageIndex - 1 < 1 Then
             intStartPage = 1
         End If
@@ -93,7 +93,7 @@ Partial Class EnquiryListControl
         End If
 
         ' Fewer than five pages shows them all. With 3 pages, the links are 1 to 3.
-        intEndPage = CType(objPage.CurrentPageIndex + 3, Integer)
+        intEndPage = objPage.CurrentPageIndex + 3
         If objPage.CurrentPageIndex + 3 >= objPage.PageCount Then
             intEndPage = objPage.PageCount
         Else
@@ -134,10 +134,10 @@ Partial Class EnquiryListControl
             strWHERE &= " AND EnquiryName LIKE '%" & strName.Replace("'", "''") & "%'"
         End If
         If Not String.IsNullOrEmpty(strDateFrom) Then
-            strWHERE &= " AND CreatedDate >= '" & CStr(clsMisc.ConvertDateToDBFormat(strDateFrom)).Replace("'", "''") & " 00:00:00'"
+            strWHERE &= " AND CreatedDate >= '" & clsMisc.ConvertDateToDBFormat(strDateFrom).Replace("'", "''") & " 00:00:00'"
         End If
         If Not String.IsNullOrEmpty(strDateTo) Then
-            strWHERE &= " AND CreatedDate <= '" & CStr(clsMisc.ConvertDateToDBFormat(strDateTo)).Replace("'", "''") & " 23:59:59'"
+            strWHERE &= " AND CreatedDate <= '" & clsMisc.ConvertDateToDBFormat(strDateTo).Replace("'", "''") & " 23:59:59'"
         End If
         Return strWHERE
     End Function
@@ -203,7 +203,7 @@ Partial Class EnquiryListControl
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As CommandEventArgs)
         Dim strActionNoStatus As String = e.CommandArgument.ToString()
         Dim arr() As String = strActionNoStatus.Split(New Char() {","c})
-        Dim strActionNo As String = CType(arr(0), String)
+        Dim strActionNo As String = arr(0)
         Dim blnASC As Boolean = IIf(arr(1) = "a", True, False)
 
         Dim strReturn As String = BuildORDERBYClause(strActionNo, blnASC)

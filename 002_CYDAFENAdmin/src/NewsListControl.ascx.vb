@@ -166,7 +166,7 @@ Partial Public Class NewsListControl
     Private Function BuildOrderByClause(ByVal btnData As String) As String
         If String.IsNullOrEmpty(btnData) Then Return ""
 
-        Dim arrOrderByData As String() = btnData.Split(CType(",", Char))
+        Dim arrOrderByData As String() = btnData.Split(","c)
         If arrOrderByData.Length < 2 Then Return ""
         Dim OrderByField As String = arrOrderByData(0)
         Dim OrderByAscending As Boolean = IIf(arrOrderByData(1) = "a", True, False)

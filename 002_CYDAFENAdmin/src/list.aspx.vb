@@ -239,7 +239,7 @@ Partial Public Class MessageList
 
 #Region "Change sorting"
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
-        Dim strArgs As String = CType(e.CommandArgument.ToString, String)
+        Dim strArgs As String = e.CommandArgument.ToString
         ' CommandArgument must have the form "column,direction", for example "1,a". Without a
         ' comma, args(1) does not exist.
         Dim args() As String = strArgs.Split(","c)
