@@ -1,5 +1,5 @@
 <%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/main.master" Inherits="CYDAFEN.Admin.BasePage" %>
-<%@ Register Src="~/Edit21.ascx" TagPrefix="uc" TagName="Edit21" %>
+<%@ Register Src="~/NewsEdit2Control.ascx" TagPrefix="uc" TagName="NewsEdit2Control" %>
 <asp:Content ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
-    <uc:Edit21 ID="ctlEdit" runat="server" />
+    <uc:NewsEdit2Control ID="ctlEdit" runat="server" />
 </asp:Content>

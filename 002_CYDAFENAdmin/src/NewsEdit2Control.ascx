@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="false" Inherits="CYDAFEN.Admin.Edit21" %>
+<%@ Control Language="C#" AutoEventWireup="false" Inherits="CYDAFEN.Admin.NewsEdit2Control" %>
 <p><asp:HyperLink ID="hypPage1" runat="server">Step 1</asp:HyperLink> | Step 2</p>
 <div id="divctlContent" runat="server">
     <asp:HiddenField ID="txtID" runat="server" />

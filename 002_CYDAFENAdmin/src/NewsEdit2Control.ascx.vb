@@ -1,6 +1,6 @@
 Imports System.Web.UI.WebControls
 
-Public Class Edit21
+Public Class NewsEdit2Control
     Inherits System.Web.UI.UserControl
 
     ''' <summary>

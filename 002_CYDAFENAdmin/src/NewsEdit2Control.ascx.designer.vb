@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Partial Public Class Edit21
+Partial Public Class NewsEdit2Control
 
     '''<summary>
     '''hypPage1 control.
