@@ -119,8 +119,7 @@ Partial Class EnquiryListControl
 
     Private Function GetAll() As List(Of CYDAFEN.Entities.entMainEnquiry)
         Dim clsdbMainEnquiry As New CYDAFEN.DAL.dbMainEnquiry
-        Dim arlReturn As List(Of CYDAFEN.Entities.entMainEnquiry) = clsdbMainEnquiry.GetAll(WHEREClause, ORDERBYClause)
-        Return arlReturn
+        Return clsdbMainEnquiry.GetAll(WHEREClause, ORDERBYClause)
     End Function
 
     ''' <summary>

@@ -103,9 +103,7 @@ Partial Public Class NewsListControl
     Private Function GetAll() As System.Collections.Generic.List(Of entMainNews)
         Dim theData As dbMainNews
         theData = New dbMainNews()
-        Dim lstData As List(Of entMainNews) = theData.GetAll(WHEREClause, ORDERBYClause, 0)
-
-        Return lstData
+        Return theData.GetAll(WHEREClause, ORDERBYClause, 0)
     End Function
 
     Private Function BuildWhereClause(ByVal criteria As String()) As String

@@ -145,9 +145,7 @@ Partial Public Class UserListControl
     '-------------------------------------------------------------------
     Private Function GetAll() As List(Of entMainLoginDetails)
         Dim db As New dbMainUser
-        Dim iCol As List(Of entMainLoginDetails)
-        iCol = db.GetAll(WHEREClause, ORDERBYClause)
-        Return iCol
+        Return db.GetAll(WHEREClause, ORDERBYClause)
     End Function
 #End Region
 

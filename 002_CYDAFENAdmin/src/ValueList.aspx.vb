@@ -112,8 +112,7 @@ Partial Public Class ValueList
     Private Function GetAll() As List(Of entMainValue)
         Dim clsMainValue As New dbMainValue
 
-        Dim entListingValue As List(Of entMainValue) = clsMainValue.GetAll(Me.WHEREClause, ORDERBYClause)
-        Return entListingValue
+        Return clsMainValue.GetAll(Me.WHEREClause, ORDERBYClause)
     End Function
 
     Private Function BuildWhere(ByVal strTerm As String) As String

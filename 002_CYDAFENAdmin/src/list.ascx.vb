@@ -93,8 +93,7 @@ Partial Class NLListControl
 
     Private Function GetAll() As List(Of CYDAFEN.Entities.entMainNewsLetterRecipients)
         Dim dbNLR As New CYDAFEN.DAL.dbMainNLR
-        Dim arrlstNewsLetter As List(Of CYDAFEN.Entities.entMainNewsLetterRecipients) = dbNLR.GetAll(WHEREClause, ORDERBYClause)
-        Return arrlstNewsLetter
+        Return dbNLR.GetAll(WHEREClause, ORDERBYClause)
     End Function
 
     Sub btnSearch_Click() Handles btnSearch.Click

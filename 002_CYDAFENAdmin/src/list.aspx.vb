@@ -159,11 +159,8 @@ Partial Public Class MessageList
     Private Function GetAll() As List(Of entMainMessage)
 
         Dim dbMessage As New dbMainMessage
-        Dim lstMessage As List(Of entMainMessage)
 
-        lstMessage = dbMessage.GetAll(WHEREClause, ORDERBYClause)
-
-        Return lstMessage
+        Return dbMessage.GetAll(WHEREClause, ORDERBYClause)
 
     End Function
 

@@ -8,11 +8,7 @@ Public Class miscFunctions
     ''' clock.
     ''' </summary>
     Public Function GetFilenameTimestamp() As String
-        Dim strYearMonthdayContent As String
-
-        strYearMonthdayContent = Format$(Now, "yyyyMMdd_HHmmss") & "_"
-
-        Return strYearMonthdayContent
+        Return Format$(Now, "yyyyMMdd_HHmmss") & "_"
 
     End Function
 

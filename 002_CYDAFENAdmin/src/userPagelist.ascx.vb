@@ -122,8 +122,7 @@ Public Class userPageListControl
     Private Function GetAll() As List(Of entUserPage)
         Dim strWHERE As String = Me.strWHEREClause + " AND Active = 1"
         Dim db As New dbMainUserPage()
-        Dim lst As List(Of entUserPage) = db.GetAll(strWHERE, Me.ORDERBYClause)
-        Return lst
+        Return db.GetAll(strWHERE, Me.ORDERBYClause)
     End Function
 
 
