@@ -144,9 +144,9 @@ Partial Class EnquiryListControl
     ''' <summary>
     ''' Column codes 1 to 5 come from the sort buttons' command arguments.
     ''' </summary>
-    Private Function BuildORDERBYClause(ByVal strActionNo As String, ByVal blnASC As Boolean) As String
+    Private Function BuildORDERBYClause(ByVal strColumn As String, ByVal blnASC As Boolean) As String
         Dim strReturn As String = "ORDER BY "
-        Select Case strActionNo
+        Select Case strColumn
             Case 1
                 strReturn &= "EnquiryName "
             Case 2
@@ -200,14 +200,14 @@ Partial Class EnquiryListControl
     ''' descending; any direction other than "a" is descending.
     ''' </summary>
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As CommandEventArgs)
-        Dim strActionNoStatus As String = e.CommandArgument.ToString()
-        Dim arr() As String = strActionNoStatus.Split(New Char() {","c})
-        Dim strActionNo As String = arr(0)
+        Dim strArgs As String = e.CommandArgument.ToString()
+        Dim arr() As String = strArgs.Split(New Char() {","c})
+        Dim strColumn As String = arr(0)
         Dim blnASC As Boolean = IIf(arr(1) = "a", True, False)
 
-        Dim strReturn As String = BuildORDERBYClause(strActionNo, blnASC)
+        Dim strReturn As String = BuildORDERBYClause(strColumn, blnASC)
         ORDERBYClause = strReturn
-        ViewState("OrderByColumn") = strActionNo
+        ViewState("OrderByColumn") = strColumn
         ViewState("OrderByAsc") = blnASC
         CurrentPage = 0
 

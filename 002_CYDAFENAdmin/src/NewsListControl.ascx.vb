@@ -82,17 +82,17 @@ Partial Public Class NewsListControl
         End If
 
         'Creates a List of link pages to be displayed
-        Dim sbPageList As String = ""
+        Dim strPageLinks As String = ""
 
         For cnt = displayLowerPageCount To displayUpperPageCount
 
             Dim pageClass As String = ""
 
             If cnt - 1 = pds.CurrentPageIndex Then pageClass = "selected"
-            sbPageList &= "<a class=""alink " & pageClass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(cnt)) & """>" & cnt & "</a>"
+            strPageLinks &= "<a class=""alink " & pageClass & """ href=""" & Page.ClientScript.GetPostBackClientHyperlink(Me, CStr(cnt)) & """>" & cnt & "</a>"
         Next
 
-        divPageIndicator.InnerHtml = sbPageList
+        divPageIndicator.InnerHtml = strPageLinks
 
         'Assign the paged data source to the Repeater object
         repRepeater.DataSource = pds
@@ -149,22 +149,22 @@ Partial Public Class NewsListControl
 
 
     Public Sub btnOrderBy_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
-        Dim btnData As String
-        btnData = e.CommandArgument.ToString
+        Dim strArgs As String
+        strArgs = e.CommandArgument.ToString
 
-        Dim strORDERBY As String = BuildOrderByClause(btnData)
+        Dim strORDERBY As String = BuildOrderByClause(strArgs)
 
         ORDERBYClause = strORDERBY
 
-        ViewState.Add("ORDERBYClause", btnData)
+        ViewState.Add("ORDERBYClause", strArgs)
         CurrentPage = 0
         LoadData()
     End Sub
 
-    Private Function BuildOrderByClause(ByVal btnData As String) As String
-        If String.IsNullOrEmpty(btnData) Then Return ""
+    Private Function BuildOrderByClause(ByVal strArgs As String) As String
+        If String.IsNullOrEmpty(strArgs) Then Return ""
 
-        Dim arrOrderByData As String() = btnData.Split(","c)
+        Dim arrOrderByData As String() = strArgs.Split(","c)
         If arrOrderByData.Length < 2 Then Return ""
         Dim OrderByField As String = arrOrderByData(0)
         Dim OrderByAscending As Boolean = IIf(arrOrderByData(1) = "a", True, False)
