@@ -51,7 +51,7 @@ Partial Public Class UserListControl
     Private Sub LoadData()
         Dim objICollection As List(Of entMainLoginDetails) = GetAll()
 
-        'Bind objarray to PageDataSource object pds
+        'Bind objICollection to PageDataSource object pds
         Dim pds As New PagedDataSource
         pds.DataSource = objICollection
         pds.AllowPaging = True
@@ -105,7 +105,7 @@ Partial Public Class UserListControl
 
 #Region "Populate User Type Drop Down"
     '-------------------------------------------------------------------
-    ' Populate Addvtype Drop Down
+    ' Populate User Type Drop Down
     '-------------------------------------------------------------------
     Private Sub PopulateddlUserType()
 
