@@ -182,21 +182,21 @@ Public Class miscFunctions
         'Retrieve the items to put into the xml file
         Dim db As New DAL.dbMainCaseStudy
         ' Takes only active, non-deleted case studies, oldest first.
-        Dim particulars As List(Of Entities.entMainCaseStudy) = db.GetAll(" AND ( Active = 1 AND Deleted = 0 ) ", " ORDER BY CaseStudyDate ASC ", 0)
+        Dim caseStudies As List(Of Entities.entMainCaseStudy) = db.GetAll(" AND ( Active = 1 AND Deleted = 0 ) ", " ORDER BY CaseStudyDate ASC ", 0)
         ' The article page reads its category from cst: each case study's first top-level category,
         ' or Small Business (2) when step 3 has not filed it under one yet. They are looked up
         ' before the file is opened, so that it is held open only while it is written.
         Dim categoryIDs As New Dictionary(Of String, Integer)
-        For Each item As Entities.entMainCaseStudy In particulars
+        For Each item As Entities.entMainCaseStudy In caseStudies
             Dim categories As List(Of Entities.entmainCategory) = New DAL.dbMainCategory().GetRelatedCaseStudies(CInt(item.CaseStudyID), 0)
             categoryIDs(item.CaseStudyID) = If(categories.Count > 0, categories(0).CategoryID, 2)
         Next
         ' The file at RSSFeedPathCase is created or overwritten on every call. A missing key
         ' throws at ToString.
-        Dim creater As New System.Xml.XmlTextWriter(System.Configuration.ConfigurationManager.AppSettings("RSSFeedPathCase").ToString(), System.Text.Encoding.UTF8)
+        Dim writer As New System.Xml.XmlTextWriter(System.Configuration.ConfigurationManager.AppSettings("RSSFeedPathCase").ToString(), System.Text.Encoding.UTF8)
 
 
-        With creater
+        With writer
             .Formatting = Xml.Formatting.Indented
 
             .WriteStartDocument()
@@ -208,16 +208,16 @@ Public Class miscFunctions
             .WriteElementString("description", "CYDAFEN case study feed")
             .WriteElementString("language", "EN")
 
-            Dim particular As Entities.entMainCaseStudy
-            For Each particular In particulars
+            Dim caseStudy As Entities.entMainCaseStudy
+            For Each caseStudy In caseStudies
                 .WriteStartElement("item")
-                .WriteElementString("title", particular.CaseStudyHeadline.ToString())
+                .WriteElementString("title", caseStudy.CaseStudyHeadline.ToString())
                 ' SiteURL is joined directly, so it must end with "/".
-                .WriteElementString("link", System.Configuration.ConfigurationManager.AppSettings("SiteURL").ToString() & "CaseStudyArticle.aspx?cst=" & categoryIDs(particular.CaseStudyID) & "&id=" & particular.CaseStudyID.ToString())
-                .WriteElementString("guid", particular.CaseStudyID.ToString())
+                .WriteElementString("link", System.Configuration.ConfigurationManager.AppSettings("SiteURL").ToString() & "CaseStudyArticle.aspx?cst=" & categoryIDs(caseStudy.CaseStudyID) & "&id=" & caseStudy.CaseStudyID.ToString())
+                .WriteElementString("guid", caseStudy.CaseStudyID.ToString())
                 ' The stored date (the created date if none) is formatted as is and "GMT" is appended.
-                .WriteElementString("pubDate", Format$(CDate(If(particular.CaseStudyDate, particular.CreatedDate)), "ddd, dd MMM yyyy HH:mm:ss") & " GMT")
-                .WriteElementString("description", particular.CaseStudySummary.ToString())
+                .WriteElementString("pubDate", Format$(CDate(If(caseStudy.CaseStudyDate, caseStudy.CreatedDate)), "ddd, dd MMM yyyy HH:mm:ss") & " GMT")
+                .WriteElementString("description", caseStudy.CaseStudySummary.ToString())
                 .WriteEndElement()
 
             Next
