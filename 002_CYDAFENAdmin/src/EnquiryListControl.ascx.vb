@@ -62,10 +62,10 @@ Partial Class EnquiryListControl
     Private Sub LoadData()
         Dim intEndPage As Integer
 
-        Dim arlAllMember As List(Of CYDAFEN.Entities.entMainEnquiry) = GetAll()
+        Dim lstEnquiries As List(Of CYDAFEN.Entities.entMainEnquiry) = GetAll()
 
         Dim objPage As PagedDataSource = New PagedDataSource
-        objPage.DataSource = arlAllMember
+        objPage.DataSource = lstEnquiries
         objPage.AllowPaging = True
         objPage.PageSize = m_DISPLAYEDROWS
         objPage.CurrentPageIndex = CurrentPage
@@ -81,7 +81,7 @@ Partial Class EnquiryListControl
         lblCurrentPage.Text = CStr(CurrentPage + 1) + " of " + TotalPageCount.ToString
         ' The window starts two page numbers before the current page. With 12 pages: index 6 gives
         ' links 5 to 9, index 10 gives 8 to 12, and index 0 gives 1 to 5.
-        Dim intStartPage As Integer = CType(objPage.CurrentPageIndex - 1, Integer)
+        Dim intStartPage As Integer = objPage.CurrentPageIndex - 1
         If objPage.CurrentPageIndex - 1 < 1 Then
             intStartPage = 1
         End If
@@ -93,12 +93,12 @@ Partial Class EnquiryListControl
         End If
 
         ' Fewer than five pages shows them all. With 3 pages, the links are 1 to 3.
-        intEndPage = CType(objPage.CurrentPageIndex + 3, Integer)
+        intEndPage = objPage.CurrentPageIndex + 3
         If objPage.CurrentPageIndex + 3 >= objPage.PageCount Then
             intEndPage = objPage.PageCount
         Else
-            If intEndPage < 5 Then
-                intEndPage = Math.Min(5, objPage.PageCount)
+            If intEndPage < m_PAGESIZE Then
+                intEndPage = Math.Min(m_PAGESIZE, objPage.PageCount)
             End If
         End If
         Dim strHTML As String = ""
@@ -119,8 +119,7 @@ Partial Class EnquiryListControl
 
     Private Function GetAll() As List(Of CYDAFEN.Entities.entMainEnquiry)
         Dim clsdbMainEnquiry As New CYDAFEN.DAL.dbMainEnquiry
-        Dim arlReturn As List(Of CYDAFEN.Entities.entMainEnquiry) = clsdbMainEnquiry.GetAll(WHEREClause, ORDERBYClause)
-        Return arlReturn
+        Return clsdbMainEnquiry.GetAll(WHEREClause, ORDERBYClause)
     End Function
 
     ''' <summary>
@@ -134,10 +133,10 @@ Partial Class EnquiryListControl
             strWHERE &= " AND EnquiryName LIKE '%" & strName.Replace("'", "''") & "%'"
         End If
         If Not String.IsNullOrEmpty(strDateFrom) Then
-            strWHERE &= " AND CreatedDate >= '" & CStr(clsMisc.ConvertDateToDBFormat(strDateFrom)).Replace("'", "''") & " 00:00:00'"
+            strWHERE &= " AND CreatedDate >= '" & clsMisc.ConvertDateToDBFormat(strDateFrom).Replace("'", "''") & " 00:00:00'"
         End If
         If Not String.IsNullOrEmpty(strDateTo) Then
-            strWHERE &= " AND CreatedDate <= '" & CStr(clsMisc.ConvertDateToDBFormat(strDateTo)).Replace("'", "''") & " 23:59:59'"
+            strWHERE &= " AND CreatedDate <= '" & clsMisc.ConvertDateToDBFormat(strDateTo).Replace("'", "''") & " 23:59:59'"
         End If
         Return strWHERE
     End Function
@@ -145,9 +144,9 @@ Partial Class EnquiryListControl
     ''' <summary>
     ''' Column codes 1 to 5 come from the sort buttons' command arguments.
     ''' </summary>
-    Private Function BuildORDERBYClause(ByVal strActionNo As String, ByVal blnASC As Boolean) As String
+    Private Function BuildORDERBYClause(ByVal strColumn As String, ByVal blnASC As Boolean) As String
         Dim strReturn As String = "ORDER BY "
-        Select Case strActionNo
+        Select Case strColumn
             Case 1
                 strReturn &= "EnquiryName "
             Case 2
@@ -201,14 +200,14 @@ Partial Class EnquiryListControl
     ''' descending; any direction other than "a" is descending.
     ''' </summary>
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As CommandEventArgs)
-        Dim strActionNoStatus As String = e.CommandArgument.ToString()
-        Dim arr() As String = strActionNoStatus.Split(New Char() {","c})
-        Dim strActionNo As String = CType(arr(0), String)
+        Dim strArgs As String = e.CommandArgument.ToString()
+        Dim arr() As String = strArgs.Split(New Char() {","c})
+        Dim strColumn As String = arr(0)
         Dim blnASC As Boolean = IIf(arr(1) = "a", True, False)
 
-        Dim strReturn As String = BuildORDERBYClause(strActionNo, blnASC)
+        Dim strReturn As String = BuildORDERBYClause(strColumn, blnASC)
         ORDERBYClause = strReturn
-        ViewState("OrderByColumn") = strActionNo
+        ViewState("OrderByColumn") = strColumn
         ViewState("OrderByAsc") = blnASC
         CurrentPage = 0
 

@@ -23,7 +23,7 @@ Partial Public Class ValueList
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim clsMainPage As New dbMainPage
-        Dim entPage As New entMainPage
+        Dim entPage As entMainPage
 
         entPage = clsMainPage.GetPageDetails("ValueAdminList")
         Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entPage.PageTitle
@@ -112,8 +112,7 @@ Partial Public Class ValueList
     Private Function GetAll() As List(Of entMainValue)
         Dim clsMainValue As New dbMainValue
 
-        Dim entListingValue As List(Of entMainValue) = clsMainValue.GetAll(Me.WHEREClause, ORDERBYClause)
-        Return entListingValue
+        Return clsMainValue.GetAll(Me.WHEREClause, ORDERBYClause)
     End Function
 
     Private Function BuildWhere(ByVal strTerm As String) As String

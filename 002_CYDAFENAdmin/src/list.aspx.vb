@@ -33,7 +33,7 @@ Partial Public Class MessageList
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim dbMsg As New dbMainPage
-        Dim entMsg As New entMainPage
+        Dim entMsg As entMainPage
 
         entMsg = dbMsg.GetPageDetails("MessageAdminList")
 
@@ -79,15 +79,15 @@ Partial Public Class MessageList
         Dim intPageEnd As Integer
         Dim intCurrentPage As Integer
 
-        Dim strdpg As String
+        Dim strPageLinks As String
         Dim strCurrent As String
 
-        Dim lstProduct As List(Of entMainMessage) = GetAll()
+        Dim lstMessage As List(Of entMainMessage) = GetAll()
 
         Dim objPagedDS As PagedDataSource
 
         objPagedDS = New PagedDataSource()
-        objPagedDS.DataSource = lstProduct
+        objPagedDS.DataSource = lstMessage
         objPagedDS.AllowPaging = True
         objPagedDS.PageSize = m_DISPLAYEDROWS
         objPagedDS.CurrentPageIndex = Me.CurrentPage
@@ -129,7 +129,7 @@ Partial Public Class MessageList
         End If
 
 
-        strdpg = ""
+        strPageLinks = ""
 
         For intCurrentPage = intPageStart To intPageEnd
 
@@ -140,11 +140,11 @@ Partial Public Class MessageList
             End If
 
             ' These links post back, so search terms and sort saved in ViewState carry over.
-            strdpg += "<a class=""alink " & strCurrent & """ href=""" & ClientScript.GetPostBackClientHyperlink(Me, CStr(intCurrentPage)) & """>" & intCurrentPage & "</a>"
+            strPageLinks += "<a class=""alink " & strCurrent & """ href=""" & ClientScript.GetPostBackClientHyperlink(Me, CStr(intCurrentPage)) & """>" & intCurrentPage & "</a>"
         Next
 
         'assign the page index string to the label
-        Me.divPageIndicator.InnerHtml = strdpg
+        Me.divPageIndicator.InnerHtml = strPageLinks
 
         'assign the paged data source to the repeater
         repRepeater.DataSource = objPagedDS
@@ -159,11 +159,8 @@ Partial Public Class MessageList
     Private Function GetAll() As List(Of entMainMessage)
 
         Dim dbMessage As New dbMainMessage
-        Dim lstMessage As List(Of entMainMessage)
 
-        lstMessage = dbMessage.GetAll(WHEREClause, ORDERBYClause)
-
-        Return lstMessage
+        Return dbMessage.GetAll(WHEREClause, ORDERBYClause)
 
     End Function
 
@@ -239,7 +236,7 @@ Partial Public Class MessageList
 
 #Region "Change sorting"
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
-        Dim strArgs As String = CType(e.CommandArgument.ToString, String)
+        Dim strArgs As String = e.CommandArgument.ToString
         ' CommandArgument must have the form "column,direction", for example "1,a". Without a
         ' comma, args(1) does not exist.
         Dim args() As String = strArgs.Split(","c)

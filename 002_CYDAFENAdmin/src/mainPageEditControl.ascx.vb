@@ -28,12 +28,12 @@ Partial Class mainPageEditControl
     ''' txtMainImage is only filled when the page has an image. On save it supplies the file name to
     ''' keep when nothing new is uploaded.
     ''' </summary>
-    Private Sub GetDetails(ByVal intLoginID As Integer)
+    Private Sub GetDetails(ByVal intPageID As Integer)
 
         Dim objdbMainPage As New dbMainPage()
         Dim objentMainPage As entMainPage
 
-        objentMainPage = objdbMainPage.GetItem(intLoginID)
+        objentMainPage = objdbMainPage.GetItem(intPageID)
 
         txtID.Value = objentMainPage.PageID
         txtPageTitle.Text = objentMainPage.PageTitle
@@ -56,7 +56,7 @@ Partial Class mainPageEditControl
         Dim objMisc As New miscFunctions
         Dim intPageID As Integer
         Dim Globals As New TheGlobals
-        Dim objEntity As New dbMainPage
+        Dim objDB As New dbMainPage
         Dim strReturn As String
         Dim bolCanUpdate As Boolean
 
@@ -75,7 +75,7 @@ Partial Class mainPageEditControl
             bolCanUpdate = True
         Else
             'cal the upload function
-            strReturn = objMisc.UploadFile(filMainImage, 1)
+            strReturn = objMisc.UploadFile(filMainImage, TheGlobals.UploadFileTypes.Image)
 
             ' An empty return is taken to mean no file was sent, so the existing image is kept.
             If strReturn = "" Then
@@ -97,7 +97,7 @@ Partial Class mainPageEditControl
         If bolCanUpdate Then
             ' Only a result of 1 keeps the user on this form; every other result returns to the
             ' list.
-            Select Case objEntity.SaveItem(intPageID, txtPageTitle.Text, txtPageContent.Value.ToString, txtPageMetaName.Text, txtPageMetaContent.Text, txtMetaTitle.Text, strReturn, Session("LoginID"))
+            Select Case objDB.SaveItem(intPageID, txtPageTitle.Text, txtPageContent.Value.ToString, txtPageMetaName.Text, txtPageMetaContent.Text, txtMetaTitle.Text, strReturn, Session("LoginID"))
                 Case 0
                     Response.Redirect("mainPagelist.aspx")
                 Case 1

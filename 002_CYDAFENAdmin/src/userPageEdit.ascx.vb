@@ -25,12 +25,12 @@ Partial Public Class userPageEditControl
         End If
     End Sub
 
-    Private Sub GetDetails(ByVal intLoginID As Integer)
+    Private Sub GetDetails(ByVal intPageID As Integer)
         Dim _dba As New dbMainUserPage
         Dim _lentity As entUserPage
         Dim _filename As String
         
-        _lentity = _dba.GetItem(intLoginID)
+        _lentity = _dba.GetItem(intPageID)
 
         With _lentity
             txtID.Value = .PageID
@@ -88,7 +88,7 @@ Partial Public Class userPageEditControl
             ' The return value does double duty: when the upload adds no file, the name already
             ' held in txtMainImage is kept, and any other non-error return is passed to SaveItem
             ' as the new image file name.
-            _errorMSG = _misc.UploadFile(filMainImage, 1)
+            _errorMSG = _misc.UploadFile(filMainImage, TheGlobals.UploadFileTypes.Image)
             If _errorMSG = "" Then
                 _errorMSG = txtMainImage.Value
                 _blnPass = True
