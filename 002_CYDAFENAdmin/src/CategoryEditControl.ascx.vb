@@ -119,7 +119,7 @@ Partial Class CategoryEditControl
             strFileThumb = ""
             b = True
         Else
-            strFileThumb = objmisc.UploadFile(filThumbnail, 1)
+            strFileThumb = objmisc.UploadFile(filThumbnail, TheGlobals.UploadFileTypes.Image)
             ' An empty result means no new file, so the existing image name is kept.
             If strFileThumb = "" Then
                 strFileThumb = txtThumbnail.Value

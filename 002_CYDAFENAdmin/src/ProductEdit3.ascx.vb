@@ -132,7 +132,7 @@ Public Class ProductEdit3Control
 
             boolContinueWithUpload = True   'Because the checkbox has been marked
         Else
-            strthumbImageFullPath = objCls.UploadFile(filThumbnail, 1)
+            strthumbImageFullPath = objCls.UploadFile(filThumbnail, TheGlobals.UploadFileTypes.Image)
 
             ' An empty result means no file was posted, so the existing image name is kept.
             If strthumbImageFullPath = "" Then
