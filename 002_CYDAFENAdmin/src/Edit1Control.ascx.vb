@@ -52,7 +52,7 @@ Public Class TestimonialEdit1Control
         Dim TheGlobals As New TheGlobals
         Dim dbAccess1 As New dbMainTestimonial
         If txtID.Value = "" Then
-            cases = CInt(0)
+            cases = 0
         Else
             cases = CInt(txtID.Value)
         End If

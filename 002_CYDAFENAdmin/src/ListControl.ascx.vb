@@ -66,7 +66,7 @@ Partial Class CategoryListControl
 
         'RESULTS
         Dim pds As New PagedDataSource()
-        pds.DataSource = CType(lstCategories, IEnumerable)
+        pds.DataSource = lstCategories
 
         'SET PAGING      
         pds.AllowPaging = True
@@ -78,7 +78,7 @@ Partial Class CategoryListControl
         btnPrev.Enabled = Not pds.IsFirstPage
         btnNext.Enabled = Not pds.IsLastPage
         btnLast.Enabled = CBool(IIf(pds.IsLastPage, False, True))
-        Me.TotalPageCount = CType(pds.PageCount, Integer)
+        Me.TotalPageCount = pds.PageCount
         Me.lblCurrentPage.Text = CStr(CurrentPage + 1) & " of " & Me.TotalPageCount.ToString
 
         'PAGE INDICATOR
@@ -88,9 +88,9 @@ Partial Class CategoryListControl
         If (intStart > Me.TotalPageCount - 5) Then intStart = Me.TotalPageCount - 5 + 1
         If intStart < 1 Then intStart = 1
 
-        intEnd = CInt(pds.CurrentPageIndex + 3)
+        intEnd = pds.CurrentPageIndex + 3
 
-        If (pds.CurrentPageIndex + 3) >= pds.PageCount Then : intEnd = CInt(pds.PageCount)
+        If (pds.CurrentPageIndex + 3) >= pds.PageCount Then : intEnd = pds.PageCount
         ElseIf intEnd < 5 Then : intEnd = Math.Min(5, pds.PageCount)
         End If
 
@@ -193,7 +193,7 @@ Partial Class CategoryListControl
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
 
         Dim sArgs As String = e.CommandArgument.ToString()
-        Dim arrArg() As String = sArgs.Split(CType(",", Char))
+        Dim arrArg() As String = sArgs.Split(","c)
         Dim itmp As String = arrArg(0)
         Dim bTMP As Boolean = IIf(arrArg(1) = "a", True, False)
 

@@ -69,7 +69,7 @@ Public Class ProductEdit1Control
 
         divErrorPanel.InnerHtml = ""
 
-        intProductID = dbmain.SaveItemPage1(intID, txtProductName.Text, Convert.ToDecimal("0.00"), "", 0, IIf(chkActive.Checked, 1, 0), Session("LoginID"), txtProductDesc1.Text, txtProductDesc2.Value)
+        intProductID = dbmain.SaveItemPage1(intID, txtProductName.Text, 0.00D, "", 0, IIf(chkActive.Checked, 1, 0), Session("LoginID"), txtProductDesc1.Text, txtProductDesc2.Value)
 
         rv2 = intProductID
 

@@ -114,7 +114,7 @@ Partial Public Class SelectorBoxCategory
             ' each click, selected or not. Parent 0 gets bold italic, all others a 10px indent.
             arrTmp = Split(item.Value, ",")
 
-            ia = CInt(Convert.ToInt32(arrTmp(1)))
+            ia = Convert.ToInt32(arrTmp(1))
             If ia = 0 Then
                 item.Attributes.CssStyle.Add("font-style", "italic")
                 item.Attributes.CssStyle.Add("font-weight", "bold")
@@ -140,7 +140,7 @@ Partial Public Class SelectorBoxCategory
 
             arrTmp = Split(item.Value, ",")
             ' Throws on a value without a comma, as in btnAdd_Click.
-            ia = CInt(Convert.ToInt32(arrTmp(1)))
+            ia = Convert.ToInt32(arrTmp(1))
 
 
             If item.Selected Then
@@ -174,7 +174,7 @@ Partial Public Class SelectorBoxCategory
             Dim arrTmp As Array
 
             arrTmp = Split(item.Value, ",")
-            ib = CInt(Convert.ToInt32(arrTmp(1)))
+            ib = Convert.ToInt32(arrTmp(1))
             If ib = 0 Then
                 item.Attributes.CssStyle.Add("font-style", "italic")
                 item.Attributes.CssStyle.Add("font-weight", "bold")

@@ -117,10 +117,10 @@ Public Partial Class TestimonialListControl
         Dim strSearchWHEREClause As String = ""
 
         If txtSearchDateFrom.Text <> "" Then
-            strSearchWHEREClause += " AND CaseStudyDate >= '" & CStr(clsMisc.ConvertDateToDBFormat(txtSearchDateFrom.Text)).Replace("'", "''") & " 00:00:00'"
+            strSearchWHEREClause += " AND CaseStudyDate >= '" & clsMisc.ConvertDateToDBFormat(txtSearchDateFrom.Text).Replace("'", "''") & " 00:00:00'"
         End If
         If txtSearchDateTo.Text <> "" Then
-            strSearchWHEREClause += " AND CaseStudyDate <= '" & CStr(clsMisc.ConvertDateToDBFormat(txtSearchDateTo.Text)).Replace("'", "''") & " 23:59:59'"
+            strSearchWHEREClause += " AND CaseStudyDate <= '" & clsMisc.ConvertDateToDBFormat(txtSearchDateTo.Text).Replace("'", "''") & " 23:59:59'"
         End If
         If radActive.SelectedValue = "1" Then
             strSearchWHEREClause += " AND Active = 1"
