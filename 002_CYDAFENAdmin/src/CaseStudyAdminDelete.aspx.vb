@@ -12,7 +12,7 @@ Public Class CaseStudyDelete
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim db As New CYDAFEN.DAL.dbMainPage
-        Dim entMainPage As New CYDAFEN.Entities.entMainPage
+        Dim entMainPage As CYDAFEN.Entities.entMainPage
         entMainPage = db.GetPageDetails("CaseStudyAdminDelete")
         ' No separator is added between the two parts. A missing company-name setting concatenates
         ' as an empty string.

@@ -9,7 +9,7 @@ Public Class CaseStudyEdit1
 #Region "change meta data"
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim db As New CYDAFEN.DAL.dbMainPage
-        Dim entMainPage As New CYDAFEN.Entities.entMainPage
+        Dim entMainPage As CYDAFEN.Entities.entMainPage
         ' This page key is shared by edit steps one to three, so all three show the same title,
         ' text and meta tags.
         entMainPage = db.GetPageDetails("CaseStudyAdminEdit")

@@ -9,7 +9,7 @@ Public Class CaseStudyEdit2
 #Region "change meta data"
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim db As New CYDAFEN.DAL.dbMainPage
-        Dim entMainPage As New CYDAFEN.Entities.entMainPage
+        Dim entMainPage As CYDAFEN.Entities.entMainPage
         ' Same page key as the other edit steps, so editing this record changes all three edit
         ' pages.
         entMainPage = db.GetPageDetails("CaseStudyAdminEdit")

@@ -9,7 +9,7 @@ Public Class CaseStudyEdit3
 #Region "change meta data"
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim db As New CYDAFEN.DAL.dbMainPage
-        Dim entMainPage As New CYDAFEN.Entities.entMainPage
+        Dim entMainPage As CYDAFEN.Entities.entMainPage
         ' Shared with the other edit steps. A step-specific title needs its own page record and
         ' key.
         entMainPage = db.GetPageDetails("CaseStudyAdminEdit")

@@ -12,7 +12,7 @@ Public Class CaseStudyList
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim db As New CYDAFEN.DAL.dbMainPage
-        Dim entMainPage As New CYDAFEN.Entities.entMainPage
+        Dim entMainPage As CYDAFEN.Entities.entMainPage
         entMainPage = db.GetPageDetails("CaseStudyadminlist")
         Me.Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & entMainPage.PageTitle()
         ' The stored text goes in as markup, not encoded, so HTML in the page record renders as

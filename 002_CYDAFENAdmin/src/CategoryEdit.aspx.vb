@@ -4,7 +4,7 @@ Partial Class CategoryEdit
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim db As New DAL.dbMainPage
-        Dim page As New Entities.entMainPage()
+        Dim page As Entities.entMainPage
 
         ' BasePage adds the meta tag at LoadComplete, which runs after this handler, so MetaName
         ' and MetaContent must be set here.

@@ -21,8 +21,8 @@ Partial Public Class CaseStudyEdit3Control
             If Request.QueryString("id") <> "" Then
 
                 Dim dbProduct As New dbMainCategory
-                Dim lstOfTopPoints2 = New List(Of entmainCategory)
-                Dim lstOfTopPoints3 = New List(Of entmainCategory)
+                Dim lstOfTopPoints2 As List(Of entmainCategory)
+                Dim lstOfTopPoints3 As List(Of entmainCategory)
 
 
                 lstOfTopPoints2 = dbProduct.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 2)
@@ -52,7 +52,7 @@ Partial Public Class CaseStudyEdit3Control
         txtID.Value = prdItem.CaseStudyID
         txtCaseStudyHeadline.Text = prdItem.CaseStudyHeadline
         Dim dbProduct As New dbMainCategory
-        Dim lstOfTopPoints = New List(Of entmainCategory)
+        Dim lstOfTopPoints As List(Of entmainCategory)
         ' A parent value of 0 returns the top-level links. Category IDs 1, 2 and 3 map to the
         ' three top-level checkboxes, and any other ID is ignored here.
         lstOfTopPoints = dbProduct.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 0)
@@ -68,7 +68,7 @@ Partial Public Class CaseStudyEdit3Control
         Next
 
         Dim dbCategory As New dbMainCategory
-        Dim lstOfCategories = New List(Of entmainCategory)
+        Dim lstOfCategories As List(Of entmainCategory)
         ' Lists sub-categories under parent 2, leaving out categories 4 and 5, sorted by name. The
         ' strings are appended to the data-layer query.
         lstOfCategories = dbCategory.GetAll(" AND ParentCategoryID = 2 AND ( CategoryID <> 4 AND CategoryID <> 5)", " ORDER BY CategoryName ASC")
@@ -77,7 +77,7 @@ Partial Public Class CaseStudyEdit3Control
 
         Dim intTest As Integer
 
-        Dim lstOfCategoriesMedium = New List(Of entmainCategory)
+        Dim lstOfCategoriesMedium As List(Of entmainCategory)
         lstOfCategoriesMedium = dbCategory.GetAll(" AND ParentCategoryID = 3 AND ( CategoryID <> 4 AND CategoryID <> 5)", " ORDER BY CategoryName ASC")
         rptCategoryMedium.DataSource = lstOfCategoriesMedium
         rptCategoryMedium.DataBind()
@@ -99,7 +99,7 @@ Partial Public Class CaseStudyEdit3Control
                 parts = Split(hidItem.Value, ",")
                 intMainCatId = Convert.ToInt32(parts(0))
                 Dim dbCategoryItemSmall As New dbMainProduct
-                Dim lstOfCategoriesItem = New List(Of entMainProduct)
+                Dim lstOfCategoriesItem As List(Of entMainProduct)
                 Dim lstOfIDs = New List(Of Integer)
 
                 ' Product IDs already linked to this case study under this sub-category, used
@@ -115,7 +115,7 @@ Partial Public Class CaseStudyEdit3Control
                 Dim rptProducts As Repeater = DirectCast(e.Item.FindControl("rptCategorySmallProducts"), Repeater)
 
                 Dim dbProducts As New dbMainProduct
-                Dim lstOfCats As New List(Of entMainProduct)
+                Dim lstOfCats As List(Of entMainProduct)
                 lstOfCats = dbProducts.GetAllByCategoryID(intMainCatId)
                 rptProducts.DataSource = lstOfCats
                 ' The product checkboxes exist only after this nested bind, so the ticking loop
@@ -148,7 +148,7 @@ Partial Public Class CaseStudyEdit3Control
                 parts = Split(hidItem.Value, ",")
                 intMainCatId = Convert.ToInt32(parts(0))
                 Dim dbCategoryItemSmall As New dbMainProduct
-                Dim lstOfCategoriesItem = New List(Of entMainProduct)
+                Dim lstOfCategoriesItem As List(Of entMainProduct)
                 Dim lstOfIDs = New List(Of Integer)
 
                 lstOfCategoriesItem = dbCategoryItemSmall.GetRelatedCaseStudy(Convert.ToInt32(txtID.Value), intMainCatId)
@@ -162,7 +162,7 @@ Partial Public Class CaseStudyEdit3Control
                 Dim rptProducts As Repeater = DirectCast(e.Item.FindControl("rptCategoryMediumProducts"), Repeater)
 
                 Dim dbProducts As New dbMainProduct
-                Dim lstOfCats As New List(Of entMainProduct)
+                Dim lstOfCats As List(Of entMainProduct)
                 lstOfCats = dbProducts.GetAllByCategoryID(intMainCatId)
                 rptProducts.DataSource = lstOfCats
                 rptProducts.DataBind()

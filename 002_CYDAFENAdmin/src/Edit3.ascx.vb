@@ -25,8 +25,8 @@ Partial Public Class TestimonialEdit3Control
                 '' get the details of the selected item from the DB
                 ''***LOAD PRODUCTS IF WE ARE EDITING
                 sItem = New dbMainProduct
-                Dim lstSmall As New List(Of entMainProduct)
-                Dim lstMedium As New List(Of entMainProduct)
+                Dim lstSmall As List(Of entMainProduct)
+                Dim lstMedium As List(Of entMainProduct)
 
                 ' Category 2 is the Small group and 3 the Medium group, matching the checkbox
                 ' mapping in GetDetails.
@@ -65,7 +65,7 @@ Partial Public Class TestimonialEdit3Control
         txtID.Value = item_CaseStudy.CaseStudyID
         txtCaseStudyHeadline.Text = item_CaseStudy.CaseStudyHeadline
         Dim DB_catCategory As New dbMainCategory
-        Dim lstLinkCategory As New List(Of entmainCategory)
+        Dim lstLinkCategory As List(Of entmainCategory)
         ''GET CATEGORIES AND CHOOSE for checkboxes----
         lstLinkCategory = DB_catCategory.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 0)
 
@@ -84,8 +84,8 @@ Partial Public Class TestimonialEdit3Control
             End Select
         Next
         Dim prdSmall As New dbMainProduct
-        Dim lstSmallP As New List(Of entMainProduct)
-        Dim lstMediumP As New List(Of entMainProduct)
+        Dim lstSmallP As List(Of entMainProduct)
+        Dim lstMediumP As List(Of entMainProduct)
 
         lstSmallP = prdSmall.GetAllByCategoryID(2)
         lstMediumP = prdSmall.GetAllByCategoryID(3)

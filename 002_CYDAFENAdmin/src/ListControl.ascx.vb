@@ -119,7 +119,6 @@ Partial Class CategoryListControl
     Private Function GetAll() As List(Of entmainCategory)
 
         Dim oCat As New dbMainCategory
-        Dim returnCategory As List(Of entmainCategory)
         Dim intParentID As Integer
         Dim strTMP As String
 
@@ -151,8 +150,7 @@ Partial Class CategoryListControl
         repHypEdit.NavigateUrl = "~/CategoryAdmin/Edit.aspx?id=0&cid=" & Request.QueryString("cid")
 
         'RETURN
-        returnCategory = oCat.GetAll(WHEREClause, ORDERBYClause)
-        Return returnCategory
+        Return oCat.GetAll(WHEREClause, ORDERBYClause)
 
     End Function
 

@@ -9,7 +9,7 @@ Partial Public Class ProductDelete
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         objMainPage = objDBMain.GetPageDetails("ProductAdminDelete")
         Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & objMainPage.PageTitle
         ' Stored markup from "ProductAdminDelete" is written into divContent as raw HTML,

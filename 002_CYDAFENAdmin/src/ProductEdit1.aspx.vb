@@ -8,7 +8,7 @@ Partial Public Class ProductEdit1
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' ProductEdit1, ProductEdit2 and ProductEdit3 all load "ProductAdminEdit", so the three
         ' steps share one title, body and meta set.
         objMainPage = objDBMain.GetPageDetails("ProductAdminEdit")

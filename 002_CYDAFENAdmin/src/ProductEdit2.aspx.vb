@@ -8,7 +8,7 @@ Partial Public Class ProductEdit2
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' Same key as ProductEdit1 and ProductEdit3; editing the "ProductAdminEdit" record changes
         ' all three pages at once.
         objMainPage = objDBMain.GetPageDetails("ProductAdminEdit")

@@ -49,9 +49,7 @@ Public Class ProductEdit3Control
 
                 'prepare selector box "Categories"
                 Dim arrItems As ListItemCollection
-                arrItems = New ListItemCollection
                 Dim arrAlreadySelected As ListItemCollection
-                arrAlreadySelected = New ListItemCollection
                 Dim dbCH As dbMainSelectorBox
                 dbCH = New dbMainSelectorBox()
 

@@ -8,7 +8,7 @@ Partial Public Class ProductEdit3
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         objMainPage = objDBMain.GetPageDetails("ProductAdminEdit")
         ' The title is joined with no separator; a setting of "Admin: " plus a stored title of
         ' "Edit Product" gives "Admin: Edit Product".

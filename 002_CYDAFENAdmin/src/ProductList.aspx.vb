@@ -8,7 +8,7 @@ Partial Public Class ProductList
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' The key "ProductAdminlist" must match a stored record; the property reads below throw if
         ' GetPageDetails returns Nothing.
         objMainPage = objDBMain.GetPageDetails("ProductAdminlist")

@@ -123,10 +123,7 @@ Partial Public Class ProductListControl
 #Region "PROCESSING"
     Private Function GetAll() As List(Of entMainProduct)
         Dim clsDB As New dbMainProduct
-        Dim records As List(Of entMainProduct) = _
-                clsDB.GetAll(WHEREClause, ORDERBYClause, 0)
-
-        Return records
+        Return clsDB.GetAll(WHEREClause, ORDERBYClause, 0)
     End Function
 #End Region
 
@@ -235,8 +232,7 @@ Partial Public Class ProductListControl
 
         Dim objMisc As New miscFunctions
 
-        strString = objMisc.CleanURL(strString)
-        Return strString
+        Return objMisc.CleanURL(strString)
 
     End Function
 

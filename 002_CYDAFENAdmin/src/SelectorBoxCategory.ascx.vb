@@ -78,7 +78,7 @@ Partial Public Class SelectorBoxCategory
                     If strTmpValue > 0 Then
                         If Not tmpInt = strTmpValue Then
                             Dim objDataMain As New dbMainCategory
-                            Dim objEntMain As New entmainCategory
+                            Dim objEntMain As entmainCategory
                             ' The main category is added before the sub category, so it sits above
                             ' it on the right.
                             objEntMain = objDataMain.GetItem(CInt(strTmpValue))

@@ -8,7 +8,7 @@ Partial Public Class TestimonialDelete
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         objMainPage = objDBMain.GetPageDetails("TestimonialAdminDelete")
         Title = ConfigurationManager.AppSettings("BrowserTitleCompanyName") & objMainPage.PageTitle
         ' divContent receives the stored markup as raw HTML, so tags in the

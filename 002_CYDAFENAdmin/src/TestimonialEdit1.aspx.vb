@@ -8,7 +8,7 @@ Partial Public Class TestimonialEdit1
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' TestimonialEdit1, 2 and 3 all read "TestimonialAdminEdit", so every step shows the same
         ' title, body and meta tags.
         objMainPage = objDBMain.GetPageDetails("TestimonialAdminEdit")

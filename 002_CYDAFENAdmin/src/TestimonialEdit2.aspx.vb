@@ -8,7 +8,7 @@ Partial Public Class TestimonialEdit2
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         objMainPage = objDBMain.GetPageDetails("TestimonialAdminEdit")
         ' An absent BrowserTitleCompanyName setting is Nothing, which & turns into empty text, so
         ' the title is just the stored one.

@@ -8,7 +8,7 @@ Partial Public Class TestimonialEdit3
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objDBMain As New dbMainPage
-        Dim objMainPage As New entMainPage
+        Dim objMainPage As entMainPage
         ' This key is shared with TestimonialEdit1 and TestimonialEdit2; changes to the
         ' "TestimonialAdminEdit" record appear on all three pages.
         objMainPage = objDBMain.GetPageDetails("TestimonialAdminEdit")

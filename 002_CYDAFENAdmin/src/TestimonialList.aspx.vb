@@ -6,7 +6,7 @@ Public Class TestimonialList
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim dbmain As New DAL.dbMainPage
-        Dim entmain As New entMainPage
+        Dim entmain As entMainPage
 
         ' Text and meta tags come from the row keyed TestimonialAdminlist.
         entmain = dbmain.GetPageDetails("TestimonialAdminlist")

@@ -106,9 +106,7 @@ Public Partial Class TestimonialListControl
 #Region "Get All"
     Private Function GetAll() As List(Of Entities.entMainTestimonial)
         Dim dbData As New DAL.dbMainTestimonial
-        Dim lst As List(Of Entities.entMainTestimonial) = dbData.GetAll(WHEREClause, ORDERBYClause, 0)
-
-        Return lst
+        Return dbData.GetAll(WHEREClause, ORDERBYClause, 0)
     End Function
 #End Region
 
