@@ -34,14 +34,6 @@ Partial Class CaseStudyEdit1Control
 
             End If
 
-            If Not Request.QueryString("id") = "" Then
-
-                Dim lstSpecialCategories As New System.Web.UI.WebControls.ListItemCollection
-                Dim lstselectedCategories As New System.Web.UI.WebControls.ListItemCollection
-                Dim objData As New DAL.dbMainSelectorBox
-
-            End If
-
 
         End If
     End Sub
@@ -70,7 +62,6 @@ Partial Class CaseStudyEdit1Control
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         'delete will show page that will allow user to delete item or cancel deletion.
-        Dim objItem As New DAL.dbMainCaseStudy
         ' Nothing is deleted here. The confirmation page receives the ID and the headline.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
 
@@ -79,10 +70,8 @@ Partial Class CaseStudyEdit1Control
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
 
-        Dim c As New miscFunctions
         Dim itemID As Integer
         Dim rtn As Integer
-        Dim g As New TheGlobals
         Dim d As New DAL.dbMainCaseStudy
 
         Dim sum As String = txtCaseStudySummary.Value.ToString

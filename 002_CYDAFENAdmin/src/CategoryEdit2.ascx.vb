@@ -41,13 +41,11 @@ Public Class CategoryEdit2Control
   End Sub
 
   Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
-    Dim dbs = New DAL.dbMainCategory
 
     Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&cid=" & txtParentCategory.Value & "&r=e")
   End Sub
 
   Protected Sub btnBack_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBack.Click
-    Dim dbs = New DAL.dbMainCategory
 
     ' Goes back to the list under this category's parent.
     Response.Redirect("List.aspx?cid=" & txtParentCategory.Value)

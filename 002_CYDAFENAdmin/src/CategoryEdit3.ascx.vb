@@ -75,7 +75,6 @@ Partial Public Class CaseStudyEdit3Control
         rptCategorySmall.DataSource = lstOfCategories
         rptCategorySmall.DataBind()
 
-        Dim intTest As Integer
 
         Dim lstOfCategoriesMedium As List(Of entmainCategory)
         lstOfCategoriesMedium = dbCategory.GetAll(" AND ParentCategoryID = 3 AND ( CategoryID <> 4 AND CategoryID <> 5)", " ORDER BY CategoryName ASC")
@@ -181,7 +180,6 @@ Partial Public Class CaseStudyEdit3Control
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbCaseStudy As New dbMainCaseStudy
         ' The headline is URL-encoded so spaces or ampersands do not break the query string.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
 
@@ -191,12 +189,6 @@ Partial Public Class CaseStudyEdit3Control
     ''' then the user is sent to the list.
     ''' </summary>
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click
-        Dim misc As New miscFunctions
-        Dim globs As New TheGlobals
-        Dim dbRelatedProduct As New dbMainProduct
-        Dim intDraraniaID As Integer = 0
-        Dim intMediumBusinessID As Integer = 0
-        Dim intSmallBusinessID As Integer = 0
 
         'Insert Category             
         Dim dbProduct As New dbMainCategory
@@ -206,13 +198,11 @@ Partial Public Class CaseStudyEdit3Control
         dbProduct.DeleteAllRelatedCaseStudies(intCaseStudyID)
         dbProductRelated.DeleteAllRelatedCaseStudies(intCaseStudyID)
         If chkCategoryDrarania.Checked Then
-            intDraraniaID = 1
             ' Top-level categories are stored with parent 0. Sub-categories are stored with their
             ' parent ID.
             dbProduct.InsertAllRelatedCaseStudies(intCaseStudyID, 1, 0)
         End If
         If chkCategoryMedium.Checked Then
-            intMediumBusinessID = 1
             dbProduct.InsertAllRelatedCaseStudies(intCaseStudyID, 3, 0)
         End If
 
@@ -225,7 +215,6 @@ Partial Public Class CaseStudyEdit3Control
 
 
         If chkCategorySmall.Checked Then
-            intSmallBusinessID = 1
             dbProduct.InsertAllRelatedCaseStudies(intCaseStudyID, 2, 0)
         End If
 

@@ -91,12 +91,10 @@ Partial Class CategoryEditControl
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbo As New DAL.dbMainCategory
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&cid=" & txtParentCategory.Value & "&r=e")
     End Sub
 
     Protected Sub btnBack_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBack.Click
-        Dim dbo As New DAL.dbMainCategory
         Response.Redirect("List.aspx?cid=" & txtParentCategory.Value)
     End Sub
 
@@ -105,7 +103,6 @@ Partial Class CategoryEditControl
 
         Dim objmisc As New miscFunctions
         Dim intItemID As Integer
-        Dim acGlobals As New TheGlobals
         Dim dbo As New DAL.dbMainCategory
 
         'change blank id to 0

@@ -18,13 +18,6 @@ Public Class TestimonialEdit1Control
                 btnDelete.Visible = True
                 GetDetails(Request.QueryString("id"))
             End If
-
-            If Request.QueryString("id") <> "" Then
-                Dim itmListNew As New ListItemCollection
-                Dim itmListAll As New ListItemCollection
-                Dim dbProcessor As New dbMainSelectorBox
-
-            End If
         End If
     End Sub
     Private Sub GetDetails(ByVal intCaseStudyID As Integer)
@@ -41,15 +34,12 @@ Public Class TestimonialEdit1Control
         End If
     End Sub
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbAccess1 As New dbMainTestimonial
         ' r=e tells the delete page to return here on back.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
     End Sub
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
-        Dim misc As New miscFunctions
         Dim cases As Integer
         Dim items As Integer
-        Dim TheGlobals As New TheGlobals
         Dim dbAccess1 As New dbMainTestimonial
         If txtID.Value = "" Then
             cases = 0

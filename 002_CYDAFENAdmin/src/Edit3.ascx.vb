@@ -145,7 +145,6 @@ Partial Public Class TestimonialEdit3Control
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         ' Instance the object
-        Dim DB_CaseStudy As New dbMainTestimonial
 
         ' Only the headline is URL-encoded, since it is free text; the id is expected to be
         ' numeric.
@@ -158,30 +157,18 @@ Partial Public Class TestimonialEdit3Control
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click
 
         ''get values from boxes
-        Dim myfunctions As New miscFunctions
-        Dim isDrarania As Integer
-        Dim isSmall As Integer
-        Dim isMedium As Integer
 
         Dim dbCat As dbMainCategory
-        Dim TheGlobals As New TheGlobals
-        Dim dbProductObject As New dbMainProduct
 
 
         Dim dbMediumProduct As dbMainProduct
         Dim table_id As Integer
-        Dim iMediumCatType As Integer
-
-        isDrarania = 0
-        isMedium = 0
-        isSmall = 0
 
         dbCat = New dbMainCategory
         dbMediumProduct = New dbMainProduct
 
         ' An empty or non-numeric hidden ID throws here, before any links are deleted.
         table_id = CInt(Me.txtID.Value)
-        iMediumCatType = 0
 
         ''Delete out current entries and then update
         dbCat.DeleteAllRelatedTestimonials(table_id)
@@ -195,18 +182,13 @@ Partial Public Class TestimonialEdit3Control
 
         If chkCategoryDrarania.Checked = True Then
             ''Right now drarania is not considered a product...so we will just insert a value for the header
-            isDrarania = 1
             ' The 0 in the product slot makes this a category-only row.
             dbCat.InsertAllRelatedTestimonials(table_id, 1, 0)
-            iMediumCatType = 1
         End If
 
         If chkCategoryMedium.Checked = True Then
             ''call the procedure to insert header record
-            isMedium = 1
 
-
-            iMediumCatType = 3
             dbCat.InsertAllRelatedTestimonials(table_id, 3, 0)
 
         End If
@@ -220,10 +202,6 @@ Partial Public Class TestimonialEdit3Control
         If chkCategorySmall.Checked = True Then
             ''call the procedure to insert header record
 
-            isSmall = 1
-
-
-            iMediumCatType = 2
             dbCat.InsertAllRelatedTestimonials(table_id, 2, 0)
 
         End If
@@ -245,7 +223,6 @@ Partial Public Class TestimonialEdit3Control
     Private Sub InsertNewCategoriesAndProduct(ByVal mainRepeaterCollection As RepeaterItemCollection, ByVal categoryType As Integer, ByVal productCheckboxName As String, ByVal testimonialID As Integer)
         Dim dbMainProductObject As New dbMainProduct
 
-        Dim dbCategoryObject As New dbMainCategory
         For Each myItem As RepeaterItem In mainRepeaterCollection
             ''Find the check box and see if it is checked...if so we will add it
             Dim myCheckBoxMedium As CheckBox = myItem.FindControl(productCheckboxName)

@@ -6,12 +6,9 @@ Partial Class CategoryListControl
     Inherits System.Web.UI.UserControl
     Implements System.Web.UI.IPostBackEventHandler
 
-    Private clsMisc As New miscFunctions
-
     Private strWHEREClause As String = ""
     Private strORDERBYClause As String = ""
     Private intTotalPageCount As Integer
-    Private intParentCategoryID As Integer
     Private Const m_DISPLAYEDROWS As Integer = 20
     Private Const m_PAGESIZE As Integer = 5
 

@@ -48,14 +48,11 @@ Public Class ProductEdit1Control
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbmain As New dbMainProduct
         Response.Redirect("Delete.aspx?id=" & Server.UrlEncode(txtID.Value) & "&idtext=" & Server.UrlEncode(txtProductName.Text) & "&r=e")
     End Sub
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
-        Dim miscfunc As New miscFunctions
         Dim intID As Integer
-        Dim globals As New TheGlobals
         Dim dbmain As New dbMainProduct
         Dim rv2 As Integer
         Dim rv3 As Integer

@@ -43,7 +43,6 @@ Public Class ProductEdit2Control
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
-        Dim objDBMainProduct As New dbMainProduct
 
         ' The name is URL-encoded so spaces or ampersands cannot break the query string.
         Response.Redirect("Delete.aspx?id=" + txtID.Value + "&idtext=" + Server.UrlEncode(txtProductName.Text) + "&r=e")
@@ -53,8 +52,6 @@ Public Class ProductEdit2Control
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
 
         Dim intResult As Integer
-        Dim utilmsc As New miscFunctions
-        Dim globals As New TheGlobals
         Dim objDBMainProduct As New dbMainProduct
 
         divErrorPanel.InnerHtml = ""

@@ -98,7 +98,6 @@ Public Class ProductEdit3Control
 
     End Sub
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
-        Dim db As New dbMainProduct
 
         ' The name is URL-encoded so spaces or "&" in it cannot break the query string.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtProductName.Text) & "&r=e")
@@ -111,7 +110,6 @@ Public Class ProductEdit3Control
     ''' </summary>
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveNext.Click, btnExit.Click
         Dim objCls As New miscFunctions
-        Dim g As New TheGlobals
 
         Dim db As New dbMainProduct
         Dim intSaveResult As Integer

@@ -24,8 +24,6 @@ Partial Public Class ProductListControl
     Implements System.Web.UI.IPostBackEventHandler
 
 #Region " VARIABLES "
-    Dim clsMisc As New miscFunctions
-
     Dim strWHEREClause As String = ""
     Dim strORDERBYClause As String = ""
     Dim intTotalPageCount As Integer

@@ -34,7 +34,6 @@ Public Class CaseStudyEdit2Control
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim db As New DAL.dbMainCaseStudy
 
         ' The headline is URL-encoded so spaces or & cannot break the query string.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
@@ -42,9 +41,7 @@ Public Class CaseStudyEdit2Control
     End Sub
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click, btnSaveNext.Click
-        Dim objMisc As New miscFunctions
         Dim lngStatus As Integer
-        Dim g As New TheGlobals
         Dim db As New DAL.dbMainCaseStudy
 
         divErrorPanel.InnerHtml = ""

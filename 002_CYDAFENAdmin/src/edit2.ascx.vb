@@ -34,18 +34,15 @@ Partial Public Class TestimonialEdit2Control
 
     End Sub
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbMaster As New dbMainTestimonial
 
         ' The headline is URL-encoded so spaces or ampersands in it cannot break the query string.
         Response.Redirect("Delete.aspx?id=" + txtID.Value + "&idtext=" + Server.UrlEncode(txtCaseStudyHeadline.Text) + "&r=e")
     End Sub
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
 
-        Dim misc As New miscFunctions
 
         Dim returnCode As Integer
 
-        Dim globals As New TheGlobals
         Dim dbExp As New dbMainTestimonial
 
         divErrorPanel.InnerHtml = ""
