@@ -82,13 +82,13 @@ Partial Class CategoryListControl
         intStart = pds.CurrentPageIndex - 1
         If (pds.CurrentPageIndex - 1) < 1 Then intStart = 1
 
-        If (intStart > Me.TotalPageCount - 5) Then intStart = Me.TotalPageCount - 5 + 1
+        If (intStart > Me.TotalPageCount - m_PAGESIZE) Then intStart = Me.TotalPageCount - m_PAGESIZE + 1
         If intStart < 1 Then intStart = 1
 
         intEnd = pds.CurrentPageIndex + 3
 
         If (pds.CurrentPageIndex + 3) >= pds.PageCount Then : intEnd = pds.PageCount
-        ElseIf intEnd < 5 Then : intEnd = Math.Min(5, pds.PageCount)
+        ElseIf intEnd < m_PAGESIZE Then : intEnd = Math.Min(m_PAGESIZE, pds.PageCount)
         End If
 
         Dim sTMP As String = ""

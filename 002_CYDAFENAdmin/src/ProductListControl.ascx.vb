@@ -85,15 +85,15 @@ Partial Public Class ProductListControl
             ' Get first page for indicator
             startAt = pds.CurrentPageIndex - 1
             If pds.CurrentPageIndex - 1 < 1 Then startAt = 1
-            If startAt > TotalPageCount - 5 Then startAt = (TotalPageCount - 5) + 1
+            If startAt > TotalPageCount - m_PAGESIZE Then startAt = (TotalPageCount - m_PAGESIZE) + 1
             If startAt < 1 Then startAt = 1
 
             ' Get last page for indicator
             endAt = pds.CurrentPageIndex + 3
             If pds.CurrentPageIndex + 3 >= pds.PageCount Then
                 endAt = pds.PageCount
-            ElseIf endAt < 5 Then
-                endAt = Math.Min(5, pds.PageCount)
+            ElseIf endAt < m_PAGESIZE Then
+                endAt = Math.Min(m_PAGESIZE, pds.PageCount)
             End If
 
             ' write selected number linkbuttons
