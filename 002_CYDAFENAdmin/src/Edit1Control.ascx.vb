@@ -21,8 +21,8 @@ Public Class TestimonialEdit1Control
         End If
     End Sub
     Private Sub GetDetails(ByVal intCaseStudyID As Integer)
-        Dim dbAccess1 As New dbMainTestimonial
-        Dim entItem As entMainTestimonial = dbAccess1.GetItem(intCaseStudyID)
+        Dim dbTestimonial As New dbMainTestimonial
+        Dim entItem As entMainTestimonial = dbTestimonial.GetItem(intCaseStudyID)
         txtID.Value = entItem.CaseStudyID
         txtCaseStudyHeadline.Text = entItem.CaseStudyHeadline
         txtDate.Text = entItem.CaseStudyDate
@@ -38,19 +38,19 @@ Public Class TestimonialEdit1Control
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtCaseStudyHeadline.Text) & "&r=e")
     End Sub
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
-        Dim cases As Integer
-        Dim items As Integer
-        Dim dbAccess1 As New dbMainTestimonial
+        Dim intTestimonialID As Integer
+        Dim intSavedID As Integer
+        Dim dbTestimonial As New dbMainTestimonial
         If txtID.Value = "" Then
-            cases = 0
+            intTestimonialID = 0
         Else
-            cases = CInt(txtID.Value)
+            intTestimonialID = CInt(txtID.Value)
         End If
 
         divErrorPanel.InnerHtml = ""
         ' A result of 0 is failure; any other value is used as the item id for the next page.
-        items = dbAccess1.SaveItemPage1(cases, txtCaseStudyHeadline.Text, "", txtDate.Text, IIf(chkActive.Checked, 1, 0), Session("LoginID"), 0)
-        Select Case items
+        intSavedID = dbTestimonial.SaveItemPage1(intTestimonialID, txtCaseStudyHeadline.Text, "", txtDate.Text, IIf(chkActive.Checked, 1, 0), Session("LoginID"), 0)
+        Select Case intSavedID
             Case 0
                 divErrorPanel.InnerHtml = "Error saving case study"
             Case Else
@@ -58,9 +58,9 @@ Public Class TestimonialEdit1Control
                 ' Rebuilt before redirecting, because Response.Redirect ends the response and
                 ' later steps would not run.
                 m.BuildCaseStudyXMLFile()
-                cases = items
+                intTestimonialID = intSavedID
 
-                Select Case cases
+                Select Case intTestimonialID
                     Case 0
                         divErrorPanel.InnerHtml = "Error saving case study categories"
                     Case Else
@@ -68,7 +68,7 @@ Public Class TestimonialEdit1Control
                         If sender.id = "btnBack" Or sender.id = "btnExit" Then
                             Response.Redirect("list.aspx")
                         Else
-                            Response.Redirect("edit2.aspx?id=" & cases)
+                            Response.Redirect("edit2.aspx?id=" & intTestimonialID)
                         End If
                 End Select
         End Select

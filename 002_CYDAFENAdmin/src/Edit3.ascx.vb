@@ -20,18 +20,18 @@ Partial Public Class TestimonialEdit3Control
             '' check for the querystring and bind data is yes.
             If Request.QueryString("id") <> "" Then
 
-                Dim sItem As dbMainProduct
+                Dim dbProduct As dbMainProduct
 
                 '' get the details of the selected item from the DB
                 ''***LOAD PRODUCTS IF WE ARE EDITING
-                sItem = New dbMainProduct
+                dbProduct = New dbMainProduct
                 Dim lstSmall As List(Of entMainProduct)
                 Dim lstMedium As List(Of entMainProduct)
 
                 ' Category 2 is the Small group and 3 the Medium group, matching the checkbox
                 ' mapping in GetDetails.
-                lstSmall = sItem.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 2)
-                lstMedium = sItem.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 3)
+                lstSmall = dbProduct.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 2)
+                lstMedium = dbProduct.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 3)
 
                 For Each prdInfo As entMainProduct In lstSmall
                     lstOfSelectedSmallProduct.Add(prdInfo.ProductID)
@@ -56,18 +56,18 @@ Partial Public Class TestimonialEdit3Control
 
 
         '' instance DB and Item objects
-        Dim DB_CaseStudy As New dbMainTestimonial
-        Dim item_CaseStudy As entMainTestimonial
+        Dim dbTestimonial As New dbMainTestimonial
+        Dim entTestimonial As entMainTestimonial
 
         '' display basic information
 
-        item_CaseStudy = DB_CaseStudy.GetItem(intCaseStudyID)
-        txtID.Value = item_CaseStudy.CaseStudyID
-        txtCaseStudyHeadline.Text = item_CaseStudy.CaseStudyHeadline
-        Dim DB_catCategory As New dbMainCategory
+        entTestimonial = dbTestimonial.GetItem(intCaseStudyID)
+        txtID.Value = entTestimonial.CaseStudyID
+        txtCaseStudyHeadline.Text = entTestimonial.CaseStudyHeadline
+        Dim dbCategory As New dbMainCategory
         Dim lstLinkCategory As List(Of entmainCategory)
         ''GET CATEGORIES AND CHOOSE for checkboxes----
-        lstLinkCategory = DB_catCategory.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 0)
+        lstLinkCategory = dbCategory.GetRelatedTestimonials(Convert.ToInt32(Request.QueryString("id")), 0)
 
         For Each catInfo As entmainCategory In lstLinkCategory
 
@@ -83,12 +83,12 @@ Partial Public Class TestimonialEdit3Control
 
             End Select
         Next
-        Dim prdSmall As New dbMainProduct
+        Dim dbProduct As New dbMainProduct
         Dim lstSmallP As List(Of entMainProduct)
         Dim lstMediumP As List(Of entMainProduct)
 
-        lstSmallP = prdSmall.GetAllByCategoryID(2)
-        lstMediumP = prdSmall.GetAllByCategoryID(3)
+        lstSmallP = dbProduct.GetAllByCategoryID(2)
+        lstMediumP = dbProduct.GetAllByCategoryID(3)
         ''do the mediums
         rptCategoryMediumProducts.DataSource = lstMediumP
         rptCategorySmallProducts.DataSource = lstSmallP
@@ -111,12 +111,12 @@ Partial Public Class TestimonialEdit3Control
                 Return
         End Select
 
-        Dim GoTo_Elements As Web.UI.WebControls.CheckBox = e.Item.FindControl("chkProductItemSmall")
+        Dim chkProduct As Web.UI.WebControls.CheckBox = e.Item.FindControl("chkProductItemSmall")
         Dim hidProductHidden As Web.UI.WebControls.HiddenField = e.Item.FindControl("hidProduct")
 
         ''check if the product is among the already selected ones. If so we will make sure that the selected box is checked
         If lstOfSelectedSmallProduct.Contains(CInt(hidProductHidden.Value)) Then
-            GoTo_Elements.Checked = True
+            chkProduct.Checked = True
         End If
     End Sub
 
@@ -133,12 +133,12 @@ Partial Public Class TestimonialEdit3Control
                 Return
         End Select
 
-        Dim GoTo_Elements As Web.UI.WebControls.CheckBox = e.Item.FindControl("chkProductItemMedium")
+        Dim chkProduct As Web.UI.WebControls.CheckBox = e.Item.FindControl("chkProductItemMedium")
         Dim hidProductHidden As Web.UI.WebControls.HiddenField = e.Item.FindControl("hidProduct")
 
         ''check if the product is among the already selected ones. If so we will make sure that the selected box is checked
         If lstOfSelectedMediumProduct.Contains(CInt(hidProductHidden.Value)) Then
-            GoTo_Elements.Checked = True
+            chkProduct.Checked = True
         End If
     End Sub
 
@@ -161,18 +161,18 @@ Partial Public Class TestimonialEdit3Control
         Dim dbCat As dbMainCategory
 
 
-        Dim dbMediumProduct As dbMainProduct
-        Dim table_id As Integer
+        Dim dbProduct As dbMainProduct
+        Dim intTestimonialID As Integer
 
         dbCat = New dbMainCategory
-        dbMediumProduct = New dbMainProduct
+        dbProduct = New dbMainProduct
 
         ' An empty or non-numeric hidden ID throws here, before any links are deleted.
-        table_id = CInt(Me.txtID.Value)
+        intTestimonialID = CInt(Me.txtID.Value)
 
         ''Delete out current entries and then update
-        dbCat.DeleteAllRelatedTestimonials(table_id)
-        dbMediumProduct.DeleteAllRelatedTestimonials(table_id)
+        dbCat.DeleteAllRelatedTestimonials(intTestimonialID)
+        dbProduct.DeleteAllRelatedTestimonials(intTestimonialID)
 
         ''*********************************************
         ''The next few sections are a bit tricky. Basically the objective is to try to loop through and see if the 
@@ -183,26 +183,26 @@ Partial Public Class TestimonialEdit3Control
         If chkCategoryDrarania.Checked = True Then
             ''Right now drarania is not considered a product...so we will just insert a value for the header
             ' The 0 in the product slot makes this a category-only row.
-            dbCat.InsertAllRelatedTestimonials(table_id, 1, 0)
+            dbCat.InsertAllRelatedTestimonials(intTestimonialID, 1, 0)
         End If
 
         If chkCategoryMedium.Checked = True Then
             ''call the procedure to insert header record
 
-            dbCat.InsertAllRelatedTestimonials(table_id, 3, 0)
+            dbCat.InsertAllRelatedTestimonials(intTestimonialID, 3, 0)
 
         End If
 
         ' On postback the repeater rebuilds its items from view state, and the checkbox states
         ' come from the posted form, so the ticks reflect the user's choice.
         Dim objRepeaterMedium As RepeaterItemCollection = Me.rptCategoryMediumProducts.Items
-        InsertNewCategoriesAndProduct(objRepeaterMedium, 3, "chkProductItemMedium", table_id)
+        InsertNewCategoriesAndProduct(objRepeaterMedium, 3, "chkProductItemMedium", intTestimonialID)
 
 
         If chkCategorySmall.Checked = True Then
             ''call the procedure to insert header record
 
-            dbCat.InsertAllRelatedTestimonials(table_id, 2, 0)
+            dbCat.InsertAllRelatedTestimonials(intTestimonialID, 2, 0)
 
         End If
 
@@ -210,7 +210,7 @@ Partial Public Class TestimonialEdit3Control
         Dim objRepeaterSmall As RepeaterItemCollection = Me.rptCategorySmallProducts.Items
 
 
-        InsertNewCategoriesAndProduct(objRepeaterSmall, 2, "chkProductItemSmall", table_id)
+        InsertNewCategoriesAndProduct(objRepeaterSmall, 2, "chkProductItemSmall", intTestimonialID)
 
 
         ''*********************************************
@@ -225,8 +225,8 @@ Partial Public Class TestimonialEdit3Control
 
         For Each myItem As RepeaterItem In mainRepeaterCollection
             ''Find the check box and see if it is checked...if so we will add it
-            Dim myCheckBoxMedium As CheckBox = myItem.FindControl(productCheckboxName)
-            If myCheckBoxMedium.Checked = True Then
+            Dim chkProduct As CheckBox = myItem.FindControl(productCheckboxName)
+            If chkProduct.Checked = True Then
                 Dim thisProductIDInteger As Integer = 0
                 ''get the product id
                 thisProductIDInteger = CInt(CType(myItem.FindControl("hidProduct"), HiddenField).Value)

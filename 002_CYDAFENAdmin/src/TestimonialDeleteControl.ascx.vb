@@ -15,8 +15,8 @@ Public Class TestimonialDeleteControl
         Deleteit(txtID.Value)
     End Sub
     Private Sub Deleteit(ByVal intID As Integer)
-        Dim dbAccess1 As New dbMainTestimonial
-        If dbAccess1.DeleteItem(intID, Session("LoginID")) = True Then
+        Dim dbTestimonial As New dbMainTestimonial
+        If dbTestimonial.DeleteItem(intID, Session("LoginID")) = True Then
             Response.Redirect("List.aspx")
         Else
             divErrorPanel.InnerHtml = "Error deleting Testimonial item"
