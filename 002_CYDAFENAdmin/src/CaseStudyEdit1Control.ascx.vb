@@ -72,7 +72,7 @@ Partial Class CaseStudyEdit1Control
 
         Dim itemID As Integer
         Dim rtn As Integer
-        Dim d As New DAL.dbMainCaseStudy
+        Dim dbCaseStudy As New DAL.dbMainCaseStudy
 
         Dim sum As String = txtCaseStudySummary.Value.ToString
         Dim categoryID As Integer
@@ -100,7 +100,7 @@ Partial Class CaseStudyEdit1Control
         divErrorPanel.InnerHtml = ""
         ' SaveItemPage1 returns the saved item's ID, which is used below for the next page's link.
         ' A return of 0 is treated as a failed save.
-        rtn = d.SaveItemPage1(itemID, txtCaseStudyHeadline.Text, sum, txtDate.Text, IIf(chkActive.Checked = True, 1, 0), CInt(Session("LoginID")), 0)
+        rtn = dbCaseStudy.SaveItemPage1(itemID, txtCaseStudyHeadline.Text, sum, txtDate.Text, IIf(chkActive.Checked = True, 1, 0), CInt(Session("LoginID")), 0)
 
         Select Case rtn
             Case 0

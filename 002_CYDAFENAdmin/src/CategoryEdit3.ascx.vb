@@ -20,18 +20,18 @@ Partial Public Class CaseStudyEdit3Control
         If Not IsPostBack Then
             If Request.QueryString("id") <> "" Then
 
-                Dim dbProduct As New dbMainCategory
-                Dim lstOfTopPoints2 As List(Of entmainCategory)
-                Dim lstOfTopPoints3 As List(Of entmainCategory)
+                Dim dbCategory As New dbMainCategory
+                Dim lstOfRelatedSmallCategories As List(Of entmainCategory)
+                Dim lstOfRelatedMediumCategories As List(Of entmainCategory)
 
 
-                lstOfTopPoints2 = dbProduct.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 2)
-                lstOfTopPoints3 = dbProduct.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 3)
-                For Each item As entmainCategory In lstOfTopPoints2
+                lstOfRelatedSmallCategories = dbCategory.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 2)
+                lstOfRelatedMediumCategories = dbCategory.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 3)
+                For Each item As entmainCategory In lstOfRelatedSmallCategories
                     lstOfSelectedSmallCategories.Add(item.CategoryID)
                 Next
 
-                For Each item As entmainCategory In lstOfTopPoints3
+                For Each item As entmainCategory In lstOfRelatedMediumCategories
                     lstOfSelectedMediumCategories.Add(item.CategoryID)
                 Next
                 ' Must run after both selection lists are filled, since binding here fires the
@@ -45,18 +45,18 @@ Partial Public Class CaseStudyEdit3Control
     End Sub
     Private Sub GetDetails(ByVal intCaseStudyID As Integer)
         Dim dbMainCaseStudy As New dbMainCaseStudy
-        Dim prdItem As entMainCaseStudy = dbMainCaseStudy.GetItem(intCaseStudyID)
+        Dim entCaseStudy As entMainCaseStudy = dbMainCaseStudy.GetItem(intCaseStudyID)
 
         ' Set before the repeaters are bound because the ItemDataBound handlers and the save
         ' handler read the case study ID from this hidden field.
-        txtID.Value = prdItem.CaseStudyID
-        txtCaseStudyHeadline.Text = prdItem.CaseStudyHeadline
-        Dim dbProduct As New dbMainCategory
-        Dim lstOfTopPoints As List(Of entmainCategory)
+        txtID.Value = entCaseStudy.CaseStudyID
+        txtCaseStudyHeadline.Text = entCaseStudy.CaseStudyHeadline
+        Dim dbCategory As New dbMainCategory
+        Dim lstOfRelatedCategories As List(Of entmainCategory)
         ' A parent value of 0 returns the top-level links. Category IDs 1, 2 and 3 map to the
         ' three top-level checkboxes, and any other ID is ignored here.
-        lstOfTopPoints = dbProduct.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 0)
-        For Each item As entmainCategory In lstOfTopPoints
+        lstOfRelatedCategories = dbCategory.GetRelatedCaseStudies(Convert.ToInt32(Request.QueryString("id")), 0)
+        For Each item As entmainCategory In lstOfRelatedCategories
             Select Case item.CategoryID
                 Case 1
                     chkCategoryDrarania.Checked = True
@@ -67,7 +67,6 @@ Partial Public Class CaseStudyEdit3Control
             End Select
         Next
 
-        Dim dbCategory As New dbMainCategory
         Dim lstOfCategories As List(Of entmainCategory)
         ' Lists sub-categories under parent 2, leaving out categories 4 and 5, sorted by name. The
         ' strings are appended to the data-layer query.
@@ -97,14 +96,14 @@ Partial Public Class CaseStudyEdit3Control
                 ' category ID is used here. The save step reads both parts.
                 parts = Split(hidItem.Value, ",")
                 intMainCatId = Convert.ToInt32(parts(0))
-                Dim dbCategoryItemSmall As New dbMainProduct
-                Dim lstOfCategoriesItem As List(Of entMainProduct)
+                Dim dbRelatedProduct As New dbMainProduct
+                Dim lstOfRelatedProducts As List(Of entMainProduct)
                 Dim lstOfIDs = New List(Of Integer)
 
                 ' Product IDs already linked to this case study under this sub-category, used
                 ' below to pre-tick product boxes.
-                lstOfCategoriesItem = dbCategoryItemSmall.GetRelatedCaseStudy(Convert.ToInt32(txtID.Value), intMainCatId)
-                For Each item As entMainProduct In lstOfCategoriesItem
+                lstOfRelatedProducts = dbRelatedProduct.GetRelatedCaseStudy(Convert.ToInt32(txtID.Value), intMainCatId)
+                For Each item As entMainProduct In lstOfRelatedProducts
                     lstOfIDs.Add(item.ProductID)
                 Next
                 If lstOfSelectedSmallCategories.Contains(intMainCatId) Then
@@ -114,9 +113,9 @@ Partial Public Class CaseStudyEdit3Control
                 Dim rptProducts As Repeater = DirectCast(e.Item.FindControl("rptCategorySmallProducts"), Repeater)
 
                 Dim dbProducts As New dbMainProduct
-                Dim lstOfCats As List(Of entMainProduct)
-                lstOfCats = dbProducts.GetAllByCategoryID(intMainCatId)
-                rptProducts.DataSource = lstOfCats
+                Dim lstOfProducts As List(Of entMainProduct)
+                lstOfProducts = dbProducts.GetAllByCategoryID(intMainCatId)
+                rptProducts.DataSource = lstOfProducts
                 ' The product checkboxes exist only after this nested bind, so the ticking loop
                 ' has to follow it.
                 rptProducts.DataBind()
@@ -146,12 +145,12 @@ Partial Public Class CaseStudyEdit3Control
                 Dim parts As Array
                 parts = Split(hidItem.Value, ",")
                 intMainCatId = Convert.ToInt32(parts(0))
-                Dim dbCategoryItemSmall As New dbMainProduct
-                Dim lstOfCategoriesItem As List(Of entMainProduct)
+                Dim dbRelatedProduct As New dbMainProduct
+                Dim lstOfRelatedProducts As List(Of entMainProduct)
                 Dim lstOfIDs = New List(Of Integer)
 
-                lstOfCategoriesItem = dbCategoryItemSmall.GetRelatedCaseStudy(Convert.ToInt32(txtID.Value), intMainCatId)
-                For Each item As entMainProduct In lstOfCategoriesItem
+                lstOfRelatedProducts = dbRelatedProduct.GetRelatedCaseStudy(Convert.ToInt32(txtID.Value), intMainCatId)
+                For Each item As entMainProduct In lstOfRelatedProducts
                     lstOfIDs.Add(item.ProductID)
                 Next
                 If lstOfSelectedMediumCategories.Contains(intMainCatId) Then
@@ -161,9 +160,9 @@ Partial Public Class CaseStudyEdit3Control
                 Dim rptProducts As Repeater = DirectCast(e.Item.FindControl("rptCategoryMediumProducts"), Repeater)
 
                 Dim dbProducts As New dbMainProduct
-                Dim lstOfCats As List(Of entMainProduct)
-                lstOfCats = dbProducts.GetAllByCategoryID(intMainCatId)
-                rptProducts.DataSource = lstOfCats
+                Dim lstOfProducts As List(Of entMainProduct)
+                lstOfProducts = dbProducts.GetAllByCategoryID(intMainCatId)
+                rptProducts.DataSource = lstOfProducts
                 rptProducts.DataBind()
 
                 Dim itmcoll As RepeaterItemCollection = rptProducts.Items
@@ -191,19 +190,19 @@ Partial Public Class CaseStudyEdit3Control
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click
 
         'Insert Category             
-        Dim dbProduct As New dbMainCategory
-        Dim dbProductRelated As New dbMainProduct
+        Dim dbCategory As New dbMainCategory
+        Dim dbProduct As New dbMainProduct
         Dim intCaseStudyID As Integer = CInt(txtID.Value)
         'Delete All records
+        dbCategory.DeleteAllRelatedCaseStudies(intCaseStudyID)
         dbProduct.DeleteAllRelatedCaseStudies(intCaseStudyID)
-        dbProductRelated.DeleteAllRelatedCaseStudies(intCaseStudyID)
         If chkCategoryDrarania.Checked Then
             ' Top-level categories are stored with parent 0. Sub-categories are stored with their
             ' parent ID.
-            dbProduct.InsertAllRelatedCaseStudies(intCaseStudyID, 1, 0)
+            dbCategory.InsertAllRelatedCaseStudies(intCaseStudyID, 1, 0)
         End If
         If chkCategoryMedium.Checked Then
-            dbProduct.InsertAllRelatedCaseStudies(intCaseStudyID, 3, 0)
+            dbCategory.InsertAllRelatedCaseStudies(intCaseStudyID, 3, 0)
         End If
 
         'Insert New categories add the products
@@ -215,7 +214,7 @@ Partial Public Class CaseStudyEdit3Control
 
 
         If chkCategorySmall.Checked Then
-            dbProduct.InsertAllRelatedCaseStudies(intCaseStudyID, 2, 0)
+            dbCategory.InsertAllRelatedCaseStudies(intCaseStudyID, 2, 0)
         End If
 
         mainRepeaterCollection = rptCategorySmall.Items

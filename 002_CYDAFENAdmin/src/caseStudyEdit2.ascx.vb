@@ -41,19 +41,19 @@ Public Class CaseStudyEdit2Control
     End Sub
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click, btnSaveNext.Click
-        Dim lngStatus As Integer
+        Dim intStatus As Integer
         Dim db As New DAL.dbMainCaseStudy
 
         divErrorPanel.InnerHtml = ""
         ' Only the body text is saved; the headline is not passed.
-        lngStatus = db.SaveItemPage2(CInt(txtID.Value), _
+        intStatus = db.SaveItemPage2(CInt(txtID.Value), _
                 txtCaseStudytext.Value.ToString(), _
                 "", _
                 "", _
                 Session("LoginID"))
 
         ' A status of 0 means the save failed, so the page stays and shows the error.
-        Select Case lngStatus
+        Select Case intStatus
             Case 0
                 divErrorPanel.InnerHtml = "Error saving case study"
             Case Else
