@@ -15,11 +15,11 @@ Partial Class BreadCrumb
         While boolShowMoreCrumbs = True
             ' initialise the category data object
             Dim objMainCategory As New CYDAFEN.DAL.dbMainCategory
-            Dim objCatgeoryEntityTable As Entities.entmainCategory = objMainCategory.GetItem(CInt(strCurrentCategoryID))
-            strCategoryUp = CStr(objCatgeoryEntityTable.ParentCategoryID)
+            Dim entCategory As Entities.entmainCategory = objMainCategory.GetItem(CInt(strCurrentCategoryID))
+            strCategoryUp = CStr(entCategory.ParentCategoryID)
 
             'Get category name
-            strCategoryText = objCatgeoryEntityTable.CategoryName
+            strCategoryText = entCategory.CategoryName
 
             ' if null then stop the loop
             If strCategoryText Is Nothing Then

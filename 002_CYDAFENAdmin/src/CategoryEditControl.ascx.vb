@@ -35,10 +35,10 @@ Partial Class CategoryEditControl
     End Sub
 
     Private Sub Populateddl()
-        Dim objjobGroup As New DAL.dbMainCategory
+        Dim objCategory As New DAL.dbMainCategory
         Dim aColl As List(Of Entities.entmainCategory)
         ' Only active categories are listed, so only they can be selected as a parent.
-        aColl = objjobGroup.GetAll(" AND ( Active = 1  )", " ORDER BY CategoryName")
+        aColl = objCategory.GetAll(" AND ( Active = 1  )", " ORDER BY CategoryName")
 
         For Each aitem In aColl
             ddlCategories.Items.Add(New ListItem(aitem.CategoryName, aitem.CategoryID))
@@ -110,26 +110,26 @@ Partial Class CategoryEditControl
         'UPLOAD the files
         Dim strFileThumb As String
         ' True means the save may go ahead. It is false only when the upload returned an error.
-        Dim b As Boolean = False   'flag for a valid file 2 upload
+        Dim boolContinueWithUpload As Boolean = False   'flag for a valid file 2 upload
         'find out if flagged for removal
         If chkRemoveThumbnailImage.Checked = True Then
             strFileThumb = ""
-            b = True
+            boolContinueWithUpload = True
         Else
             strFileThumb = objmisc.UploadFile(filThumbnail, TheGlobals.UploadFileTypes.Image)
             ' An empty result means no new file, so the existing image name is kept.
             If strFileThumb = "" Then
                 strFileThumb = txtThumbnail.Value
-                b = True
+                boolContinueWithUpload = True
             ElseIf Left(strFileThumb, 16) = "LorvatiaError:::" Then
                 divErrorPanel.InnerHtml = divErrorPanel.InnerHtml & "Thumb logo : " & Right(strFileThumb, Len(strFileThumb) - 16) & "<br />"
-                b = False
+                boolContinueWithUpload = False
             Else
-                b = True
+                boolContinueWithUpload = True
             End If
         End If
-        'upload details if no errors (b = actually no errors)
-        If b = True Then
+        'upload details if no errors
+        If boolContinueWithUpload = True Then
             ' A result of 1 shows an error and stays on the page. Any other result returns to the
             ' parent's list.
             Select Case dbo.SaveItem( _

@@ -189,18 +189,18 @@ Partial Class CategoryListControl
 
         Dim sArgs As String = e.CommandArgument.ToString()
         Dim arrArg() As String = sArgs.Split(","c)
-        Dim itmp As String = arrArg(0)
-        Dim bTMP As Boolean = IIf(arrArg(1) = "a", True, False)
+        Dim strColumn As String = arrArg(0)
+        Dim boolAscending As Boolean = IIf(arrArg(1) = "a", True, False)
 
         Dim sTMP As String = "ORDER BY "
 
-        Select Case itmp
+        Select Case strColumn
             Case "1" : sTMP = sTMP & "CategoryName "
             Case "2" : sTMP = sTMP & "Active "
             Case "3" : sTMP = sTMP & "CountOfSubs "
         End Select
 
-        If bTMP = True Then sTMP = sTMP & "ASC" Else sTMP = sTMP & "DESC"
+        If boolAscending = True Then sTMP = sTMP & "ASC" Else sTMP = sTMP & "DESC"
 
         ORDERBYClause = sTMP
 

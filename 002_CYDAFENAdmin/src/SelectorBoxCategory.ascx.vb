@@ -38,10 +38,10 @@ Partial Public Class SelectorBoxCategory
 
     Public Sub btnAdd_Click() Handles btnAdd.Click
         'copy any selected left to right
-        Dim tmpInt As Integer
+        Dim intLastParentID As Integer
         ' Holds the parent ID of the main category added most recently in this click. Sub
         ' categories of the same parent that come one after another add it only once.
-        tmpInt = 0
+        intLastParentID = 0
         'use "for" instead of "for each" since we are removing items
         'so list is changing
         For i As Integer = lstChoices.Items.Count - 1 To 0 Step -1
@@ -65,7 +65,7 @@ Partial Public Class SelectorBoxCategory
                     'if one of the sub categories is selected then remove the class
                     'set the value to the main category value so it forces the main category to be selected
                     'when saving as well as the sub selected
-                    Dim strTmpValue As String
+                    Dim strParentID As String
                     Dim objItemUnder As New ListItem
                     Dim arrCatPieces As Array
                     ' Every value must be "CategoryID,ParentCategoryID". Without a comma,
@@ -74,21 +74,21 @@ Partial Public Class SelectorBoxCategory
                     arrCatPieces = Split(chkItem.Value, ",")
 
                     ' A parent ID above 0 marks a sub category.
-                    strTmpValue = Convert.ToInt32(arrCatPieces(1))
-                    If strTmpValue > 0 Then
-                        If Not tmpInt = strTmpValue Then
+                    strParentID = Convert.ToInt32(arrCatPieces(1))
+                    If strParentID > 0 Then
+                        If Not intLastParentID = strParentID Then
                             Dim objDataMain As New dbMainCategory
                             Dim objEntMain As entmainCategory
                             ' The main category is added before the sub category, so it sits above
                             ' it on the right.
-                            objEntMain = objDataMain.GetItem(CInt(strTmpValue))
+                            objEntMain = objDataMain.GetItem(CInt(strParentID))
                             objItemUnder.Value = objEntMain.CategoryID & "," & objEntMain.ParentCategoryID
                             objItemUnder.Text = Replace(objEntMain.CategoryName, Chr(187), "")
                             objItemUnder.Attributes.CssStyle.Add("font-style", "italic")
                             objItemUnder.Attributes.CssStyle.Add("font-weight", "bold")
                             ' A main category already on the right from an earlier click is not added again.
                             If lstSelected.Items.FindByValue(objItemUnder.Value) Is Nothing Then lstSelected.Items.Add(objItemUnder)
-                            tmpInt = CInt(strTmpValue)
+                            intLastParentID = CInt(strParentID)
                         End If
                     Else
                         If Convert.ToInt32(arrCatPieces(1)) = 0 Then
@@ -102,7 +102,7 @@ Partial Public Class SelectorBoxCategory
                     End If
                     lstSelected.Items.Add(objItemToAdd)
                     ' Sub categories leave the left list here; main categories were removed above.
-                    If Not strTmpValue = 0 Then
+                    If Not strParentID = 0 Then
                         lstChoices.Items.Remove(item)
                     End If
                 End If
