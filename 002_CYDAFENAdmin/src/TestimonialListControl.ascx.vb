@@ -152,12 +152,11 @@ Public Partial Class TestimonialListControl
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
 
         Dim strArr() As String = e.CommandArgument.ToString.Split(",")
-        Dim strOrderBy As String = strArr(0)
+        Dim strColumn As String = strArr(0)
         Dim isAscending As Boolean = IIf(strArr(1) = "a", True, False)
         Dim ORDERBY As String = "ORDER BY "
 
-        Dim strType As String = strOrderBy
-        Select Case strType
+        Select Case strColumn
             Case 1
                 ORDERBY += "CaseStudyHeadline "
             Case 2

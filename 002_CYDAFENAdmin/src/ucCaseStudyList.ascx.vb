@@ -49,10 +49,10 @@ Partial Public Class CaseStudyListControl
         Dim intStartIndex As Integer
         Dim intLastIndex As Integer
 
-        Dim lNews As List(Of entMainCaseStudy) = GetAll()
+        Dim lCaseStudies As List(Of entMainCaseStudy) = GetAll()
         Dim objPds As PagedDataSource = New PagedDataSource()
 
-        objPds.DataSource = lNews
+        objPds.DataSource = lCaseStudies
         objPds.AllowPaging = True
         objPds.PageSize = m_DISPLAYEDROWS
         objPds.CurrentPageIndex = CurrentPage
@@ -173,11 +173,11 @@ Partial Public Class CaseStudyListControl
         Dim strArgument As String = e.CommandArgument.ToString()
         Dim strSplit() As String = strArgument.Split(",")
 
-        Dim intCol As String = strSplit(0)
-        Dim strOrder As Boolean = IIf(strSplit(1) = "a", True, False)
+        Dim strColumn As String = strSplit(0)
+        Dim boolAscending As Boolean = IIf(strSplit(1) = "a", True, False)
         Dim strOrderBy As String = "ORDER BY "
 
-        Select Case intCol
+        Select Case strColumn
             Case 1
                 strOrderBy += "CaseStudyHeadline "
             Case 2
@@ -192,7 +192,7 @@ Partial Public Class CaseStudyListControl
                 strOrderBy += "Active "
         End Select
 
-        If strOrder Then strOrderBy += "ASC" Else strOrderBy += "DESC"
+        If boolAscending Then strOrderBy += "ASC" Else strOrderBy += "DESC"
 
         ORDERBYClause = strOrderBy
         ViewState.Add("ORDERBYClause", strOrderBy)
