@@ -1,7 +1,7 @@
 <%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/main.master" Inherits="CYDAFEN.Admin.CaseStudyEdit3" %>
-<%@ Register Src="~/CategoryEdit3.ascx" TagPrefix="uc" TagName="CategoryEdit3" %>
+<%@ Register Src="~/CaseStudyEdit3Control.ascx" TagPrefix="uc" TagName="CaseStudyEdit3Control" %>
 <asp:Content ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
     <div id="divHeaderText" runat="server"></div>
     <div id="divContent" runat="server"></div>
-    <uc:CategoryEdit3 ID="ctlEdit" runat="server" />
+    <uc:CaseStudyEdit3Control ID="ctlEdit" runat="server" />
 </asp:Content>
