@@ -12,13 +12,6 @@ Imports CYDAFEN.DAL.dbMainProduct
 Imports CYDAFEN.Entities.entMainProduct
 
 
-Imports CYDAFEN.DAL.dbProduct
-Imports CYDAFEN.Entities.entProduct
-
-Imports CYDAFEN.Entities.entPhoto
-Imports CYDAFEN.Entities.entPhoto_Consultant
-
-
 Partial Public Class ProductListControl
     Inherits System.Web.UI.UserControl
     Implements System.Web.UI.IPostBackEventHandler
