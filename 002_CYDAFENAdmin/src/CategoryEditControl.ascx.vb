@@ -35,10 +35,10 @@ Partial Class CategoryEditControl
     End Sub
 
     Private Sub Populateddl()
-        Dim objjobGroup As New DAL.dbMainCategory
+        Dim objCategory As New DAL.dbMainCategory
         Dim aColl As List(Of Entities.entmainCategory)
         ' Only active categories are listed, so only they can be selected as a parent.
-        aColl = objjobGroup.GetAll(" AND ( Active = 1  )", " ORDER BY CategoryName")
+        aColl = objCategory.GetAll(" AND ( Active = 1  )", " ORDER BY CategoryName")
 
         For Each aitem In aColl
             ddlCategories.Items.Add(New ListItem(aitem.CategoryName, aitem.CategoryID))
@@ -91,12 +91,10 @@ Partial Class CategoryEditControl
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbo As New DAL.dbMainCategory
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&cid=" & txtParentCategory.Value & "&r=e")
     End Sub
 
     Protected Sub btnBack_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBack.Click
-        Dim dbo As New DAL.dbMainCategory
         Response.Redirect("List.aspx?cid=" & txtParentCategory.Value)
     End Sub
 
@@ -105,7 +103,6 @@ Partial Class CategoryEditControl
 
         Dim objmisc As New miscFunctions
         Dim intItemID As Integer
-        Dim acGlobals As New TheGlobals
         Dim dbo As New DAL.dbMainCategory
 
         'change blank id to 0
@@ -113,26 +110,26 @@ Partial Class CategoryEditControl
         'UPLOAD the files
         Dim strFileThumb As String
         ' True means the save may go ahead. It is false only when the upload returned an error.
-        Dim b As Boolean = False   'flag for a valid file 2 upload
+        Dim boolContinueWithUpload As Boolean = False   'flag for a valid file 2 upload
         'find out if flagged for removal
         If chkRemoveThumbnailImage.Checked = True Then
             strFileThumb = ""
-            b = True
+            boolContinueWithUpload = True
         Else
-            strFileThumb = objmisc.UploadFile(filThumbnail, 1)
+            strFileThumb = objmisc.UploadFile(filThumbnail, TheGlobals.UploadFileTypes.Image)
             ' An empty result means no new file, so the existing image name is kept.
             If strFileThumb = "" Then
                 strFileThumb = txtThumbnail.Value
-                b = True
+                boolContinueWithUpload = True
             ElseIf Left(strFileThumb, 16) = "LorvatiaError:::" Then
                 divErrorPanel.InnerHtml = divErrorPanel.InnerHtml & "Thumb logo : " & Right(strFileThumb, Len(strFileThumb) - 16) & "<br />"
-                b = False
+                boolContinueWithUpload = False
             Else
-                b = True
+                boolContinueWithUpload = True
             End If
         End If
-        'upload details if no errors (b = actually no errors)
-        If b = True Then
+        'upload details if no errors
+        If boolContinueWithUpload = True Then
             ' A result of 1 shows an error and stays on the page. Any other result returns to the
             ' parent's list.
             Select Case dbo.SaveItem( _

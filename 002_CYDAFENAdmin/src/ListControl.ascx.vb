@@ -6,12 +6,9 @@ Partial Class CategoryListControl
     Inherits System.Web.UI.UserControl
     Implements System.Web.UI.IPostBackEventHandler
 
-    Private clsMisc As New miscFunctions
-
     Private strWHEREClause As String = ""
     Private strORDERBYClause As String = ""
     Private intTotalPageCount As Integer
-    Private intParentCategoryID As Integer
     Private Const m_DISPLAYEDROWS As Integer = 20
     Private Const m_PAGESIZE As Integer = 5
 
@@ -66,7 +63,7 @@ Partial Class CategoryListControl
 
         'RESULTS
         Dim pds As New PagedDataSource()
-        pds.DataSource = CType(lstCategories, IEnumerable)
+        pds.DataSource = lstCategories
 
         'SET PAGING      
         pds.AllowPaging = True
@@ -78,20 +75,20 @@ Partial Class CategoryListControl
         btnPrev.Enabled = Not pds.IsFirstPage
         btnNext.Enabled = Not pds.IsLastPage
         btnLast.Enabled = CBool(IIf(pds.IsLastPage, False, True))
-        Me.TotalPageCount = CType(pds.PageCount, Integer)
+        Me.TotalPageCount = pds.PageCount
         Me.lblCurrentPage.Text = CStr(CurrentPage + 1) & " of " & Me.TotalPageCount.ToString
 
         'PAGE INDICATOR
         intStart = pds.CurrentPageIndex - 1
         If (pds.CurrentPageIndex - 1) < 1 Then intStart = 1
 
-        If (intStart > Me.TotalPageCount - 5) Then intStart = Me.TotalPageCount - 5 + 1
+        If (intStart > Me.TotalPageCount - m_PAGESIZE) Then intStart = Me.TotalPageCount - m_PAGESIZE + 1
         If intStart < 1 Then intStart = 1
 
-        intEnd = CInt(pds.CurrentPageIndex + 3)
+        intEnd = pds.CurrentPageIndex + 3
 
-        If (pds.CurrentPageIndex + 3) >= pds.PageCount Then : intEnd = CInt(pds.PageCount)
-        ElseIf intEnd < 5 Then : intEnd = Math.Min(5, pds.PageCount)
+        If (pds.CurrentPageIndex + 3) >= pds.PageCount Then : intEnd = pds.PageCount
+        ElseIf intEnd < m_PAGESIZE Then : intEnd = Math.Min(m_PAGESIZE, pds.PageCount)
         End If
 
         Dim sTMP As String = ""
@@ -119,7 +116,6 @@ Partial Class CategoryListControl
     Private Function GetAll() As List(Of entmainCategory)
 
         Dim oCat As New dbMainCategory
-        Dim returnCategory As List(Of entmainCategory)
         Dim intParentID As Integer
         Dim strTMP As String
 
@@ -151,8 +147,7 @@ Partial Class CategoryListControl
         repHypEdit.NavigateUrl = "~/CategoryAdmin/Edit.aspx?id=0&cid=" & Request.QueryString("cid")
 
         'RETURN
-        returnCategory = oCat.GetAll(WHEREClause, ORDERBYClause)
-        Return returnCategory
+        Return oCat.GetAll(WHEREClause, ORDERBYClause)
 
     End Function
 
@@ -193,19 +188,19 @@ Partial Class CategoryListControl
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
 
         Dim sArgs As String = e.CommandArgument.ToString()
-        Dim arrArg() As String = sArgs.Split(CType(",", Char))
-        Dim itmp As String = arrArg(0)
-        Dim bTMP As Boolean = IIf(arrArg(1) = "a", True, False)
+        Dim arrArg() As String = sArgs.Split(","c)
+        Dim strColumn As String = arrArg(0)
+        Dim boolAscending As Boolean = IIf(arrArg(1) = "a", True, False)
 
         Dim sTMP As String = "ORDER BY "
 
-        Select Case itmp
+        Select Case strColumn
             Case "1" : sTMP = sTMP & "CategoryName "
             Case "2" : sTMP = sTMP & "Active "
             Case "3" : sTMP = sTMP & "CountOfSubs "
         End Select
 
-        If bTMP = True Then sTMP = sTMP & "ASC" Else sTMP = sTMP & "DESC"
+        If boolAscending = True Then sTMP = sTMP & "ASC" Else sTMP = sTMP & "DESC"
 
         ORDERBYClause = sTMP
 

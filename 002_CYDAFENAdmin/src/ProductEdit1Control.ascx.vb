@@ -48,14 +48,11 @@ Public Class ProductEdit1Control
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim dbmain As New dbMainProduct
         Response.Redirect("Delete.aspx?id=" & Server.UrlEncode(txtID.Value) & "&idtext=" & Server.UrlEncode(txtProductName.Text) & "&r=e")
     End Sub
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNext.Click, btnExit.Click
-        Dim miscfunc As New miscFunctions
         Dim intID As Integer
-        Dim globals As New TheGlobals
         Dim dbmain As New dbMainProduct
         Dim rv2 As Integer
         Dim rv3 As Integer
@@ -69,7 +66,7 @@ Public Class ProductEdit1Control
 
         divErrorPanel.InnerHtml = ""
 
-        intProductID = dbmain.SaveItemPage1(intID, txtProductName.Text, Convert.ToDecimal("0.00"), "", 0, IIf(chkActive.Checked, 1, 0), Session("LoginID"), txtProductDesc1.Text, txtProductDesc2.Value)
+        intProductID = dbmain.SaveItemPage1(intID, txtProductName.Text, 0.00D, "", 0, IIf(chkActive.Checked, 1, 0), Session("LoginID"), txtProductDesc1.Text, txtProductDesc2.Value)
 
         rv2 = intProductID
 

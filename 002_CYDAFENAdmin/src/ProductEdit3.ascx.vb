@@ -49,9 +49,7 @@ Public Class ProductEdit3Control
 
                 'prepare selector box "Categories"
                 Dim arrItems As ListItemCollection
-                arrItems = New ListItemCollection
                 Dim arrAlreadySelected As ListItemCollection
-                arrAlreadySelected = New ListItemCollection
                 Dim dbCH As dbMainSelectorBox
                 dbCH = New dbMainSelectorBox()
 
@@ -100,7 +98,6 @@ Public Class ProductEdit3Control
 
     End Sub
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
-        Dim db As New dbMainProduct
 
         ' The name is URL-encoded so spaces or "&" in it cannot break the query string.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtProductName.Text) & "&r=e")
@@ -113,7 +110,6 @@ Public Class ProductEdit3Control
     ''' </summary>
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveNext.Click, btnExit.Click
         Dim objCls As New miscFunctions
-        Dim g As New TheGlobals
 
         Dim db As New dbMainProduct
         Dim intSaveResult As Integer
@@ -132,7 +128,7 @@ Public Class ProductEdit3Control
 
             boolContinueWithUpload = True   'Because the checkbox has been marked
         Else
-            strthumbImageFullPath = objCls.UploadFile(filThumbnail, 1)
+            strthumbImageFullPath = objCls.UploadFile(filThumbnail, TheGlobals.UploadFileTypes.Image)
 
             ' An empty result means no file was posted, so the existing image name is kept.
             If strthumbImageFullPath = "" Then

@@ -12,20 +12,11 @@ Imports CYDAFEN.DAL.dbMainProduct
 Imports CYDAFEN.Entities.entMainProduct
 
 
-Imports CYDAFEN.DAL.dbProduct
-Imports CYDAFEN.Entities.entProduct
-
-Imports CYDAFEN.Entities.entPhoto
-Imports CYDAFEN.Entities.entPhoto_Consultant
-
-
 Partial Public Class ProductListControl
     Inherits System.Web.UI.UserControl
     Implements System.Web.UI.IPostBackEventHandler
 
 #Region " VARIABLES "
-    Dim clsMisc As New miscFunctions
-
     Dim strWHEREClause As String = ""
     Dim strORDERBYClause As String = ""
     Dim intTotalPageCount As Integer
@@ -87,15 +78,15 @@ Partial Public Class ProductListControl
             ' Get first page for indicator
             startAt = pds.CurrentPageIndex - 1
             If pds.CurrentPageIndex - 1 < 1 Then startAt = 1
-            If startAt > TotalPageCount - 5 Then startAt = (TotalPageCount - 5) + 1
+            If startAt > TotalPageCount - m_PAGESIZE Then startAt = (TotalPageCount - m_PAGESIZE) + 1
             If startAt < 1 Then startAt = 1
 
             ' Get last page for indicator
             endAt = pds.CurrentPageIndex + 3
             If pds.CurrentPageIndex + 3 >= pds.PageCount Then
                 endAt = pds.PageCount
-            ElseIf endAt < 5 Then
-                endAt = Math.Min(5, pds.PageCount)
+            ElseIf endAt < m_PAGESIZE Then
+                endAt = Math.Min(m_PAGESIZE, pds.PageCount)
             End If
 
             ' write selected number linkbuttons
@@ -123,10 +114,7 @@ Partial Public Class ProductListControl
 #Region "PROCESSING"
     Private Function GetAll() As List(Of entMainProduct)
         Dim clsDB As New dbMainProduct
-        Dim records As List(Of entMainProduct) = _
-                clsDB.GetAll(WHEREClause, ORDERBYClause, 0)
-
-        Return records
+        Return clsDB.GetAll(WHEREClause, ORDERBYClause, 0)
     End Function
 #End Region
 
@@ -235,8 +223,7 @@ Partial Public Class ProductListControl
 
         Dim objMisc As New miscFunctions
 
-        strString = objMisc.CleanURL(strString)
-        Return strString
+        Return objMisc.CleanURL(strString)
 
     End Function
 

@@ -106,9 +106,7 @@ Public Partial Class TestimonialListControl
 #Region "Get All"
     Private Function GetAll() As List(Of Entities.entMainTestimonial)
         Dim dbData As New DAL.dbMainTestimonial
-        Dim lst As List(Of Entities.entMainTestimonial) = dbData.GetAll(WHEREClause, ORDERBYClause, 0)
-
-        Return lst
+        Return dbData.GetAll(WHEREClause, ORDERBYClause, 0)
     End Function
 #End Region
 
@@ -117,10 +115,10 @@ Public Partial Class TestimonialListControl
         Dim strSearchWHEREClause As String = ""
 
         If txtSearchDateFrom.Text <> "" Then
-            strSearchWHEREClause += " AND CaseStudyDate >= '" & CStr(clsMisc.ConvertDateToDBFormat(txtSearchDateFrom.Text)).Replace("'", "''") & " 00:00:00'"
+            strSearchWHEREClause += " AND CaseStudyDate >= '" & clsMisc.ConvertDateToDBFormat(txtSearchDateFrom.Text).Replace("'", "''") & " 00:00:00'"
         End If
         If txtSearchDateTo.Text <> "" Then
-            strSearchWHEREClause += " AND CaseStudyDate <= '" & CStr(clsMisc.ConvertDateToDBFormat(txtSearchDateTo.Text)).Replace("'", "''") & " 23:59:59'"
+            strSearchWHEREClause += " AND CaseStudyDate <= '" & clsMisc.ConvertDateToDBFormat(txtSearchDateTo.Text).Replace("'", "''") & " 23:59:59'"
         End If
         If radActive.SelectedValue = "1" Then
             strSearchWHEREClause += " AND Active = 1"
@@ -154,12 +152,11 @@ Public Partial Class TestimonialListControl
     Public Sub btnOrderBy_Click(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
 
         Dim strArr() As String = e.CommandArgument.ToString.Split(",")
-        Dim strOrderBy As String = strArr(0)
+        Dim strColumn As String = strArr(0)
         Dim isAscending As Boolean = IIf(strArr(1) = "a", True, False)
         Dim ORDERBY As String = "ORDER BY "
 
-        Dim strType As String = strOrderBy
-        Select Case strType
+        Select Case strColumn
             Case 1
                 ORDERBY += "CaseStudyHeadline "
             Case 2
