@@ -32,8 +32,6 @@ Partial Public Class NLEditControl
     End Sub
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
         'Delete it
-        Dim objdbs As New CYDAFEN.DAL.dbMainNLR
-
         ' r=e makes the delete screen's Back button return here.
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtEmail.Text) & "&r=e")
     End Sub

@@ -103,13 +103,6 @@ Public Class NewsEdit2Control
 #End Region
 
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExit.Click
-        Dim objMisc As New miscFunctions
-        Dim flag2 As Integer
-        Dim flag3 As Integer
-        Dim objGlobals As New TheGlobals
-        Dim objItem As New DAL.dbMainProduct
-
-        Dim intCategoryTypeFlag As Integer
         Dim objCategoryItem As New DAL.dbMainCategory
         Dim objNewsItemToDelete As New DAL.dbMainProduct
         Dim intNewsArticleID As Integer = txtID.Value
@@ -123,13 +116,9 @@ Public Class NewsEdit2Control
             objCategoryItem.InsertAllRelatedNews(intNewsArticleID, 0, 0)
         End If
         If chkCategoryDrarania.Checked = True Then
-            intCategoryTypeFlag = 1
-            flag2 = 1
             objCategoryItem.InsertAllRelatedNews(intNewsArticleID, 1, 0)
         End If
         If chkCategoryMedium.Checked = True Then
-            intCategoryTypeFlag = 3
-            flag3 = 1
             objCategoryItem.InsertAllRelatedNews(intNewsArticleID, 3, 0)
         End If
 
@@ -139,9 +128,6 @@ Public Class NewsEdit2Control
         InsertNewCategoriesAndProduct(rptMedCollection, 3, "chkProductItemMedium", intNewsArticleID)
 
         If chkCategorySmall.Checked = True Then
-            intCategoryTypeFlag = 2
-            Dim i As Integer
-            i = 1
             objCategoryItem.InsertAllRelatedNews(intNewsArticleID, 2, 0)
         End If
 
@@ -157,7 +143,6 @@ Public Class NewsEdit2Control
     ''' </summary>
     Private Sub InsertNewCategoriesAndProduct(ByVal mainRepeaterCollection As RepeaterItemCollection, ByVal categoryType As Integer, ByVal productCheckboxName As String, ByVal newsID As Integer)
         Dim objproduct As New DAL.dbMainProduct
-        Dim objCategory As New DAL.dbMainCategory
         For Each rptCategoryItem As RepeaterItem In mainRepeaterCollection
             Dim checkbox As CheckBox = DirectCast(rptCategoryItem.FindControl(productCheckboxName), CheckBox)
             If checkbox.Checked Then

@@ -74,7 +74,6 @@ Public Partial Class NewsEditControl
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
-        Dim Loader As New dbMainNews
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtNewsHeadline.Text) & "&r=e")
     End Sub
 
@@ -84,7 +83,6 @@ Public Partial Class NewsEditControl
         Dim mf As New miscFunctions
         Dim id As Integer
         Dim intSavedID As Integer
-        Dim gb As New TheGlobals
         Dim loader As New dbMainNews
         Dim strNewsSummary As String = txtNewsSummary.Value.ToString
         Dim strThumb As String

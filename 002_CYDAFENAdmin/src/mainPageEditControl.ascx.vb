@@ -55,7 +55,6 @@ Partial Class mainPageEditControl
     Protected Sub btnSave_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim objMisc As New miscFunctions
         Dim intPageID As Integer
-        Dim Globals As New TheGlobals
         Dim objDB As New dbMainPage
         Dim strReturn As String
         Dim bolCanUpdate As Boolean

@@ -68,7 +68,6 @@ Partial Public Class userPageEditControl
         Dim _intPageID As Integer
         Dim _errorMSG As String
         Dim _returnVal As Integer
-        Dim _Globs As New TheGlobals
         Dim _dba As New dbMainUserPage
         Dim _blnPass As Boolean
 

@@ -53,7 +53,6 @@ Partial Class UserEditControl
     End Sub
 
     Protected Sub btnDelete_click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim oDB As New DAL.dbMainUser
         Response.Redirect("Delete.aspx?id=" & txtID.Value & "&idtext=" & Server.UrlEncode(txtName.Text) & "&r=e")
     End Sub
 

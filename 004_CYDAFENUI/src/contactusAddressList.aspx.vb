@@ -182,9 +182,6 @@ Public Class contactusAddressList
                 strFilePath = Replace(strFilePath, "pagesmain", "")
                 Dim strEmailDirectory As String = strFilePath & "\" & System.Configuration.ConfigurationManager.AppSettings.Item("EmailTemplate")
 
-                'Get email images
-                Dim strEmailImageDirectory As String = System.Configuration.ConfigurationManager.AppSettings.Item("EmailImageDirectory")
-
                 'Send application to thired party
                 Dim strTo As String = System.Configuration.ConfigurationManager.AppSettings.Item("emailAddress")
 
